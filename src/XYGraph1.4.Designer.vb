@@ -1,0 +1,56 @@
+Partial Class XYGraph1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Points1 As Steema.TeeChart.Styles.Points
+    Friend WithEvents DrawLine1 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine2 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine3 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents Annotation1 As Steema.TeeChart.Tools.Annotation
+    Friend WithEvents RectangleTool1 As Steema.TeeChart.Tools.RectangleTool
+    Friend WithEvents Rotate1 As Steema.TeeChart.Tools.Rotate
+    Friend WithEvents DrawLine4 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents DrawLine5 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents ClassificationToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DrawLine6 As Steema.TeeChart.Tools.DrawLine
+    Friend WithEvents ChartLegendToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LegendScrollBar1 As Steema.TeeChart.Tools.LegendScrollBar
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Line1 As Steema.TeeChart.Styles.Line
+    Friend WithEvents Line2 As Steema.TeeChart.Styles.Line
+    Friend WithEvents PolyFitting1 As Steema.TeeChart.Functions.PolyFitting
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FalseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrueToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FalseToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents E0ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
+    Friend WithEvents VScrollBar1 As System.Windows.Forms.VScrollBar
+    Friend WithEvents ToolStripMenuItem21 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem22 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem23 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrueToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FalseToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AxisScroll1 As Steema.TeeChart.Tools.AxisScroll
+    Friend WithEvents ToolStripMenuItem24 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrueToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FalseToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DDepthToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
