@@ -245,7 +245,7 @@ ErrHandler:
         CurrentLabel.Shape.CustomPosition = True
         CurrentLabel.Callout.Visible = True
         CurrentLabel.Callout.Arrow.Visible = True
-        CurrentLabel.Callout.Arrow.Color = Color.Black
+        CurrentLabel.Callout.Arrow.Color = System.Drawing.Color.Black
         CurrentLabel.Callout.Visible = False
         ' The label starts hidden until a point is labelled.
         CurrentLabel.Active = False
@@ -276,11 +276,11 @@ ErrHandler:
             ' Non-numeric text makes CInt throw, and the handler then exits.
             NewSample = CInt(ToolStripTextBox2.Text()) - 1
             If NewSample >= 0 And NewSample <= Points1 - 1 Then
-                Bar1.Item(NewSample).Color = Color.Red
+                Bar1.Item(NewSample).Color = System.Drawing.Color.Red
                 NSh1 = NewSample
                 XPoint = Bar1.CalcXPos(NewSample)
                 YPoint = Bar1.CalcYPos(NewSample)
-                PointLabel1(NewSample, XPoint, YPoint)
+                TopLab1(NewSample, XPoint, YPoint)
             End If
         End If
         Exit Sub
@@ -317,7 +317,7 @@ ErrHandler:
 
     Private Sub TChart1_ClickSeries(sender As Object, series As Series, index As Integer, e As System.Windows.Forms.MouseEventArgs) Handles TChart1.ClickSeries
         bIgnoreDeselect = True
-        PointLabel1(index, e.X, e.Y)
+        TopLab1(index, e.X, e.Y)
     End Sub
 
     Private Sub TChart1_GetLegendText(sender As Object, e As Steema.TeeChart.GetLegendTextEventArgs) Handles TChart1.GetLegendText

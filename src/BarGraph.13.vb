@@ -332,6 +332,14 @@ Label1:
         Dragdrop = True
         DragPoint(valueIndex, x, y)
     End Sub
+    ''' <summary>
+    ''' Makes the clicked bar the selected sample and shows its label at the mouse, the same label
+    ''' that typing its number in the toolbar box brings up.
+    ''' </summary>
+    Private Sub DragPoint(ByVal valueIndex As Integer, ByVal x As Integer, ByVal y As Integer)
+        NSh1 = valueIndex
+        TopLab1(valueIndex, x, y)
+    End Sub
     Private Sub DrawLine2_Select(ByVal sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine2.Select
     End Sub
     Private Sub Annotations_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -120,7 +120,7 @@ Partial Public Class BarGraph
         ' box.
         For counter = 1 To counter2
             RectTool1(counter).Shape.Pen.Visible = True
-            RectTool1(counter).Shape.Pen.Color = Color.Black
+            RectTool1(counter).Shape.Pen.Color = System.Drawing.Color.Black
             RectTool1(counter).Shape.Pen.Visible = False
             RectTool1(counter).Shape.Transparent = True
             DoingEdit2 = False
@@ -140,7 +140,7 @@ Partial Public Class BarGraph
                     DoingEdit2 = True
                     WhichEdit = counter
                     RectTool1(counter).Shape.Pen.Visible = True
-                    RectTool1(counter).Shape.Pen.Color = Color.Black
+                    RectTool1(counter).Shape.Pen.Color = System.Drawing.Color.Black
                     RectTool1(counter).Shape.Pen.Visible = True
                     RectTool1(counter).Shape.Transparent = False
                     Exit For

@@ -9,6 +9,7 @@ Imports Steema.TeeChart.Tools
 
 Partial Public Class BarGraph
     Inherits System.Windows.Forms.Form
+    Dim BottomMaxScale, BottomMinScale, HorizMaxScale, HorizMinScale As Double
 
     Public Sub PlotMultiBar()
         ' Any runtime error below jumps to L0, which only restores the cursor. The error is
@@ -67,9 +68,9 @@ Partial Public Class BarGraph
         Bar1.Chart.Axes.Top.Labels.Style = AxisLabelStyle.Auto
 
 
-        ' When UsePrevScale is False, every axis is pinned to fixed limits. Automatic limits must
+        ' When SavePlotScale is False, every axis is pinned to fixed limits. Automatic limits must
         ' be turned off first or the set values are not kept.
-        If (UsePrevScale = False) Then
+        If (SavePlotScale = False) Then
             'Use Custom Scaling
             Bar1.Chart.Axes.Right.AutomaticMaximum = False
             Bar1.Chart.Axes.Bottom.AutomaticMaximum = False
@@ -81,18 +82,18 @@ Partial Public Class BarGraph
             Bar1.Chart.Axes.Top.AutomaticMinimum = False
 
             'Set Custom Scaling
-            Bar1.Chart.Axes.Bottom.Maximum = MaxXChart - 1
-            ' The bottom axis runs from 0 to MaxXChart - 1 to match the point indexes used as X
+            Bar1.Chart.Axes.Bottom.Maximum = PointCount - 1
+            ' The bottom axis runs from 0 to PointCount - 1 to match the point indexes used as X
             ' below. With 12 rows that is 0 to 11.
             Bar1.Chart.Axes.Bottom.Minimum = 0
-            Bar1.Chart.Axes.Top.Maximum = MaxXChart - 1
+            Bar1.Chart.Axes.Top.Maximum = PointCount - 1
             Bar1.Chart.Axes.Top.Minimum = 0
-            Bar1.Chart.Axes.Left.Maximum = VertMaxScale
-            Bar1.Chart.Axes.Left.Minimum = VertMinScale
-            Bar1.Chart.Axes.Right.Maximum = VertMaxScale
-            Bar1.Chart.Axes.Right.Minimum = VertMinScale
+            Bar1.Chart.Axes.Left.Maximum = MaxYT
+            Bar1.Chart.Axes.Left.Minimum = MinYT
+            Bar1.Chart.Axes.Right.Maximum = MaxYT
+            Bar1.Chart.Axes.Right.Minimum = MinYT
             ' This sets the same vertical limits once more through the series' own vertical axis.
-            Bar1.GetVertAxis.SetMinMax(VertMinScale, VertMaxScale)
+            Bar1.GetVertAxis.SetMinMax(MinYT, MaxYT)
             'End Set Custom Scaling
 
 
@@ -106,15 +107,15 @@ Partial Public Class BarGraph
             Bar2.Chart.Axes.Top.AutomaticMinimum = False
 
             'Set Custom Scaling
-            Bar2.Chart.Axes.Bottom.Maximum = MaxXChart - 1
+            Bar2.Chart.Axes.Bottom.Maximum = PointCount - 1
             Bar2.Chart.Axes.Bottom.Minimum = 0
-            Bar2.Chart.Axes.Top.Maximum = MaxXChart - 1
+            Bar2.Chart.Axes.Top.Maximum = PointCount - 1
             Bar2.Chart.Axes.Top.Minimum = 0
-            Bar2.Chart.Axes.Left.Maximum = VertMaxScale
-            Bar2.Chart.Axes.Left.Minimum = VertMinScale
-            Bar2.Chart.Axes.Right.Maximum = VertMaxScale
-            Bar2.Chart.Axes.Right.Minimum = VertMinScale
-            Bar2.GetVertAxis.SetMinMax(VertMinScale, VertMaxScale)
+            Bar2.Chart.Axes.Left.Maximum = MaxYT
+            Bar2.Chart.Axes.Left.Minimum = MinYT
+            Bar2.Chart.Axes.Right.Maximum = MaxYT
+            Bar2.Chart.Axes.Right.Minimum = MinYT
+            Bar2.GetVertAxis.SetMinMax(MinYT, MaxYT)
             'End Set Custom Scaling
 
             Bar3.Chart.Axes.Right.AutomaticMaximum = False
@@ -127,17 +128,17 @@ Partial Public Class BarGraph
             Bar3.Chart.Axes.Top.AutomaticMinimum = False
 
             'Set Custom Scaling
-            Bar3.Chart.Axes.Bottom.Maximum = MaxXChart - 1
+            Bar3.Chart.Axes.Bottom.Maximum = PointCount - 1
             Bar3.Chart.Axes.Bottom.Minimum = 0
-            Bar3.Chart.Axes.Top.Maximum = MaxXChart - 1
+            Bar3.Chart.Axes.Top.Maximum = PointCount - 1
             Bar3.Chart.Axes.Top.Minimum = 0
-            Bar3.Chart.Axes.Left.Maximum = VertMaxScale
-            Bar3.Chart.Axes.Left.Minimum = VertMinScale
-            Bar3.Chart.Axes.Right.Maximum = VertMaxScale
-            Bar3.Chart.Axes.Right.Minimum = VertMinScale
-            Bar3.GetVertAxis.SetMinMax(VertMinScale, VertMaxScale)
+            Bar3.Chart.Axes.Left.Maximum = MaxYT
+            Bar3.Chart.Axes.Left.Minimum = MinYT
+            Bar3.Chart.Axes.Right.Maximum = MaxYT
+            Bar3.Chart.Axes.Right.Minimum = MinYT
+            Bar3.GetVertAxis.SetMinMax(MinYT, MaxYT)
             'End Set Custom Scaling
-        ElseIf (UsePrevScale = True) Then
+        ElseIf (SavePlotScale = True) Then
             'Use Automatic Scaling
             Bar1.Chart.Axes.Bottom.AutomaticMaximum = True
             Bar1.Chart.Axes.Right.AutomaticMaximum = True
@@ -297,35 +298,35 @@ Partial Public Class BarGraph
         Bar1.MultiBar = MultiBars.Stacked
 
         ' A series is filled only when it is active. An empty title for its column ends the loop
-        ' at the first pass, so that series stays empty. XArr, YArr, ZArr and LabelArr must each
-        ' hold at least MaxXChart entries.
+        ' at the first pass, so that series stays empty. XCoord, YCoord, Coord3 and SampleNames must each
+        ' hold at least PointCount entries.
         If (Bar1.Active = True) Then
-            For i = 0 To MaxXChart - 1
+            For i = 0 To PointCount - 1
                 If (ColTitle(XColBar) = "") Then Exit For
-                Bar1.Add(i, XArr(i), LabelArr(i))
+                Bar1.Add(i, XCoord(i), SampleNames(i))
             Next i
         End If
 
         If (Bar2.Active = True) Then
-            For i = 0 To MaxXChart - 1
+            For i = 0 To PointCount - 1
                 If (ColTitle(YColBar) = "") Then Exit For
-                Bar2.Add(i, YArr(i), LabelArr(i))
+                Bar2.Add(i, YCoord(i), SampleNames(i))
             Next i
         End If
 
         If (Bar3.Active = True) Then
-            For i = 0 To MaxXChart - 1
+            For i = 0 To PointCount - 1
                 If (ColTitle(ZColBar) = "") Then Exit For
-                Bar3.Add(i, ZArr(i), LabelArr(i))
+                Bar3.Add(i, Coord3(i), SampleNames(i))
             Next i
         End If
 
         'Used to minimize error
-        If (MaxXChart = 0) Then Bar1.Add(33, 33, "", Color.Transparent)
+        If (PointCount = 0) Then Bar1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
         ' In automatic mode the ranges the chart found from the data are stored for later use.
-        ' When MaxXChart is 0, these come from the single transparent point added just above.
-        If (UsePrevScale = True) Then
+        ' When PointCount is 0, these come from the single transparent point added just above.
+        If (SavePlotScale = True) Then
             BottomMaxScale = Bar1.Chart.Axes.Bottom.MaxXValue
             BottomMinScale = Bar1.Chart.Axes.Bottom.MinXValue
             HorizMaxScale = Bar1.Chart.Axes.Left.MaxYValue

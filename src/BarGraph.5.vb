@@ -345,7 +345,7 @@ ErrHandler:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        ClearDiagram()
+        UnDoAll()
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
@@ -453,7 +453,7 @@ ErrHandler:
                 .Text = String.Format("Point: {0} {4}Sample #: {3}", pointIndex.ToString() + 1, PointX, PointY, PointZ, vbNewLine)
                 .Shape.AutoSize = True
                 .TextAlign = System.Drawing.StringAlignment.Near
-                .Shape.Color = Color.White
+                .Shape.Color = System.Drawing.Color.White
                 .Shape.Transparency = 0
                 .Callout.ArrowHead = Steema.TeeChart.Styles.ArrowHeadStyles.Line
                 .Active = True

@@ -8,6 +8,15 @@ Imports System.Drawing.Font
 Imports System.Drawing.Color
 Partial Public Class BarGraph
     Inherits System.Windows.Forms.Form
+    Dim SaveZoom, ReScale, LabelsOff, SavePlotScale, TickChanged, DisplayLabels, Fieldlines, DoZScale As Boolean
+    Dim TSymbolSolid, TLinePlot, AxesBold, AxesItalic, Pressed As Boolean
+    Dim SaveWidth, SaveHeight, AnnotCount, TickCount, NewXT, TLS, MyFontSize, UndoT, undoCount, HSymbol As Integer
+    Dim RectPixX, RectPixY, SymbSize, MinXT, MaxXT, MinYT, MaxYT, TitleFontSize As Single
+    Dim RX(), RY(), ArrowX(20), ArrowY(20) As Single
+    Dim AnnotationTool1(), ArrowTool1() As Steema.TeeChart.Tools.RectangleTool
+    Dim LineColor, FontColor, ChartBackColor, AxesTFontColor, AxesFontColor, TitleFontColor As System.Drawing.Color
+    Dim MySymbolFont, AxesTFontNew, AxesFont, SymbolFont, LabelFont1 As System.Drawing.Font
+    Dim MyTitle, SavTitle1, SavTitle2, SavTitle3, TitleFontText, MyFont As String, PlotAxesTitle(4) As String
 
     ''' <summary>
     ''' Refits the chart and scroll bars to the new window size, then moves the rectangle,
@@ -72,7 +81,7 @@ Partial Public Class BarGraph
             tp.Y = ToolStrip1.Height + MenuStrip1.Height
             TChart1.Location = tp
             If ReScale Then
-                RectangleTool1(1).PositionUnits = PositionUnits.Pixels
+                RectTool3(1).PositionUnits = PositionUnits.Pixels
                 Dim RX2, ry2 As Single
                 ' Midpoint of the bottom axis, at the top of the left axis. With an axis from 0 to
                 ' 10, RX2 = 5, so the rectangle sits centred above the plot with its bottom edge
@@ -81,8 +90,8 @@ Partial Public Class BarGraph
                 ry2 = (Bar1).Chart.Axes.Left.Maximum
                 ConvXtoPix2(RX2, ry2, RectPixX)
                 ConvYtoPix2(RX2, ry2, RectPixY)
-                RectangleTool1(1).Left = RectPixX - (RectangleTool1(1).Bounds.Width / 2)
-                RectangleTool1(1).Top = RectPixY - RectangleTool1(1).Bounds.Height
+                RectTool3(1).Left = RectPixX - (RectTool3(1).Bounds.Width / 2)
+                RectTool3(1).Top = RectPixY - RectTool3(1).Bounds.Height
                 ' Starts at 1 because index 0 is an inactive placeholder. With AnnotCount 0 the
                 ' loop does nothing.
                 For I As Integer = 1 To AnnotCount
@@ -129,14 +138,14 @@ Partial Public Class BarGraph
             tp2.Y = ToolStrip1.Height + MenuStrip1.Height
             TChart1.Location = tp2
             If ReScale Then
-                RectangleTool1(1).PositionUnits = PositionUnits.Pixels
+                RectTool3(1).PositionUnits = PositionUnits.Pixels
                 Dim RX2, ry2 As Single
                 RX2 = ((Bar1).Chart.Axes.Bottom.Maximum - (Bar1).Chart.Axes.Bottom.Minimum) / 2 + (Bar1).Chart.Axes.Bottom.Minimum
                 ry2 = (Bar1).Chart.Axes.Left.Maximum
                 ConvXtoPix2(RX2, ry2, RectPixX)
                 ConvYtoPix2(RX2, ry2, RectPixY)
-                RectangleTool1(1).Left = RectPixX - (RectangleTool1(1).Bounds.Width / 2)
-                RectangleTool1(1).Top = RectPixY - RectangleTool1(1).Bounds.Height
+                RectTool3(1).Left = RectPixX - (RectTool3(1).Bounds.Width / 2)
+                RectTool3(1).Top = RectPixY - RectTool3(1).Bounds.Height
                 For I As Integer = 1 To AnnotCount
                     TChart1.Draw()
                     AnnotationTool1(I).PositionUnits = PositionUnits.Pixels
@@ -181,9 +190,9 @@ ErrHandler:
         AnnotationTool1(0).Active = False
         Annotation1.Active = False
         ' Only index 1 is used; index 0 stays empty.
-        ReDim RectangleTool1(1)
-        RectangleTool1(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
-        RectangleTool1(1).Active = False
+        ReDim RectTool3(1)
+        RectTool3(1) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+        RectTool3(1).Active = False
         ReDim ArrowTool1(20)
         For I As Integer = 0 To 20
             ArrowTool1(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
@@ -406,7 +415,7 @@ ErrHandler:
         UndoT = 0
         Pressed = False
         undoCount = 1
-        lastPage = Num
+        PointCount = Num
         If NoLabels = 0 Then
             HSymbol = -1
         Else
@@ -426,12 +435,12 @@ ErrHandler:
         If BordSize1 < 1 Or BordSize1 > 5 Then BordSize1 = 3
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         If BordSize1 = 1 Then ToolStripMenuItem5.Checked = True
         If BordSize1 = 2 Then ToolStripMenuItem6.Checked = True
-        If BordSize1 = 3 Then ZaldeTo.Checked = True
+        If BordSize1 = 3 Then ToolStripMenuItem7.Checked = True
         If BordSize1 = 4 Then ToolStripMenuItem8.Checked = True
         If BordSize1 = 5 Then ToolStripMenuItem9.Checked = True
 

@@ -172,7 +172,7 @@ Partial Public Class BarGraph
         Next
         ' With no samples this one transparent point keeps the series from being empty without
         ' showing anything.
-        If NDCount = 0 Then Bar1.Add(33, 33, "", Color.Transparent)
+        If NDCount = 0 Then Bar1.Add(33, 33, "", System.Drawing.Color.Transparent)
         If AutoScale Then
             ' These values are read from the points just added, so this block has to stay after
             ' the Add loop and the placeholder point.
@@ -334,7 +334,7 @@ vberror:
         Next
         i = Bar1.Count
         ' The same transparent placeholder as in PlotBar keeps the series from being empty.
-        If NDCount = 0 Then Bar1.Add(33, 33, "", Color.Transparent)
+        If NDCount = 0 Then Bar1.Add(33, 33, "", System.Drawing.Color.Transparent)
     End Sub
 
     Public Sub ConvPix(ByVal XCoord As Single, ByVal XPix As Single)

@@ -22,8 +22,8 @@ Partial Public Class BarGraph
         ' the failing line stay, every later one is skipped, and the caller gets no message.
         On Error GoTo ErrHandle
         DrawLine1.EnableDraw = False
-        Bar1.Chart.Panel.Color = Color.White
-        Bar1.Chart.Panel.Brush.Color = Color.White
+        Bar1.Chart.Panel.Color = System.Drawing.Color.White
+        Bar1.Chart.Panel.Brush.Color = System.Drawing.Color.White
         ' RectTool must hold non-null tools at indices 1 through 20, and index 0 is never touched.
         ' A shorter array stops the whole setup at this loop.
         For ng As Integer = 1 To 20

@@ -1,7 +1,7 @@
 Module CIPW
 
-    Dim NCOL As Long
-    Dim ROWS As Long
+    Dim ColCount As Long
+    Dim RowCount As Long
     '*******************************************************************************
     Sub PlaceNorm()
         On Error GoTo exitline
@@ -57,13 +57,13 @@ Module CIPW
                 FG = MDIForm1.ActiveMDIChild.ActiveControl
 
                 If Not FG Is Nothing Then ' If the active control is a Grid
-                    ' Row 1 holds the column titles and rows 2 to ROWS+1 hold DataB.
-                    FG.Rows = ROWS + 2
-                    For Z = 1 To NCOL + 5
+                    ' Row 1 holds the column titles and rows 2 to RowCount+1 hold DataB.
+                    FG.Rows = RowCount + 2
+                    For Z = 1 To ColCount + 5
                         FG.Cell(1, Z).Text = ColTitle(Z)
                     Next
-                    For Z = 1 To ROWS
-                        For I = 1 To NCOL + 5
+                    For Z = 1 To RowCount
+                        For I = 1 To ColCount + 5
                             DCal = DataB(I, Z)
                             FG.Cell(Z + 1, I).Text = DCal
                         Next     ' For i = 1

@@ -40,8 +40,8 @@ Partial Module CIPW
         Dim Factor As Single
         Dim Total As Single
 
-        ᙄ = 40
-        ᙃ = Num
+        ColCount = 40
+        RowCount = Num
 
         ' Clears every title so none from an earlier layout remain after the columns are
         ' compacted.
@@ -107,8 +107,8 @@ Partial Module CIPW
             ReDim Oxide(SrOCol - 1)
             ReDim OxPct(SrOCol - 1)
             ReDim MolPct(SrOCol - 1)
-            ᙄ = 40
-            ᙃ = Num
+            ColCount = 40
+            RowCount = Num
             ' The mineral variables are declared outside the loop, so they are zeroed here for
             ' each sample.
             Orthoclase = 0
@@ -974,7 +974,7 @@ Partial Module CIPW
         ' Row 0 of Mins collects the numbers of the columns whose total over all samples is
         ' above zero. It is cleared before the test because, while nothing has been dropped,
         ' NewCount equals ColNum and the kept number must be written after the clear.
-        For ColNum = 1 To ᙄ
+        For ColNum = 1 To ColCount
             ColSum = 0
             Mins(0, ColNum) = 0
             For Row = 1 To Num
@@ -995,16 +995,16 @@ Partial Module CIPW
             Next
             ColTitle(ColNum + StartCol) = ColTitle(Mins(0, ColNum) + StartCol)
         Next
-        ᙄ = NewCount - 1
-        ColTitle(ᙄ + 5) = "Silica Grade"
+        ColCount = NewCount - 1
+        ColTitle(ColCount + 5) = "Silica Grade"
 
         For X = 1 To Num
-            For Y = 1 To ᙄ
+            For Y = 1 To ColCount
                 ' The input oxide columns are overwritten, so running the norm a second time
                 ' reads mineral values as oxides.
                 DataB(Y + 4, X) = VB.Format(Mins(X, Y), "##0.000")
             Next
-            DataB(ᙄ + 5, X) = SilicaGrade(X)
+            DataB(ColCount + 5, X) = SilicaGrade(X)
         Next
 
         CalcFr = 0

@@ -2,6 +2,7 @@ Partial Module CIPW
     Public FR As Single
     Public CalcFr As Integer
     Private mValue1 As Long, mValue2 As Long, mFlag As Boolean
+    Private RangeOfData, Num1 As Integer, q, NumRecords As Single
 
 #Region "CIPW Norm Code"
 

@@ -47,10 +47,10 @@ Partial Public Class LineGraph
         Line1.Chart.Panel.Color = System.Drawing.Color.White
         Line1.Chart.Panel.Brush.Color = System.Drawing.Color.White
 
-        ' Elements 1 to 20 of sbox must exist and be non-null, so the array needs an upper bound
-        ' of at least 20. Element 0 is not touched here.
+        ' Elements 1 to 20 of ColumnArray (created in InitVariables) must exist and be non-null.
+        ' Element 0 is not touched here.
         For i As Integer = 1 To 20
-            sbox(i).Active = False
+            ColumnArray(i).Active = False
         Next
 
         ' The lines on DrawLine2 and DrawLine4 are removed on every call. DrawLine1 only has

@@ -90,7 +90,7 @@ Partial Public Class LineGraph
             Line2.Pointer.Brush.Visible = True
         Else
             Line2.Pointer.Brush.Visible = False
-            Line2.Pointer.Brush.ForegroundColor = Color.Black
+            Line2.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
         Line2.Chart.Axes.Bottom.AxisPen.Color = LblColor
         Line2.Chart.Axes.Left.AxisPen.Color = LblColor
@@ -199,7 +199,7 @@ Partial Public Class LineGraph
     ''' Each resize runs InitLine1 and then GetGraphType, so settings they apply are reapplied on
     ''' every size change.
     ''' </summary>
-    Private Sub LineGraph_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LineGraph_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         InitLine1()
         GetGraphType()
     End Sub

@@ -30,7 +30,6 @@ Partial Public Class LineGraph
     Private RangeY As Single
     Private UndoDrawArray() As String
     Private LineCount1 As Integer
-    Private UndoDraw As String
     Private ClickSeries As Boolean
     Private TChart5() As RectangleTool
     Private Annot1 As Annotation
@@ -152,7 +151,7 @@ Partial Public Class LineGraph
         ' With no samples, one transparent point at (33,33) keeps the series non-empty. The value
         ' is positive, so it stays valid on the logarithmic Y axes.
         If CellCount = 0 Then
-            Line1.Add(33, 33, "", Color.Transparent)
+            Line1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
 
 
@@ -409,7 +408,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
 
         ' The counter is raised first, so index LineCount - 1 is the line that was just hidden.
         ' The line must still exist in DrawLine1.Lines.
-        If UndoDraw = "UndoLine" Then
+        If undoL = "UndoLine" Then
             LineCount1 = LineCount1 + 1
             LineCount = LineCount + 1
             DrawLine1.Lines(LineCount - 1).Pen.Visible = True
@@ -419,7 +418,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
             UndoDrawArray(LineCount1) = "UndoLine"
         End If
 
-        If UndoDraw = "UndoText" Then
+        If undoL = "UndoText" Then
             CurrentText = CurrentText + 1
             LineCount1 = LineCount1 + 1
             ' TChart5 must already hold an element at the raised CurrentText.
@@ -444,10 +443,10 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
             .PositionUnits = PositionUnits.Pixels
             .AllowEdit = False
             .AutoSize = True
-            .Shape.Color = Color.White
-            .Shape.Pen.Color = Color.Black
+            .Shape.Color = System.Drawing.Color.White
+            .Shape.Pen.Color = System.Drawing.Color.Black
             .Shape.Transparent = False
-            .Shape.Font.Color = Color.Black
+            .Shape.Font.Color = System.Drawing.Color.Black
             .Shape.Font.Name = "MS SansSerif"
             .Shape.Font.Size = 8
             .Shape.Font.Bold = False
@@ -459,7 +458,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
             ' invisible until a point is picked.
             .Callout.Visible = True
             .Callout.Arrow.Visible = True
-            .Callout.Arrow.Color = Color.Black
+            .Callout.Arrow.Color = System.Drawing.Color.Black
             .Callout.Visible = False
             .Active = False
             ' The position is in pixels because PositionUnits was set to Pixels above.
@@ -492,7 +491,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
 
         If Not (i >= 0 And i <= (CellCount - 1)) Then Exit Sub
 
-        Line1.Item(i).Color = Color.Red
+        Line1.Item(i).Color = System.Drawing.Color.Red
 
         pointIndex = i
 
@@ -502,7 +501,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
         Y = Line1.CalcYPos(i)
 
         ' CalcXPos and CalcYPos give the pixel position of point i from the last layout.
-        Call ShowCallout(i, X, Y)
+        Call ValLab(i, X, Y)
 
         Exit Sub
 
@@ -556,7 +555,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
     ByVal e As MouseEventArgs) Handles TChart1.ClickSeries
 
         ClickSeries = True
-        ShowCallout(index, e.X, e.Y)
+        ValLab(index, e.X, e.Y)
     End Sub
 
     Private Sub TChart1GetLegendText(sender As System.Object, e As Steema.TeeChart.GetLegendTextEventArgs) Handles TChart1.GetLegendText
@@ -582,7 +581,7 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
                     ' A label is "deleted" by hiding its frame and making its background
                     ' transparent. ClickLabel then marks it as unselected.
                     TChart5(SelectedTextIndex).Shape.Pen.Visible = True
-                    TChart5(SelectedTextIndex).Shape.Pen.Color = Color.Black
+                    TChart5(SelectedTextIndex).Shape.Pen.Color = System.Drawing.Color.Black
                     TChart5(SelectedTextIndex).Shape.Pen.Visible = False
                     TChart5(SelectedTextIndex).Shape.Transparent = True
                     SelectText = False

@@ -93,14 +93,14 @@ Partial Public Class LineGraph
             ReDim Preserve ObjFontItalic(Objects)
             ReDim Preserve ObjFontUnderline(Objects)
 
-            ReDim Preserve Annotation1(Objects)
+            ReDim Preserve AnnotationTexts(Objects)
             ReDim Preserve AL(Objects)
             ReDim Preserve BL(Objects)
             ReDim Preserve AX(Objects)
             ReDim Preserve BX(Objects)
             ReDim Preserve DL(Objects)
             DL(Objects) = True
-            Annotation1(Objects) = "Enter Text"
+            AnnotationTexts(Objects) = "Enter Text"
             ObjColor(Objects) = ObjFontColor
             ObjFont(Objects) = ObjFont1
             ObjFontSize(Objects) = ObjFontSize1
@@ -174,7 +174,7 @@ Partial Public Class LineGraph
             ReDim Preserve ObjFontItalic(Objects)
             ReDim Preserve ObjFontUnderline(Objects)
 
-            ReDim Preserve Annotation1(Objects)
+            ReDim Preserve AnnotationTexts(Objects)
             ReDim Preserve AL(Objects)
             ReDim Preserve BL(Objects)
             ReDim Preserve AX(Objects)
@@ -258,9 +258,9 @@ ErrHandler:
                     ObjFontBold(E) = ObjFontBold(E + 1)
                     ObjFontItalic(E) = ObjFontItalic(E + 1)
                     ObjFontUnderline(E) = ObjFontUnderline(E + 1)
-                    ' Text is read from the tool, not from Annotation1, so edits made on the chart
+                    ' Text is read from the tool, not from AnnotationTexts, so edits made on the chart
                     ' since placement are kept.
-                    Annotation1(E) = RectSymbol(E + 1).Text.ToString
+                    AnnotationTexts(E) = RectSymbol(E + 1).Text.ToString
                     DL(E) = DL(E + 1)
                     AL(E) = AL(E + 1)
                     BL(E) = BL(E + 1)
@@ -273,7 +273,7 @@ ErrHandler:
                     RectSymbol(E).Shape.Font.Italic = ObjFontItalic(E)
                     RectSymbol(E).Shape.Font.Underline = ObjFontUnderline(E)
                     RectSymbol(E).Shape.CustomPosition = True
-                    RectSymbol(E).Text = Annotation1(E)
+                    RectSymbol(E).Text = AnnotationTexts(E)
                     RectSymbol(E).EndEdit()
                     ' Positions are rebuilt from the stored data values AX and BX, so a label
                     ' returns to the same chart point after the axes change.

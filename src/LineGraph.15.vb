@@ -211,7 +211,7 @@ DiaErr1:
 
     Private Sub Line1_ClickPointer(sender As CustomPoint, valueIndex As Integer, x As Integer, y As Integer) Handles Line1.ClickPointer
         ᝃᙂ = True
-        ᝊ(valueIndex, x, y)
+        ValLab(valueIndex, x, y)
     End Sub
 
     Private Sub Line1_GetPointerStyle(sender As CustomPoint, e As GetPointerStyleEventArgs) Handles Line1.GetPointerStyle
@@ -371,7 +371,7 @@ LineGraph_ResizeError:
         ' most one is highlighted afterwards.
         For MM = 1 To ᢉ
             ᝑᙂ(MM).Shape.Pen.Visible = True
-            ᝑᙂ(MM).Shape.Pen.Color = Color.Black
+            ᝑᙂ(MM).Shape.Pen.Color = System.Drawing.Color.Black
             ᝑᙂ(MM).Shape.Pen.Visible = False
             ᝑᙂ(MM).Shape.Transparent = True
             ᢧ = False
@@ -388,7 +388,7 @@ LineGraph_ResizeError:
                 ᢧ = True
                 ᢨ = MM
                 ᝑᙂ(MM).Shape.Pen.Visible = True
-                ᝑᙂ(MM).Shape.Pen.Color = Color.Black
+                ᝑᙂ(MM).Shape.Pen.Color = System.Drawing.Color.Black
                 ᝑᙂ(MM).Shape.Pen.Visible = True
                 ᝑᙂ(MM).Shape.Transparent = False
                 Exit For

@@ -1,6 +1,22 @@
 Partial Public Class LineGraph
     Inherits System.Windows.Forms.Form
 
+    Dim DefaultGraph As Boolean
+    Dim Grid As String
+    Dim NumberField As Integer
+    Dim Undrag, UnHidden, UnExTem, UnColorRange, UnColorPoint, UnSelect, UnMove, UnMovePoints As Boolean
+    Dim UnColorRangeT, UnColorPointT, UnColorData, UnShapeRangeT, UnShapeData, UnNew, UnSorts, UnEdit, UnStatistics, UnUndo As Boolean
+    Dim FieldColor() As Long
+    Dim DashColor As Color
+    Dim OverLaps As Boolean
+    Dim ZeroPoint As Boolean
+    Dim XMin, XMax As Single
+    Dim FlexArrayY(5000) As Double
+    Dim FlexArraySymbol(5000) As String
+    Dim PointColor(5000) As Color
+    Dim FlexArrayYSymbol(5000) As Integer
+    Dim Line1FlexArraySymbol(5000) As Integer
+
     Private Sub LineGraph_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Any error skips the rest of the setup and only resets the cursor.
@@ -8,8 +24,8 @@ Partial Public Class LineGraph
 
         InitVariables()
         DefaultGraph = True
-        AddHandler Line1.GetPointerStyle, AddressOf GetPointerStyle
-        AddHandler Line1.GetSeriesMark, AddressOf GetSeriesMark
+        AddHandler Line1.GetPointerStyle, AddressOf Line1_GetPointerStyle
+        AddHandler Line1.GetSeriesMark, AddressOf Line1_GetSeriesMark
         RectangleTool1.Active = False
         TChart1.Cursor = Cursors.Arrow
 
@@ -110,11 +126,11 @@ Err_Handler:
     ''' <summary>
     ''' Menu items 5 to 9 act as one group, with only one checked. This one sets border size 3.
     ''' </summary>
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ZaldeTo.Click
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
 
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         Module1.BordSize1 = 3
@@ -132,7 +148,7 @@ Err_Handler:
 
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         Module1.BordSize1 = 1
@@ -216,8 +232,33 @@ Err_Handler:
 
     End Sub
 
-    Private Sub TChart1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub LineGraph_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
 
+    End Sub
+
+    Private Sub LineGraph_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        UpdateZOrder()
+    End Sub
+
+    ''' <summary>
+    ''' Asks before closing. No cancels the close; Yes disposes the chart and then the form.
+    ''' </summary>
+    Private Sub LineGraph_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        Dim AMsg As String = "Exiting will delete all. Do you want to close the chart and delete all?"
+        Dim ACaption As String = "Close chart?"
+        Dim AResponse As Object = MessageBox.Show(AMsg, ACaption, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+
+        If AResponse = Windows.Forms.DialogResult.Yes Then
+            e.Cancel = False
+        End If
+
+        If AResponse = Windows.Forms.DialogResult.No Then
+            e.Cancel = True
+            Exit Sub
+        End If
+        TChart1.Dispose()
+
+        Me.Dispose()
     End Sub
 
     Public Sub PlotTemplate()   ' Subroutine to plot an external legend line
@@ -240,15 +281,15 @@ Err_Handler:
             Dim lastC, i As Integer
             Dim x0, y0, x1, y1 As Single
 
-            lastC = Template
-            ' Template gives the count of entries in TempX1, TempY1, TempX2 and TempY2, read from
-            ' index 1. Zero or less adds nothing.
+            lastC = TemplateRow
+            ' TemplateRow gives the count of entries in Template1, Template3, Template2 and Template4,
+            ' read from index 1. Zero or less adds nothing.
             For i = 1 To lastC
                 ReDim Preserve LineItem(i)
-                x0 = TempX1(i)
-                y0 = TempY1(i)
-                x1 = TempX2(i)
-                y1 = TempY2(i)
+                x0 = Template1(i)
+                y0 = Template3(i)
+                x1 = Template2(i)
+                y1 = Template4(i)
                 LineItem(i) = New Steema.TeeChart.Tools.DrawLineItem(DrawLine5)
                 LineItem(i).StartPos = New Steema.TeeChart.Drawing.PointDouble(x0, y0)
                 LineItem(i).EndPos = New Steema.TeeChart.Drawing.PointDouble(x1, y1)
@@ -369,7 +410,7 @@ Err_Handler:
         Next j
 
         ' With no data, one transparent point at (33,33) is added so the series is not empty.
-        If NumberField = 0 Then Line1.Add(33, 33, "", Color.Transparent)
+        If NumberField = 0 Then Line1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
         Select Case OverLaps
 

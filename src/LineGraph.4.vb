@@ -3,7 +3,6 @@ Imports Steema.TeeChart.Tools
 Partial Public Class LineGraph
     Inherits System.Windows.Forms.Form
 
-    Private Color1() As Long
     Private DrawCount As Integer
     Private Draw1 As Boolean
     Private blLine As Boolean
@@ -48,63 +47,63 @@ Partial Public Class LineGraph
 #Region "Color conversion"
 
     ''' <summary>
-    ''' Fills Color1(I) from ColSet1 using the colour code in Color(I). Any error goes to Line1,
-    ''' which resets the cursor and leaves Color1(I) as it was.
+    ''' Fills NewValuegotten(I) from ColSet1 using the colour code in Color(I). Any error goes to Line1,
+    ''' which resets the cursor and leaves NewValuegotten(I) as it was.
     ''' </summary>
     Public Sub ConvertColors(ByRef I As Integer)
         On Error GoTo Line1
 
-        ReDim Preserve Color1(I)
+        ReDim Preserve NewValuegotten(I)
 
-        ' Codes below 1 or above 14 fall back to 5, so Color1(I) is always taken from ColSet1(1)
+        ' Codes below 1 or above 14 fall back to 5, so NewValuegotten(I) is always taken from ColSet1(1)
         ' to ColSet1(14).
         If (Color(I) < 1 Or Color(I) > 14) Then Color(I) = 5
 
         If Color(I) = 1 Then
-            Color1(I) = ColSet1(1)
+            NewValuegotten(I) = ColSet1(1)
         End If
         If Color(I) = 2 Then
-            Color1(I) = ColSet1(2)
+            NewValuegotten(I) = ColSet1(2)
         End If
         If Color(I) = 3 Then
-            Color1(I) = ColSet1(3)
+            NewValuegotten(I) = ColSet1(3)
         End If
         If Color(I) = 4 Then
-            Color1(I) = ColSet1(4)
+            NewValuegotten(I) = ColSet1(4)
         End If
 
         If Color(I) = 5 Then
-            Color1(I) = ColSet1(5)
+            NewValuegotten(I) = ColSet1(5)
         End If
         If Color(I) = 6 Then
-            Color1(I) = ColSet1(6)
+            NewValuegotten(I) = ColSet1(6)
         End If
         If Color(I) = 7 Then
-            Color1(I) = ColSet1(7)
+            NewValuegotten(I) = ColSet1(7)
         End If
         If Color(I) = 8 Then
-            Color1(I) = ColSet1(8)
+            NewValuegotten(I) = ColSet1(8)
         End If
         If Color(I) = 9 Then
-            Color1(I) = ColSet1(9)
+            NewValuegotten(I) = ColSet1(9)
         End If
         If Color(I) = 10 Then
-            Color1(I) = ColSet1(10)
+            NewValuegotten(I) = ColSet1(10)
         End If
         If Color(I) = 11 Then
-            Color1(I) = ColSet1(11)
+            NewValuegotten(I) = ColSet1(11)
         End If
         If Color(I) = 12 Then
-            Color1(I) = ColSet1(12)
+            NewValuegotten(I) = ColSet1(12)
         End If
         If Color(I) = 13 Then
-            Color1(I) = ColSet1(13)
+            NewValuegotten(I) = ColSet1(13)
         End If
         If Color(I) = 14 Then
-            Color1(I) = ColSet1(14)
+            NewValuegotten(I) = ColSet1(14)
         End If
         If Color(I) = 15 Then
-            Color1(I) = ColSet1(15)
+            NewValuegotten(I) = ColSet1(15)
         End If
 
         Exit Sub

@@ -6,6 +6,22 @@ Imports System.Math
 Partial Public Class LineGraph
     Inherits System.Windows.Forms.Form
 
+    Dim AxesLabelColor As Color
+    Dim DefaultColor As Color = System.Drawing.ColorTranslator.FromOle(Module1.DefaultColor)
+    Dim TitleFontName As String
+    Dim TitleFontSize As Single
+    Dim TitleFontBold, TitleFontItalic, TitleFontUnderline, TitleFontStrikeOut As Boolean
+    Dim TitleFontColor As Color
+    Dim DiagramType As String
+    Dim NewStyle As Boolean
+    Dim LegLabel1, LegLabel2, LegLabel3 As String
+    Dim NumbSymb As Integer
+    Dim Colors(100) As Color
+    Dim Symb(100) As Integer
+    Dim RockType(100) As String
+    Dim SampSymb(5000) As String
+    Dim TeeAnn1() As Steema.TeeChart.Tools.RectangleTool
+
     Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo Errhand
         FontDialog1.ShowColor = False
@@ -83,7 +99,7 @@ Errhand:
 
     Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTitleToolStripMenuItem.Click
         On Error GoTo Errhand
-        Title11 = TitleText
+        Title11 = TextTitle
         SetTitle.ShowDialog()
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -105,7 +121,7 @@ Errhand:
         TitleFontUnderline = FontDialog1.Font.Underline
         TitleFontStrikeOut = FontDialog1.Font.Strikeout
         TitleFontColor = FontDialog1.Color
-        TitleText = Title11
+        TextTitle = Title11
         ' These diagram types write the title straight to TChart1.Chart.Header and return without
         ' calling PlotTitle. The strings must match DiagramType exactly, or the title falls
         ' through to PlotTitle.
@@ -122,7 +138,7 @@ Errhand:
             TChart1.Chart.Header.Font.Italic = TitleFontItalic1
             TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
             TChart1.Chart.Header.Font.Color = TitleFontColor
-            TChart1.Chart.Header.Text = TitleText
+            TChart1.Chart.Header.Text = TextTitle
             Exit Sub
         End If
         PlotTitle()
@@ -142,7 +158,7 @@ Errhand:
         TChart1.Header.Font.Underline = TitleFontUnderline
         TChart1.Header.Font.Strikeout = TitleFontStrikeOut
         TChart1.Header.Font.Color = TitleFontColor
-        TChart1.Header.Text = TitleText
+        TChart1.Header.Text = TextTitle
         TChart1.Header.TextAlign = StringAlignment.Center
         Exit Sub
 Errhand:
@@ -152,20 +168,20 @@ Errhand:
     Private Sub BordersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BordersToolStripMenuItem.Click
         Borders1.ShowDialog()
         ' Borderstyle1 is copied whether or not the borders dialog was cancelled.
-        DiagramBorderStyle = Borderstyle1
+        BoarderStyle = Borderstyle1
         InitLine1()
         GetGraphType()
     End Sub
 
     Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
         Annotation1.Active = False
-        ' Toggles the tick mark setting and keeps the menu check mark in step with ShowTickMarks.
+        ' Toggles the tick mark setting and keeps the menu check mark in step with TickMarks.
         If TickMarksToolStripMenuItem.Checked = True Then
             TickMarksToolStripMenuItem.Checked = False
-            ShowTickMarks = False
+            TickMarks = False
         Else
             TickMarksToolStripMenuItem.Checked = True
-            ShowTickMarks = True
+            TickMarks = True
         End If
         InitLine1()
         GetGraphType()
@@ -178,9 +194,9 @@ Errhand:
     Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
         If ShowGridToolStripMenuItem.Checked = True Then
             ShowGridToolStripMenuItem.Checked = False
-            ShowGrid = False
+            VisibleGrid = False
         Else
-            ShowGrid = True
+            VisibleGrid = True
             ShowGridToolStripMenuItem.Checked = True
         End If
         InitLine1()
@@ -190,7 +206,7 @@ Errhand:
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = True
         ToolStripMenuItem9.Checked = False
         ' Items 5 to 9 act as one radio group; each sets its own BordSize1 and clears the others'
@@ -202,7 +218,7 @@ Errhand:
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = True
         BordSize1 = 5
@@ -224,7 +240,7 @@ Errhand:
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = True
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 2
@@ -234,11 +250,11 @@ Errhand:
     Private Sub SymbolDescriprtionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click
         On Error GoTo Errhand
         SymbolDesc.ShowDialog()
-        SolidSymbols = SymbolSolid
-        SymbolSize = SymbSize1
+        ShowPointer = SymbolSolid
+        PointerSizeS = SymbSize1
         ' The symbol size is divided by 4 and rounded to the nearest even number on ties. For
         ' example, 10 gives 2.5, which becomes 2, and 14 gives 3.5, which becomes 4.
-        Dim i As Integer = CShort(SymbolSize / 4)
+        Dim i As Integer = CShort(PointerSizeS / 4)
         Line1.Pointer.HorizSize = i
         Line1.Pointer.VertSize = i
         Line2.Pointer.HorizSize = i
@@ -246,7 +262,7 @@ Errhand:
         Line3.Pointer.HorizSize = i
         Line3.Pointer.VertSize = i
         Line1.Pointer.Visible = True
-        If SolidSymbols = True Then
+        If ShowPointer = True Then
             Line1.Pointer.Brush.Visible = True
             Line2.Pointer.Brush.Visible = True
             Line3.Pointer.Brush.Visible = True
@@ -254,11 +270,11 @@ Errhand:
             ' Hollow symbols hide the fill brush and set its foreground to black on all three
             ' series.
             Line1.Pointer.Brush.Visible = False
-            Line1.Pointer.Brush.ForegroundColor = Color.Black
+            Line1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
             Line2.Pointer.Brush.Visible = False
-            Line2.Pointer.Brush.ForegroundColor = Color.Black
+            Line2.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
             Line3.Pointer.Brush.Visible = False
-            Line3.Pointer.Brush.ForegroundColor = Color.Black
+            Line3.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
 ' When no error occurs, execution also falls through to this label and ends here.
 Errhand:
@@ -317,7 +333,7 @@ NoDisp:
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Pixel)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -338,7 +354,7 @@ NoDisp:
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Colors(I)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(Symb(I))
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel)
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & RockType(I)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
         Next I
@@ -369,7 +385,7 @@ Errhand:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        ClearDrawing()
+        DeleteAllDraws()
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
@@ -459,12 +475,12 @@ Errhand:
 
     ''' <summary>
     ''' Shows a callout with the point number and sample at pixel position Xpos, Ypos when
-    ''' DisplayValues is on. Otherwise it hides the callout and moves it to 0, 0.
+    ''' ᙩᙂ is on. Otherwise it hides the callout and moves it to 0, 0.
     ''' </summary>
     Sub ValLab(ByVal IPos As Integer, ByVal Xpos As Integer, ByVal Ypos As Integer)
         Dim Rstr As String, Lstr As String, tstr As String
         On Error GoTo Errhand
-        If DisplayValues = True Then
+        If ᙩᙂ = True Then
             Rstr = Line1.XValues(IPos)
             Lstr = Line1.YValues(IPos)
             ' Values are rounded to three decimals; for example, 12.3456 becomes "12.346".
@@ -475,7 +491,7 @@ Errhand:
             Annotation1.Text = String.Format("Point: {0} {4}Sample #: {3}", CDbl(IPos.ToString) + 1, Rstr, Lstr, tstr, vbNewLine)
             Annotation1.Shape.AutoSize = True
             Annotation1.TextAlign = StringAlignment.Near
-            Annotation1.Shape.Color = Color.White
+            Annotation1.Shape.Color = System.Drawing.Color.White
             Annotation1.Shape.Transparency = 0
 
             Annotation1.Callout.ArrowHead = Steema.TeeChart.Styles.ArrowHeadStyles.Line

@@ -60,11 +60,6 @@ EndHere:
     End Sub
 
 
-    Private Sub LineGraph_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-
-
-    End Sub
-
     Private Sub LineGraph_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
 
         ' Any error jumps to ErrHandle, which restores the default cursor and leaves the remaining

@@ -8,6 +8,14 @@ Imports Steema.TeeChart.Styles
 Partial Public Class LineGraph
     Inherits Form
 
+    Dim ActNumberofRows As Integer
+    Dim ActMaxyYrange, ActYminRange As Double
+    Dim LogicalRange As Boolean
+    Dim pointers As Boolean
+    Dim maxlines(5000), minlines(5000), M_lines(5000) As Double
+    Dim mmtxt(5000) As String
+    Dim MaxX, minx, MaxyY, minY As Double
+
     Public Sub PlotMultiLIne()
         Dim LineGraphLocal As Boolean = True
         ' Any runtime error below jumps straight to LL, which only resets the cursor. Settings and
@@ -449,7 +457,7 @@ Partial Public Class LineGraph
                 ' without data even though nothing visible is drawn.
                 If ActNumberofRows = 0 Then
 
-                    Line1.Add(33, 33, "", Color.Transparent)
+                    Line1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
 
                 End If

@@ -192,11 +192,11 @@ Partial Public Class LineGraph
         Repeat = False
         ' SetChartFonts colours both the axis labels and the axis titles with this value, not with
         ' the stored axis font colours.
-        FontBackColor = System.Drawing.ColorTranslator.FromOle(DefaultColor)
+        FontBackColor = System.Drawing.ColorTranslator.FromOle(Module1.DefaultColor)
         ' Tick marks are switched on every time this runs, whatever Tickmarks1 held before.
         Tickmarks1 = True
         TickMarks = Tickmarks1
-        AxisFont = System.Drawing.ColorTranslator.FromOle(FontColor1)
+        AxisColor = System.Drawing.ColorTranslator.FromOle(FontColor1)
         TickColor = System.Drawing.Color.Black
         NotPopulated = False
         SymbSize = SymbSize1
@@ -329,7 +329,7 @@ Partial Public Class LineGraph
         CalcStrLine = False
 
         Page = 1
-        StartYear = Num
+        NumSamps1 = Num
 
         ' SLabel is -1 when marks are shown and 0 when they are hidden.
         If NoLabels = 0 Then

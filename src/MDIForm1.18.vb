@@ -254,14 +254,14 @@ Partial Public Class MDIForm1
             If Mid(Filename1, p, 1) = "-" Then
                 comma = Len(Filename1)
                 comma = comma - p
-                Filename1 = Right(Filename1, comma)
+                Filename1 = Strings.Right(Filename1, comma)
                 Exit For
             End If
         Next
         ' Titles ending in "rok", in any case, are saved at once without a dialog. Filter1 = 2 is
         ' the position of the ZaldeTo entry in the dialog filter below, because FilterIndex counts
         ' from 1. Both paths therefore hand SaveAs1 the same index for the .rok format.
-        If UCase(Right(Filename1, 3)) = "ROK" Then
+        If UCase(Strings.Right(Filename1, 3)) = "ROK" Then
             Filter1 = 2
             SaveAs1(Filename1, Filter1)
         Else

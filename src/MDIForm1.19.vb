@@ -3,6 +3,8 @@ Partial Public Class MDIForm1
 
     Private d As System.ComponentModel.IContainer
     Private f As System.Windows.Forms.ToolStripMenuItem
+    Private FitRows As Boolean
+    Private FitCols As Boolean
 
     ''' <summary>
     ''' Recalculates each sample through the norm, names it on the QAPF volcanic scheme and replaces

@@ -1,19 +1,17 @@
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private d As System.ComponentModel.IContainer
-    Private f As System.Windows.Forms.ToolStripMenuItem
     Dim ᙇᙂ As Integer = 0
 
     Public Sub New()
-        ᙃ()
+        InitializeComponent()
     End Sub
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso d IsNot Nothing Then
-            d.Dispose()
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

@@ -243,7 +243,7 @@ oncofreq:
 
     End Sub
 
-    Private Sub MDIForm1_load(ByVal sender As Object, _
+    Private Sub ToolStripMenuItem2_Click(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
         On Error GoTo onfullioputclick
         ' The sample file is found relative to the program folder. It is read as tab-delimited,

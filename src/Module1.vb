@@ -1495,7 +1495,7 @@ Err1:
             For Num3 = 1 To 100
                 ColTitle(Num3) = Trim(ColTitle(Num3))
                 ColTitle(Num3) = UCase(ColTitle(Num3))
-                If Left(ColTitle(Num3), 6) = "SAMPLE" Then
+                If Strings.Left(ColTitle(Num3), 6) = "SAMPLE" Then
                     DataB(1, Num2) = DataD(Num3, Num2)
                 End If
                 If ColTitle(Num3) = "ROCKNAME" Then

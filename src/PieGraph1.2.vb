@@ -330,7 +330,7 @@ ChartError:
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
 
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -355,7 +355,7 @@ ChartError:
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(ClassFreq(LegIndex))
 
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & EndClass(LegIndex)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
 
@@ -499,7 +499,7 @@ ChartError:
         Dim PieRadius As Integer                    'Pie chart radius
 
         '*************** Set plot attributes *********************
-        DrawLine5.Pen.Color = Color.Gray
+        DrawLine5.Pen.Color = System.Drawing.Color.Gray
         DrawLine5.Pen.Width = 1
         DrawLine5.Active = True
         DrawLine5.EnableSelect = False
@@ -590,7 +590,7 @@ ChartError:
 
             Annotation1.Shape.AutoSize = True               'make sure is at least as big as frame 9/19/13
             Annotation1.TextAlign = StringAlignment.Near    'Align text left
-            Annotation1.Shape.Color = Color.White           'Set annotation color to white
+            Annotation1.Shape.Color = System.Drawing.Color.White           'Set annotation color to white
             Annotation1.Shape.Transparency = 0                  'Make annotation opaque
             Annotation1.Callout.ArrowHead = Steema.TeeChart.Styles.ArrowHeadStyles.Line   'Set arrow
             Annotation1.Active = True                       'Enable annotation

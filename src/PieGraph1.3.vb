@@ -10,6 +10,15 @@ Imports Steema.TeeChart.Tools
 
 Partial Public Class PieGraph1
 	Inherits System.Windows.Forms.Form
+	Dim labelTools(), titleTools() As Steema.TeeChart.Tools.RectangleTool
+	Dim calloutAnnotations(3), calloutAnnotation As Steema.TeeChart.Tools.Annotation
+	Dim labelX(20), labelY(20), chartWidth, chartHeight, symbolSize, textFontSize As Single
+	Dim labelCount, textCount, titleLeft, titleTop, arrayCount, drawMode, drawStep, labelsFlag As Integer
+	Dim hasAnnotations, fitToWindow, calloutShown, calloutMoving, displayLabels, fieldLines, autoScale As Boolean
+	Dim drawFlag, isDrawing, textBold, textItalic As Boolean
+	Dim axisLineColor, fontColor, titleColor, axesTitleColor As Color
+	Dim minSymbolFont, axesTitleFont, axesFont, symbolFont, smallFont As Font
+	Dim plotTitleText, titleFontName, textFontName As String, textLines(4) As String
 
 	''' <summary>
 	''' Only the Normal and Maximized states reposition the chart. A minimized form keeps its layout
@@ -281,7 +290,7 @@ SizeChanged_Error:
 		VScrollBar1.Value = 50
 		fitToWindow = False
 		fontColor = System.Drawing.ColorTranslator.FromOle(CInt(FontColor1))
-		lineColor = System.Drawing.Color.Black
+		PenColor = System.Drawing.Color.Black
 		drawFlag = False
 		symbolSize = SymbSize1
 		symbolSolid = SymbolSolid
@@ -355,12 +364,12 @@ SizeChanged_Error:
 		End If
 		ToolStripMenuItem5.Checked = False
 		ToolStripMenuItem6.Checked = False
-		ZaldeTo.Checked = False
+		ToolStripMenuItem7.Checked = False
 		ToolStripMenuItem8.Checked = False
 		ToolStripMenuItem9.Checked = False
 		If BordSize1 = 1 Then ToolStripMenuItem5.Checked = True
 		If BordSize1 = 2 Then ToolStripMenuItem6.Checked = True
-		If BordSize1 = 3 Then ZaldeTo.Checked = True
+		If BordSize1 = 3 Then ToolStripMenuItem7.Checked = True
 		If BordSize1 = 4 Then ToolStripMenuItem8.Checked = True
 		If BordSize1 = 5 Then ToolStripMenuItem9.Checked = True
 
@@ -523,10 +532,10 @@ InitXY_Error:
 
 		Pie1.PercentFormat = CStr(True)
 
-		' A pointCount of 0 adds no slices. pieValues must hold at least pointCount entries
+		' A pointCount of 0 adds no slices. Min1 must hold at least pointCount entries
 		' starting at index 0.
 		For CurRecord = 0 To pointCount - 1
-			Pie1.Add(pieValues(CurRecord))
+			Pie1.Add(Min1(CurRecord))
 		Next CurRecord
 
 		Pie1.Circled = True

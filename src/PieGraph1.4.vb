@@ -112,10 +112,10 @@ Partial Public Class PieGraph1
         AnnotCallout.PositionUnits = PositionUnits.Pixels
         AnnotCallout.AllowEdit = False
         AnnotCallout.AutoSize = True
-        AnnotCallout.Shape.Color = Color.White
-        AnnotCallout.Shape.Pen.Color = Color.Black
+        AnnotCallout.Shape.Color = System.Drawing.Color.White
+        AnnotCallout.Shape.Pen.Color = System.Drawing.Color.Black
         AnnotCallout.Shape.Transparent = False
-        AnnotCallout.Shape.Font.Color = Color.Black
+        AnnotCallout.Shape.Font.Color = System.Drawing.Color.Black
         AnnotCallout.Shape.Font.Name = "MS SansSerif"
         AnnotCallout.Shape.Font.Size = 8
         AnnotCallout.Shape.Font.Bold = False
@@ -124,7 +124,7 @@ Partial Public Class PieGraph1
         AnnotCallout.Shape.CustomPosition = True
         AnnotCallout.Callout.Visible = True
         AnnotCallout.Callout.Arrow.Visible = True
-        AnnotCallout.Callout.Arrow.Color = Color.Black
+        AnnotCallout.Callout.Arrow.Color = System.Drawing.Color.Black
         AnnotCallout.Callout.Visible = False
         ' Starts hidden and is shown only after a slice is clicked.
         AnnotCallout.Active = False
@@ -133,8 +133,8 @@ Partial Public Class PieGraph1
     End Sub
     Sub Pie1__GetSeriesMark(ByVal series As Styles.Series, ByVal e As Styles.GetSeriesMarkEventArgs)
         If NoLabels = 0 Then
-            ' PointLabels needs entries up to NumPoints for this bound to stay in range.
-            If e.ValueIndex <= NumPoints Then
+            ' PointLabels needs entries up to PointCount for this bound to stay in range.
+            If e.ValueIndex <= PointCount Then
                 e.MarkText = PointLabels(e.ValueIndex)
             End If
         End If
@@ -170,7 +170,7 @@ Partial Public Class PieGraph1
         ' Grid row r shows point r - 1; a row with no slice raises an error and leaves LastPoint
         ' unchanged.
         Row1 = e.Row - 1
-        Pie1.Item(Row1).Color = Color.Red
+        Pie1.Item(Row1).Color = System.Drawing.Color.Red
         LastPoint = Row1
 
 ' Also reached on the normal path, so the cursor is always reset.
@@ -211,7 +211,7 @@ Err_Click:
     Private Sub TChart1_ClickSeries(sender As Object, series As Series, e As Integer, mouse As MouseEventArgs) Handles TChart1.ClickSeries
         On Error GoTo Err_ClickSeries
         SeriesClicked = True
-        CheckSeriesObject(e, mouse.X, mouse.Y)
+        AnnotateXY(e, mouse.X, mouse.Y)
 Err_ClickSeries:
     End Sub
 
@@ -240,7 +240,7 @@ Err_GetLegend:
                     ' The text tool is hidden and marked inactive rather than removed, so text
                     ' indexes stay valid.
                     TextTools(SelectedText).Shape.Pen.Visible = True
-                    TextTools(SelectedText).Shape.Pen.Color = Color.Black
+                    TextTools(SelectedText).Shape.Pen.Color = System.Drawing.Color.Black
                     TextTools(SelectedText).Shape.Pen.Visible = False
                     TextTools(SelectedText).Shape.Transparent = True
                     TextSelected = False
@@ -259,7 +259,7 @@ Err_KeyDown:
         ' Clears every highlight first so at most one text shows as selected.
         For i = 1 To NumTexts
             TextTools(i).Shape.Pen.Visible = True
-            TextTools(i).Shape.Pen.Color = Color.Black
+            TextTools(i).Shape.Pen.Color = System.Drawing.Color.Black
             TextTools(i).Shape.Pen.Visible = False
             TextTools(i).Shape.Transparent = True
             TextSelected = False
@@ -274,7 +274,7 @@ Err_KeyDown:
                 TextSelected = True
                 SelectedText = i
                 TextTools(i).Shape.Pen.Visible = True
-                TextTools(i).Shape.Pen.Color = Color.Black
+                TextTools(i).Shape.Pen.Color = System.Drawing.Color.Black
                 TextTools(i).Shape.Pen.Visible = True
                 TextTools(i).Shape.Transparent = False
                 ' The lowest matching index wins when boxes overlap.

@@ -2,6 +2,14 @@ Imports Steema.TeeChart.Tools
 
 Partial Public Class PieGraph1
     Inherits System.Windows.Forms.Form
+    Dim Xpos, Ypos, UndoCount, nobj, nlines, LinesCounter, PenSize As Integer
+    Dim ToolMoveCheck, txtclick, WaterMark, DrawLineBollean, DrawBoxClick, DrawBoxClick2, EllipseDraw, EllipseDraw2 As Boolean
+    Dim TextUnderline As Boolean, TextColor, PenColor As Color, PenStyle As System.Drawing.Drawing2D.DashStyle
+    Dim FillHatchStyle As System.Drawing.Drawing2D.HatchStyle, LineHatchStyle() As System.Drawing.Drawing2D.HatchStyle
+    Dim PenStylearray() As System.Drawing.Drawing2D.DashStyle, LineColor(), TextColors() As Color, LineName() As String
+    Dim TextFontNames(), TextStrings() As String, TextFontSizes() As Single, TextLefts(), TextTops(), Left1(), Top1() As Integer
+    Dim TextBolds(), TextItalics(), TextUnderlines(), IsNewText(), AutoSharp() As Boolean
+    Dim TextXValues(), TextYValues(), xValue(), yValue() As Double
     Private Sub TChart1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
     Handles TChart1.MouseDown
         ' Any runtime error jumps straight to L0 and ends the handler with no message, so the

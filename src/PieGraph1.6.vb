@@ -140,10 +140,10 @@ err_:
     End Sub
 
     Private Sub Rectangle1_Selected(sender As Steema.TeeChart.Styles.CustomPoint, ByVal selButton As Integer, ByVal xValue As Integer, ByVal yValue As Integer)
-        ' The flag is set before SymbolSelect runs so that routine sees the rectangle as selected.
+        ' The flag is set before CheckObject1 selects the text or symbol under the point.
         ' Rectangle1_MouseUp clears it.
         RectangleSelected = True
-        SymbolSelect(selButton, xValue, yValue)
+        CheckObject1(xValue, yValue)
     End Sub
 
     Private Sub TChart1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles TChart1.Paint
@@ -294,10 +294,10 @@ err_:
         Select Case Filter1
             Case 1
                 Delimiter1 = Chr(9)
-                Skip1 = 0
+                Module1.Skip1 = 0
             Case 2
                 Delimiter1 = ","
-                Skip1 = 0
+                Module1.Skip1 = 0
             Case 3
         End Select
 

@@ -187,8 +187,8 @@ Public Partial Class PieGraph1
     Private flag17 As Boolean
     Private flag18 As Boolean
     Private font1 As System.Drawing.Font
-    Private font2 As System.Drawing.Font
-    Private color1 As System.Drawing.Color
+    Private font2Field As System.Drawing.Font
+    Private color1Field As System.Drawing.Color
     Private color2 As System.Drawing.Color
     Private stringValue7 As String
     Private flag19 As Boolean

@@ -13,6 +13,15 @@ Partial Public Class PieGraph1
     Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Dim Selectn1, Edit1n, BoxX1, Ellipse11, Ellipse12, Ellipse13, SymbolText11, SymbolText12, Graphic1 As Boolean
+    Dim Draw1, Draw2, Draw3, Draw4, EditS1, InsertText, InsertText12, LineDraw, Arrow3, Arrow4, Popcheck As Boolean
+    Dim ViewFT, LoadData, NewFontBold1, NewFontItalic1, NewFontUnderline1 As Boolean
+    Dim PointCount, Draw100, LastLineDraw, LastTextDraw, TextNum, Bcount1, Bcount2, LastWrite, TextHeight1 As Integer
+    Dim NumPoints1, NumPoints2, NumPoints3 As Integer, XLoc, NewFont As String, NewFontSize As Single
+    Dim TextColor1, Line2Color11, AxesTFontColor As Color
+    Dim Ccolor1() As Long, Symbols(), Symbol1() As Integer, RedoDraw(), SampleID(), SampName() As String
+    Dim AnnotationPoint() As Steema.TeeChart.Tools.Annotation, Line3() As Steema.TeeChart.Tools.DrawLineItem
+    Dim HopSpeed(), ClimbSpeed(), HopFirst(), ClimbFirst(), Skip1(), Skip2() As Single   'template rows (PlotTemplate)
 
     Private Sub PieGraph1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
 
@@ -75,7 +84,7 @@ Partial Public Class PieGraph1
         GetPlotType()
         DTables = 0
 
-        xTemp = MaxCount + 1
+        xTemp = PointCount
         TChart1.Dock = DockStyle.None
         ' The chart is made square from the height left under the two strips and centred across
         ' the form. A 600 high client area with strips 25 and 24 high gives a 551 by 551 chart.
@@ -111,11 +120,11 @@ ErrorHandler:
         Exit Sub
     End Sub
 
-    Private Sub ThickLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZaldeTo.Click
+    Private Sub ThickLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
 
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         ' The five line-width items act as one choice. GetPlotType runs after BordSize1 is set.
@@ -129,7 +138,7 @@ ErrorHandler:
 
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 1
@@ -771,7 +780,7 @@ ErrorHandler:
 
     End Sub
 
-    Private Sub ToolStripButton10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton10_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
         If Popcheck = False Then
             Popcheck = True

@@ -28,7 +28,7 @@ Partial Public Class QAPFGraph1
         Dim DrawLine3Left2() As Steema.TeeChart.Tools.DrawLineItem
 
 
-        DrawLine3.Pen.Color = TickColor
+        DrawLine3.Pen.Color = TickColorQAPFGraph11
         DrawLine3.Pen.Width = 1
         DrawLine3.Active = True
         DrawLine3.EnableSelect = False
@@ -36,7 +36,7 @@ Partial Public Class QAPFGraph1
         ' again, so its ticks are added to the ones from the first pass.
         DrawLine3.Lines.Clear()
 
-        If Tickmarks Then
+        If ShowTicks Then
             For I = 10 To 90 Step 10
                 ' dDSize is the diamond's width at height I. The right edge therefore sits at
                 ' dDSize + I/2 = 100 - I/2. For I = 30, dDSize is 40 and the right edge is at x =
@@ -95,7 +95,7 @@ Partial Public Class QAPFGraph1
             RectTool10(1).AllowEdit = False
             RectTool10(1).AutoSize = True
             RectTool10(1).Shape.Transparent = True
-            RectTool10(1).Shape.Font.Color = TickColor
+            RectTool10(1).Shape.Font.Color = TickColorQAPFGraph11
             RectTool10(1).Shape.Font.Name = AxesTFont1
             RectTool10(1).Shape.Font.Size = AxesTFontSize1
             RectTool10(1).Shape.Font.Bold = AxesTFontBold1
@@ -113,7 +113,7 @@ Partial Public Class QAPFGraph1
             RectTool10(2).AllowEdit = False
             RectTool10(2).AutoSize = True
             RectTool10(2).Shape.Transparent = True
-            RectTool10(2).Shape.Font.Color = TickColor
+            RectTool10(2).Shape.Font.Color = TickColorQAPFGraph11
             RectTool10(2).Shape.Font.Name = AxesTFont1
             RectTool10(2).Shape.Font.Size = AxesTFontSize1
             RectTool10(2).Shape.Font.Bold = AxesTFontBold1
@@ -130,7 +130,7 @@ Partial Public Class QAPFGraph1
             RectTool10(3).AllowEdit = False
             RectTool10(3).AutoSize = True
             RectTool10(3).Shape.Transparent = True
-            RectTool10(3).Shape.Font.Color = TickColor
+            RectTool10(3).Shape.Font.Color = TickColorQAPFGraph11
             RectTool10(3).Shape.Font.Name = AxesTFont1
             RectTool10(3).Shape.Font.Size = AxesTFontSize1
             RectTool10(3).Shape.Font.Bold = AxesTFontBold1
@@ -149,11 +149,11 @@ Partial Public Class QAPFGraph1
 
         'Now do the same things for the Top and Left corners of the chart
         TotalCount = 0
-        DrawLine3.Pen.Color = TickColor
+        DrawLine3.Pen.Color = TickColorQAPFGraph11
         DrawLine3.Pen.Width = 1
         DrawLine3.Active = True
         DrawLine3.EnableSelect = False
-        If Tickmarks Then
+        If ShowTicks Then
             For I = 10 To 90 Step 10
                 dDSize = 100 - (I * 0.5) - (I * 0.5)
                 TotalCount = TotalCount + 1
@@ -201,7 +201,7 @@ Partial Public Class QAPFGraph1
             RectTool10(4).AllowEdit = False
             RectTool10(4).AutoSize = True
             RectTool10(4).Shape.Transparent = True
-            RectTool10(4).Shape.Font.Color = TickColor
+            RectTool10(4).Shape.Font.Color = TickColorQAPFGraph11
             RectTool10(4).Shape.Font.Name = AxesTFont1
             RectTool10(4).Shape.Font.Size = AxesTFontSize1
             RectTool10(4).Shape.Font.Bold = AxesTFontBold1
@@ -303,12 +303,12 @@ theerror:
         RectTool10B(1).Active = False
 
         'Re-dimension the array to hold the tools
-        ReDim RectTool2(30) 'We will have a maximum of 30 data points/concentrations
+        ReDim m_ClassLabel(30) 'We will have a maximum of 30 class labels
         Dim I As Integer
         ' Slots 1 to 30 get tools; slot 0 stays empty.
         For I = 1 To 30
-            RectTool2(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
-            RectTool2(I).Active = False
+            m_ClassLabel(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            m_ClassLabel(I).Active = False
         Next I
 
         'Annotation Tools for the XY Diagram
@@ -331,7 +331,7 @@ theerror:
             Points1.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Label
             Points1.Marks.Shape.Transparent = True
             Points1.Marks.Arrow.Visible = True
-            Points1.Marks.Arrow.Color = Color.Black
+            Points1.Marks.Arrow.Color = System.Drawing.Color.Black
         Else
             Points1.Marks.Shape.Visible = False
         End If
@@ -343,16 +343,16 @@ theerror:
         TChart1.Zoom.Direction = Steema.TeeChart.ZoomDirections.Both
 
         ArrayCount = ArrayCount4
-        DisplayLabels = CBool(DisplayLabels1)
+        DisplayFields1 = CBool(DisplayLabels1)
         DisplayAxesLabels = DisplayAxesLabels1
         DisplayKey = False
 
-        fieldlines = CBool(FieldLines1)
-        TickColor = System.Drawing.ColorTranslator.FromOle(DefaultColor)
+        MHD = CBool(FieldLines1)
+        TickColorQAPFGraph11 = System.Drawing.ColorTranslator.FromOle(DefaultColor)
         ' CBool turns -1 into True, so tick marks always start on, whatever value Tickmarks1 held
         ' before.
         Tickmarks1 = -1
-        Tickmarks = CBool(Tickmarks1)
+        ShowTicks = CBool(Tickmarks1)
         PlotColor = System.Drawing.ColorTranslator.FromOle(FontColor1)
         AutoScalePlot = AutoPlotScale
         ' This is the height available to the chart: the client height minus the tool strip and
@@ -362,10 +362,10 @@ theerror:
         HScrollBar1.Value = 50
         VScrollBar1.Value = 50
         ZoomBoxDrawn = False
-        DrawColor = Color.Black
+        DrawColor = System.Drawing.Color.Black
         DoingDraw = False
-        SymbSize = SymbSize1
-        SymbSolid = SymbolSolid
+        SymbolSize = SymbSize1
+        SymbolSolid11 = SymbolSolid
         LotsOfLines = LinePlot
         SymbNum = 1
         DataFont = New System.Drawing.Font("Minsymbol", 12, FontStyle.Regular, GraphicsUnit.Pixel)
@@ -388,15 +388,15 @@ theerror:
         If AxesFontStrikeOut1 = True Then axfs = axfs Or FontStyle.Strikeout
         AxisLabelFont = New System.Drawing.Font(AxesFont1, AxesFontSize1, axfs, GraphicsUnit.Pixel)
         AxisLabelColor = System.Drawing.ColorTranslator.FromOle(AxesFontColor1)
-        TitleFont = TitleFont1
-        TitleFontSize = TitleFontSize1
+        GraphTitleFont = TitleFont1
+        GraphTitleFontSize = TitleFontSize1
 
         Dim tf As FontStyle = FontStyle.Regular
         If TitleFontBold1 = True Then tf = tf Or FontStyle.Bold
         If TitleFontItalic1 = True Then tf = tf Or FontStyle.Italic
         If TitleFontUnderline1 = True Then tf = tf Or FontStyle.Underline
         If TitleFontStrikeOut1 = True Then tf = tf Or FontStyle.Strikeout
-        TitleFontColor = System.Drawing.ColorTranslator.FromOle(TitleFontColor1)
+        GraphTitleColor = System.Drawing.ColorTranslator.FromOle(TitleFontColor1)
 
         ' The title style flags in tf are applied to this font.
         SmallSymbolFont = New System.Drawing.Font("Symbol", 8, tf, GraphicsUnit.Pixel)
@@ -409,8 +409,8 @@ theerror:
         TheAxesFont = "Arial"
 
         TitleSize = 10
-        TitleFontBold = False
-        TitleFontItalic = False
+        GraphTitleBold = False
+        GraphTitleItalic = False
 
         AxesTitle(1) = Module1.AxesTitle(1)
         AxesTitle(2) = Module1.AxesTitle(2)
@@ -433,8 +433,8 @@ theerror:
         CurrentPoint = 0
         PastScreenPlot = False
         ArrayStart = 1
-        ' LastArray follows Num, so with Num = 0 the range starting at ArrayStart 1 ends at 0.
-        LastArray = CLng(Num)
+        ' NumSamples follows Num, so with Num = 0 the range starting at ArrayStart 1 ends at 0.
+        NumSamples = CLng(Num)
 
         If NoLabels = 0 Then
             FirstPointToLabel = -1
@@ -445,26 +445,26 @@ theerror:
 
         ' Field labels always start off here, whatever DisplayLabels1 held, and the menu check
         ' follows that.
-        DisplayLabels = False
-        If DisplayLabels = False Then
+        DisplayFields1 = False
+        If DisplayFields1 = False Then
             FieldLabelsToolStripMenuItem.Checked = False
         Else
             FieldLabelsToolStripMenuItem.Checked = True
-            DisplayLabels = True
+            DisplayFields1 = True
         End If
 
-        If Tickmarks = False Then
+        If ShowTicks = False Then
             TickMarksToolStripMenuItem.Checked = False
         Else
             TickMarksToolStripMenuItem.Checked = True
-            Tickmarks = True
+            ShowTicks = True
         End If
 
-        If fieldlines = False Then
+        If MHD = False Then
             FieldsToolStripMenuItem.Checked = False
         Else
             FieldsToolStripMenuItem.Checked = True
-            fieldlines = True
+            MHD = True
         End If
 
         ' Axis titles start hidden, and DisplayAxesLabels1 is cleared as well. PlotTicks therefore
@@ -490,7 +490,7 @@ theerror:
         ' checked.
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
 
@@ -503,7 +503,7 @@ theerror:
         End If
 
         If BordSize1 = 3 Then
-            ZaldeTo.Checked = True
+            ToolStripMenuItem7.Checked = True
         End If
 
         If BordSize1 = 4 Then
@@ -526,19 +526,19 @@ theerror:
         Call InitXY()
         ' Plutonic and volcanic share the same steps and are the only types that call
         ' GetGraphType. The match is on the exact string.
-        If QAPFSelType = "QAPF-Plutonic" Then
+        If GraphType = "QAPF-Plutonic" Then
             XToolStripLabel1.Text = "Top:"
             YToolStripLabel1.Text = "Left:"
             Call PlotQAPF()
             Call PlotTicks()
             Call GetGraphType()
-        ElseIf QAPFSelType = "QAPF-Volcanic" Then
+        ElseIf GraphType = "QAPF-Volcanic" Then
             XToolStripLabel1.Text = "Top:"
             YToolStripLabel1.Text = "Left:"
             Call PlotQAPF()
             Call PlotTicks()
             Call GetGraphType()
-        ElseIf QAPFSelType = "Diamond" Then
+        ElseIf GraphType = "Diamond" Then
             XToolStripLabel1.Text = "Top:"
             YToolStripLabel1.Text = "Left:"
             FieldsToolStripMenuItem.Enabled = False
@@ -569,7 +569,7 @@ theerror:
     ''' <summary>
     ''' Only InitXY and GetGraphType run again; ticks and titles are not redrawn here.
     ''' </summary>
-    Private Sub ToolStripButton14_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripButton14_Click_1(ByVal sender As Object, ByVal e As System.EventArgs)
         Call InitXY()
         Call GetGraphType()
     End Sub

@@ -354,11 +354,11 @@ OuterError1:
         annot1.AllowEdit = False
         annot1.AutoSize = True
 
-        annot1.Shape.Color = Color.White
-        annot1.Shape.Pen.Color = Color.Black
+        annot1.Shape.Color = System.Drawing.Color.White
+        annot1.Shape.Pen.Color = System.Drawing.Color.Black
         annot1.Shape.Transparent = False
 
-        annot1.Shape.Font.Color = Color.Black
+        annot1.Shape.Font.Color = System.Drawing.Color.Black
         annot1.Shape.Font.Name = "MS SansSerif"
         annot1.Shape.Font.Size = 8
         annot1.Shape.Font.Bold = False
@@ -367,7 +367,7 @@ OuterError1:
         annot1.Shape.CustomPosition = True
         annot1.Callout.Visible = True
         annot1.Callout.Arrow.Visible = True
-        annot1.Callout.Arrow.Color = Color.Black
+        annot1.Callout.Arrow.Color = System.Drawing.Color.Black
         annot1.Callout.Visible = False
         annot1.Active = False
         ' TChart1.Left and Top are offsets within the form. Here they are used as pixel positions
@@ -375,6 +375,31 @@ OuterError1:
         annot1.Left = TChart1.Left
         annot1.Top = TChart1.Top
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows the callout annot1 pointing at point ValueIndex (pixel position X, Y) with the point
+    ''' number, its diagram values and its sample label. Any error leaves the callout as it was.
+    ''' </summary>
+    Public Sub PointSel1(ByVal ValueIndex As Integer, ByVal X As Integer, ByVal Y As Integer)
+        On Error GoTo PointSelError
+        Dim PointX, PointY As String
+        PointX = Format(Points1.XValues(ValueIndex), "##0.000")
+        PointY = Format(Points1.YValues(ValueIndex), "##0.000")
+        ' ValueIndex is zero based, so the first point is shown as "Point: 1".
+        annot1.Text = String.Format("Point: {0} {4}Value: {1} {2} {4}Sample #: {3}", ValueIndex + 1, PointX, PointY, SampleLabel(ValueIndex), vbNewLine)
+        annot1.Shape.AutoSize = True
+        annot1.TextAlign = StringAlignment.Near
+        annot1.Active = True
+        With annot1.Callout
+            .Visible = True
+            .XPosition = X
+            .YPosition = Y
+            .ZPosition = 0
+        End With
+        Exit Sub
+PointSelError:
+        Cursor.Current = Cursors.Default
     End Sub
 
     Public Sub Points1__GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
@@ -413,7 +438,7 @@ OuterError1:
                 ' entries run from 1 to mMaxItemsQAPFGraph1.
                 ie = CInt(ToolStripTextBox2.Text) - 1
                 If (ie >= 0 And ie <= mMaxItemsQAPFGraph1 - 1) Then
-                    CType(Me.Points1.Item(ie), Steema.TeeChart.Styles.SeriesPoint).Color = Color.Red
+                    CType(Me.Points1.Item(ie), Steema.TeeChart.Styles.SeriesPoint).Color = System.Drawing.Color.Red
 
                     ItemSelQAPFGraph1 = ie
                     Xpix = Points1.CalcXPos(ie)
@@ -454,7 +479,7 @@ OuterError1:
         ' is restored, so nothing is red and ItemSelQAPFGraph1 keeps its old value.
         j = e.Row - 1
 
-        CType(Me.Points1.Item(j), Steema.TeeChart.Styles.SeriesPoint).Color = Color.Red
+        CType(Me.Points1.Item(j), Steema.TeeChart.Styles.SeriesPoint).Color = System.Drawing.Color.Red
 
         ItemSelQAPFGraph1 = j
 
@@ -542,7 +567,7 @@ OuterError1:
                     UndoDrawToolStripMenuItem.Enabled = False
                     ' The text tool stays active. Only its frame and fill are turned off.
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Visible = True
-                    CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Color = Color.Black
+                    CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Color = System.Drawing.Color.Black
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Visible = False
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Transparent = True
 

@@ -49,7 +49,7 @@ Partial Public Class QAPFGraph1
         ' Each placement appends one entry to every per-object array at index NumObjects. Index 0
         ' is never used. All these arrays must grow together, because CompactObjects shifts them
         ' in step.
-        If Drawtext Then
+        If DrawingText Then
             ' MoveText is an undo stack indexed from 1 by UndoCount. "UndoText" marks an object
             ' and "UndoLine" marks a line.
             UndoCount = UndoCount + 1
@@ -187,7 +187,7 @@ Partial Public Class QAPFGraph1
         ' Text and symbol modes are cleared after one placement, so each needs to be re-armed per
         ' object. The line modes below stay set and count another line on every click.
         DrawDelete = False
-        Drawtext = False
+        DrawingText = False
 
         If Drawline Then
             UndoCount = UndoCount + 1
@@ -340,7 +340,8 @@ L0:
     End Sub
     Private Sub PointsClickPointer(sender As CustomPoint, x As Integer, y As Integer, valueIndex As Integer) Handles Points1.ClickPointer
         DragText = True
-        TChart1_NormalCursor(x, y, valueIndex)
+        ' The event passes the point index first, so x holds the index and y, valueIndex the pixel position.
+        PointSel1(x, y, valueIndex)
 
     End Sub
     Private Sub DrawLine2_Select(sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine2.Select

@@ -196,7 +196,7 @@ Err_Handler:
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0, FontStyle.Bold, GraphicsUnit.Pixel)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -206,7 +206,7 @@ Err_Handler:
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0, FontStyle.Regular, GraphicsUnit.Pixel)
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = thestring
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
@@ -284,7 +284,7 @@ Err_Handler:
         For loopcounter = 1 To Click1
 
             Annotation2(loopcounter).Shape.Pen.Visible = True
-            Annotation2(loopcounter).Shape.Pen.Color = Color.Black
+            Annotation2(loopcounter).Shape.Pen.Color = System.Drawing.Color.Black
             Annotation2(loopcounter).Shape.Pen.Visible = False
             Annotation2(loopcounter).Shape.Transparent = True
             InAnn1 = False
@@ -309,7 +309,7 @@ Err_Handler:
                 Annselect2 = loopcounter
 
                 Annotation2(loopcounter).Shape.Pen.Visible = True
-                Annotation2(loopcounter).Shape.Pen.Color = Color.Black
+                Annotation2(loopcounter).Shape.Pen.Color = System.Drawing.Color.Black
                 Annotation2(loopcounter).Shape.Pen.Visible = True
                 Annotation2(loopcounter).Shape.Transparent = False
                 ' Only the first annotation that contains the point is selected, and leaving the

@@ -107,12 +107,12 @@ Partial Public Class QAPFGraph1
                 PlotY = 100 - SplotA1(V - 1) * 0.5 - SplotA1(V - 1) * 0.5
                 PlotX(V - 1) = PlotY * (X1(V - 1) / 100) + SplotA1(V - 1) * 0.5
                 Y(V - 1) = -SplotA1(V - 1)
-                Points1.Add(CDbl(PlotX(V - 1)), CDbl(Y(V - 1)), "", Color1(V - 1))
+                Points1.Add(CDbl(PlotX(V - 1)), CDbl(Y(V - 1)), "", DColor(V - 1))
             ElseIf SplotX1(V - 1) > 0 And SplotY1(V - 1) > 0 And SplotZ1(V - 1) > 0 Then
                 PlotY = 100 - SplotX1(V - 1) * 0.5 - SplotX1(V - 1) * 0.5
                 PlotX(V - 1) = PlotY * (X1(V - 1) / 100) + SplotX1(V - 1) * 0.5
                 Y(V - 1) = SplotX1(V - 1)
-                Points1.Add(CDbl(PlotX(V - 1)), CDbl(Y(V - 1)), "", Color1(V - 1))
+                Points1.Add(CDbl(PlotX(V - 1)), CDbl(Y(V - 1)), "", DColor(V - 1))
             End If
 
         Next
@@ -148,12 +148,12 @@ ErrHandler:
 
         ' Both branches add one entry, so SPoints always equals V and each sample keeps its own
         ' index.
-        For V = 0 To (TotSamp1 - 1)
+        For V = 0 To (NumSamples - 1)
             ' When Min4, Min2 and Min3 are all positive, the sample goes to the lower triangle
             ' through SplotA1 and SplotX1 is zero; otherwise Min1 is used instead and SplotA1 is
             ' zero.
             If Min4(V) > 0 And Min2(V) > 0 And Min3(V) > 0 Then
-                ReDim Preserve X1(CInt(SPoints))
+                ReDim Preserve X1(CInt(SPoints)), SplotX1(CInt(SPoints)), SplotY1(CInt(SPoints)), SplotZ1(CInt(SPoints)), SplotA1(CInt(SPoints)), Symbol1(CInt(SPoints)), ShapeDesc5(CInt(SPoints)), SDesc5(CInt(SPoints)), Fillc5(CInt(SPoints))
                 SumMin = Min4(V) + Min2(V) + Min3(V)
                 If Min2(V) > 0 Or Min3(V) > 0 Then
                     ' X1 is the Min3 share of Min2 plus Min3, e.g. Min2 30 and Min3 50 give 62.5.
@@ -166,15 +166,15 @@ ErrHandler:
                 SplotA1(CInt(SPoints)) = 100 * (Min4(V) / SumMin)
                 SplotY1(CInt(SPoints)) = 100 * (Min2(V) / SumMin)
                 SplotZ1(CInt(SPoints)) = 100 * (Min3(V) / SumMin)
-                Color1(CInt(SPoints)) = Color1(V)
+                DColor(CInt(SPoints)) = DColor(V)
                 ShapeDesc5(CInt(SPoints)) = ShapeDesc5(V)
                 X1(CInt(SPoints)) = X1(V)
                 SDesc5(CInt(SPoints)) = SDesc5(V)
-                Symbol1(CInt(SPoints)) = Symbol(V)
+                Symbol1(CInt(SPoints)) = Symb1(V)
                 Fillc5(CInt(SPoints)) = Fillc5(V)
                 SPoints = SPoints + 1
             Else
-                ReDim Preserve X1(CInt(SPoints))
+                ReDim Preserve X1(CInt(SPoints)), SplotX1(CInt(SPoints)), SplotY1(CInt(SPoints)), SplotZ1(CInt(SPoints)), SplotA1(CInt(SPoints)), Symbol1(CInt(SPoints)), ShapeDesc5(CInt(SPoints)), SDesc5(CInt(SPoints)), Fillc5(CInt(SPoints))
                 SumMin = Min1(V) + Min2(V) + Min3(V)
                 If Min2(V) > 0 Or Min3(V) > 0 Then
                     X1(CInt(SPoints)) = 100 * (Min3(V) / (Min2(V) + Min3(V)))
@@ -185,11 +185,11 @@ ErrHandler:
                 SplotY1(CInt(SPoints)) = 100 * (Min2(V) / SumMin)
                 SplotZ1(CInt(SPoints)) = 100 * (Min3(V) / SumMin)
                 SplotA1(CInt(SPoints)) = 0
-                Color1(CInt(SPoints)) = Color1(V)
+                DColor(CInt(SPoints)) = DColor(V)
                 ShapeDesc5(CInt(SPoints)) = ShapeDesc5(V)
                 X1(CInt(SPoints)) = X1(V)
                 SDesc5(CInt(SPoints)) = SDesc5(V)
-                Symbol1(CInt(SPoints)) = Symbol(V)
+                Symbol1(CInt(SPoints)) = Symb1(V)
                 Fillc5(CInt(SPoints)) = Fillc5(V)
                 SPoints = SPoints + 1
             End If

@@ -2,8 +2,8 @@ Partial Public Class QAPFGraph1
     Inherits Form
 
     ''' <summary>
-    ''' Builds the plutonic QAPF chart. When bContours is set it draws the field lines, and when
-    ''' bLabels is set it places the field letters. The legend grid is always filled. Diagram x runs
+    ''' Builds the plutonic QAPF chart. When MHD is set it draws the field lines, and when
+    ''' DisplayFields1 is set it places the field letters. The legend grid is always filled. Diagram x runs
     ''' 0–100 across the shared base. y rises to the Q apex at 100 and falls to the F apex at -100,
     ''' so the triangle width at height y is 100 - |y| and its left edge is |y| / 2.
     ''' </summary>
@@ -17,9 +17,9 @@ Partial Public Class QAPFGraph1
         Dim x1, x2 As Single
         Dim y1, y2 As Single
 
-        If bContours Then
+        If MHD Then
 
-            DrawLine2.Pen.Color = clrScheme
+            DrawLine2.Pen.Color = ftheme
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             ' Stops the user from selecting, and so dragging, the boundary lines drawn below.
@@ -227,10 +227,10 @@ Partial Public Class QAPFGraph1
         Dim fx As Single
         Dim fy As Single
 
-        If bLabels Then
+        If DisplayFields1 Then
 
             ' This matches label indices 1–27 created in this call. Labels 18–27 are added only
-            ' after the legend is filled, and still only when bLabels is set.
+            ' after the legend is filled, and still only when DisplayFields1 is set.
             nLabelCounter = 27
 
             'A.
@@ -440,7 +440,7 @@ Partial Public Class QAPFGraph1
 
         Dim gru As Single
 
-        If bContours Then
+        If MHD Then
 
             ' a must be set back to 40 here because the label block above leaves it at 96.
             a = 40
@@ -623,7 +623,7 @@ Partial Public Class QAPFGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(0).Cells(0)
 
         ' Without labels the method ends here. The legend is already complete by this point.
-        If Not bLabels Then Exit Sub
+        If Not DisplayFields1 Then Exit Sub
 
         a = 99
         ' a = 99 is the width at y = -1, whose left edge is 0.5. So A2 sits at 0.5 + 0.05 * 99 =
@@ -737,10 +737,10 @@ Partial Public Class QAPFGraph1
         ly = -95
         ConvXtoPix2(lx, ly, lx)
         ConvYtoPix2(lx, ly, ly)
-        ' This runs after the pixel conversion, so the height from tcl(1).Bounds is subtracted in
+        ' This runs after the pixel conversion, so the height from m_ClassLabel(1).Bounds is subtracted in
         ' screen pixels, where a smaller y is higher. The stored axis value below includes this
         ' shift.
-        ly = ly - tcl(1).Bounds.Height
+        ly = ly - m_ClassLabel(1).Bounds.Height
         fx2(27) = lx
         fy2(27) = ly
         xg2(27) = Points1.XScreenToValue(fx2(27))

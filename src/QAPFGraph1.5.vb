@@ -28,8 +28,8 @@ Partial Public Class QAPFGraph1
         Dim yBot As Single
         Dim Label2 As String
 
-        If QAPFLine = True Then
-            DrawLine2.Pen.Color = QAPFLineColor
+        If MHD = True Then
+            DrawLine2.Pen.Color = ftheme
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -200,7 +200,7 @@ Partial Public Class QAPFGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(10).Cells(1)
         DataGridView2.CurrentCell.Value = "Latite"
 
-        If QAPFLabel = True Then
+        If DisplayFields1 = True Then
 
             NTicks = 21
             CurX = 41
@@ -331,8 +331,8 @@ Partial Public Class QAPFGraph1
         Dim DrawLine3 As Object
         ' This block adds to DrawLine2 without clearing it, so the lower-triangle lines sit next
         ' to the upper ones on the same tool.
-        If QAPFLine = True Then
-            DrawLine2.Pen.Color = QAPFLineColor
+        If MHD = True Then
+            DrawLine2.Pen.Color = ftheme
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -508,7 +508,7 @@ Partial Public Class QAPFGraph1
         DataGridView2.CurrentCell.Value = "Foidite"
 
         '*** Draw Foid Labels if requested
-        If QAPFLabel = True Then
+        If DisplayFields1 = True Then
             CurX = 97
             ' For example, 97 * 0.04 + 1.5 = 5.38 on the row at y -4.
             xLeft = CurX * 0.04 + 1.5
@@ -516,9 +516,9 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             ' Lower-triangle labels are raised by half the height of label 1. This needs
-            ' ClassLabel(1) to exist, which the upper-label block creates under the same QAPFLabel
+            ' m_ClassLabel(1) to exist, which the upper-label block creates under the same DisplayFields1
             ' condition.
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(11) = xLeft
             YScr(11) = yTop
             ' The lower labels convert screen positions back through Points1, while the upper
@@ -533,7 +533,7 @@ Partial Public Class QAPFGraph1
             yTop = -4
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(12) = xLeft
             YScr(12) = yTop
             XVal(12) = Points1.XScreenToValue(XScr(12))
@@ -546,7 +546,7 @@ Partial Public Class QAPFGraph1
             yTop = -4
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(13) = xLeft
             YScr(13) = yTop
             XVal(13) = Points1.XScreenToValue(XScr(13))
@@ -558,7 +558,7 @@ Partial Public Class QAPFGraph1
             yTop = -4
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(14) = xLeft
             YScr(14) = yTop
             XVal(14) = Points1.XScreenToValue(XScr(14))
@@ -572,7 +572,7 @@ Partial Public Class QAPFGraph1
             yTop = -14
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(15) = xLeft
             YScr(15) = yTop
             XVal(15) = Points1.XScreenToValue(XScr(15))
@@ -584,7 +584,7 @@ Partial Public Class QAPFGraph1
             yTop = -14
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(16) = xLeft
             YScr(16) = yTop
             XVal(16) = Points1.XScreenToValue(XScr(16))
@@ -596,7 +596,7 @@ Partial Public Class QAPFGraph1
             yTop = -14
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(17) = xLeft
             YScr(17) = yTop
             XVal(17) = Points1.XScreenToValue(XScr(17))
@@ -608,7 +608,7 @@ Partial Public Class QAPFGraph1
             yTop = -14
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(18) = xLeft
             YScr(18) = yTop
             XVal(18) = Points1.XScreenToValue(XScr(18))
@@ -624,7 +624,7 @@ Partial Public Class QAPFGraph1
             yTop = -64
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(19) = xLeft
             YScr(19) = yTop
             XVal(19) = Points1.XScreenToValue(XScr(19))
@@ -636,7 +636,7 @@ Partial Public Class QAPFGraph1
             yTop = -64
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(20) = xLeft
             YScr(20) = yTop
             XVal(20) = Points1.XScreenToValue(XScr(20))
@@ -649,7 +649,7 @@ Partial Public Class QAPFGraph1
             yTop = -95
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            yTop = yTop - ClassLabel(1).Bounds.Height / 2
+            yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
             XScr(21) = xLeft
             YScr(21) = yTop
             XVal(21) = Points1.XScreenToValue(XScr(21))

@@ -57,7 +57,7 @@ Partial Public Class QAPFGraph1
         AddHandler Points1.GetSeriesMark, AddressOf Points1__GetSeriesMark
         RectangleTool1.Active = False
         TChart1.Cursor = Cursors.Arrow
-        Title = Title11
+        GraphTitle = Title11
         GraphType = Module1.GraphType
         ' With no samples the window always opens in view mode, which skips the sample grid setup.
         If Num = 0 Then
@@ -74,7 +74,7 @@ Partial Public Class QAPFGraph1
             Grid1.Column(4).Width = 70
             ' Row 0 holds the headers. The grid keeps at least 50 rows when the file has fewer
             ' points, otherwise it keeps 2.
-            If iPointsInFile < 50 Then Grid1.Rows = 50
+            If NumSamples < 50 Then Grid1.Rows = 50
 
 
             Grid1.Cell(0, 0).Text = "Row #"
@@ -265,7 +265,7 @@ Partial Public Class QAPFGraph1
         End If
 
         ' Without points the sample panel and point-count box are hidden.
-        If iPointsInFile = 0 Then
+        If NumSamples = 0 Then
             Panel1.Visible = False
             ToolStripTextBox2.Visible = False
             ToolStripLabel3.Visible = False
@@ -295,7 +295,7 @@ Partial Public Class QAPFGraph1
         If View = False Then
 
 
-            PointsToolStripLabel3.Text = iPointsInFile
+            PointsToolStripLabel3.Text = NumSamples
         Else
             PointsToolStripLabel3.Text = 0
         End If
@@ -331,11 +331,11 @@ InError:
     ''' Only one of the five thickness items stays checked. This one sets the border size to 3
     ''' before GetPlotType runs again.
     ''' </summary>
-    Private Sub ThinToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZaldeTo.Click
+    Private Sub ThinToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
 
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 3
@@ -350,7 +350,7 @@ InError:
 
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 1
@@ -373,17 +373,17 @@ InError:
 
 
         DrawEllipse1 = False
-        DrawRect = False
-        DrawSymbol = False
+        DrawingBox = False
+        DrawDelete = False
         DrawPen = False
 
-        DrawRect = False
+        DrawingBox = False
 
         DrawBox1 = False
         DrawBigText = False
         UndoDrawBox1 = False
 
-        UnDoDrawBox = False
+        UndoDrawBox1 = False
 
         DrawBigText = False
 
@@ -410,7 +410,7 @@ InError:
     End Sub
 
     ''' <summary>
-    ''' Builds Color1 from the colour codes for points 1 to iPointsInFile, growing Color1 one slot
+    ''' Builds DataColor from the colour codes for points 1 to NumSamples, growing DataColor one slot
     ''' per point. Index 0 is unused.
     ''' </summary>
     Public Sub GetColors()
@@ -419,34 +419,34 @@ InError:
         On Error GoTo ErrorHandler
 
         Dim NN As Long
-        For NN = 1 To iPointsInFile
+        For NN = 1 To NumSamples
 
-            ReDim Preserve Color1(NN)
+            ReDim Preserve DataColor(NN)
 
             ' Any code outside 1 to 14 is written back as 5, so bad input is stored as the default
             ' colour.
             If Color(NN) < 1 Or Color(NN) > 14 Then Color(NN) = 5
 
-            If Color(NN) = 1 Then Color1(NN) = ColSet1(1)
+            If Color(NN) = 1 Then DataColor(NN) = ColSet1(1)
 
-            If Color(NN) = 2 Then Color1(NN) = ColSet1(2)
-            If Color(NN) = 3 Then Color1(NN) = ColSet1(3)
-            If Color(NN) = 4 Then Color1(NN) = ColSet1(4)
-            If Color(NN) = 5 Then Color1(NN) = ColSet1(5)
+            If Color(NN) = 2 Then DataColor(NN) = ColSet1(2)
+            If Color(NN) = 3 Then DataColor(NN) = ColSet1(3)
+            If Color(NN) = 4 Then DataColor(NN) = ColSet1(4)
+            If Color(NN) = 5 Then DataColor(NN) = ColSet1(5)
 
-            If Color(NN) = 6 Then Color1(NN) = ColSet1(6)
+            If Color(NN) = 6 Then DataColor(NN) = ColSet1(6)
 
-            If Color(NN) = 7 Then Color1(NN) = ColSet1(7)
-            If Color(NN) = 8 Then Color1(NN) = ColSet1(8)
-            If Color(NN) = 9 Then Color1(NN) = ColSet1(9)
+            If Color(NN) = 7 Then DataColor(NN) = ColSet1(7)
+            If Color(NN) = 8 Then DataColor(NN) = ColSet1(8)
+            If Color(NN) = 9 Then DataColor(NN) = ColSet1(9)
 
-            If Color(NN) = 10 Then Color1(NN) = ColSet1(10)
-            If Color(NN) = 11 Then Color1(NN) = ColSet1(11)
-            If Color(NN) = 12 Then Color1(NN) = ColSet1(12)
-            If Color(NN) = 13 Then Color1(NN) = ColSet1(13)
+            If Color(NN) = 10 Then DataColor(NN) = ColSet1(10)
+            If Color(NN) = 11 Then DataColor(NN) = ColSet1(11)
+            If Color(NN) = 12 Then DataColor(NN) = ColSet1(12)
+            If Color(NN) = 13 Then DataColor(NN) = ColSet1(13)
 
-            If Color(NN) = 14 Then Color1(NN) = ColSet1(14)
-            If Color(NN) = 15 Then Color1(NN) = ColSet1(15)
+            If Color(NN) = 14 Then DataColor(NN) = ColSet1(14)
+            If Color(NN) = 15 Then DataColor(NN) = ColSet1(15)
         Next NN
 ' There is no Exit Sub before this label, so the cursor reset also runs after a normal finish.
 ErrorHandler:
@@ -480,64 +480,64 @@ ErrorHandler:
     ''' </summary>
     Public Sub ConvertSymbol(ByRef i As Integer)
 
-        If sSymbolType(i) < 1 Or sSymbolType(i) > 12 Then sSymbolType(i) = 5
+        If Symbol1(i) < 1 Or Symbol1(i) > 12 Then Symbol1(i) = 5
 
 
-        If sSymbolType(i) = 1 Then Symbol(i) = 33
+        If Symbol1(i) = 1 Then Symbol(i) = 33
 
-        If sSymbolType(i) = 2 Then Symbol(i) = 34
+        If Symbol1(i) = 2 Then Symbol(i) = 34
 
-        If sSymbolType(i) = 3 Then Symbol(i) = 35
+        If Symbol1(i) = 3 Then Symbol(i) = 35
 
-        If sSymbolType(i) = 4 Then Symbol(i) = 36
+        If Symbol1(i) = 4 Then Symbol(i) = 36
 
-        If sSymbolType(i) = 5 Then Symbol(i) = 37
+        If Symbol1(i) = 5 Then Symbol(i) = 37
 
-        If sSymbolType(i) = 6 Then Symbol(i) = 38
+        If Symbol1(i) = 6 Then Symbol(i) = 38
 
-        If sSymbolType(i) = 7 Then Symbol(i) = 39
+        If Symbol1(i) = 7 Then Symbol(i) = 39
 
-        If sSymbolType(i) = 8 Then Symbol(i) = 40
+        If Symbol1(i) = 8 Then Symbol(i) = 40
 
-        If sSymbolType(i) = 9 Then Symbol(i) = 41
+        If Symbol1(i) = 9 Then Symbol(i) = 41
 
-        If sSymbolType(i) = 10 Then Symbol(i) = 42
+        If Symbol1(i) = 10 Then Symbol(i) = 42
 
-        If sSymbolType(i) = 11 Then Symbol(i) = 43
+        If Symbol1(i) = 11 Then Symbol(i) = 43
 
-        If sSymbolType(i) = 12 Then Symbol(i) = 44
+        If Symbol1(i) = 12 Then Symbol(i) = 44
 
-        If sSymbolType(i) = 13 Then Symbol(i) = 45
+        If Symbol1(i) = 13 Then Symbol(i) = 45
 
-        If sSymbolType(i) = 14 Then Symbol(i) = 46
+        If Symbol1(i) = 14 Then Symbol(i) = 46
 
     End Sub
     Public Sub ConvertColors(ByRef I As Integer)
         On Error GoTo ErrorHandler
 
-        ReDim Preserve Color1(I)
+        ReDim Preserve DataColor(I)
 
         If Color(I) < 1 Or Color(I) > 14 Then Color(I) = 5
-        If Color(I) = 1 Then Color1(I) = ColSet1(1)
+        If Color(I) = 1 Then DataColor(I) = ColSet1(1)
 
-        If Color(I) = 2 Then Color1(I) = ColSet1(2)
-        If Color(I) = 3 Then Color1(I) = ColSet1(3)
-        If Color(I) = 4 Then Color1(I) = ColSet1(4)
-        If Color(I) = 5 Then Color1(I) = ColSet1(5)
+        If Color(I) = 2 Then DataColor(I) = ColSet1(2)
+        If Color(I) = 3 Then DataColor(I) = ColSet1(3)
+        If Color(I) = 4 Then DataColor(I) = ColSet1(4)
+        If Color(I) = 5 Then DataColor(I) = ColSet1(5)
 
-        If Color(I) = 6 Then Color1(I) = ColSet1(6)
+        If Color(I) = 6 Then DataColor(I) = ColSet1(6)
 
-        If Color(I) = 7 Then Color1(I) = ColSet1(7)
-        If Color(I) = 8 Then Color1(I) = ColSet1(8)
-        If Color(I) = 9 Then Color1(I) = ColSet1(9)
+        If Color(I) = 7 Then DataColor(I) = ColSet1(7)
+        If Color(I) = 8 Then DataColor(I) = ColSet1(8)
+        If Color(I) = 9 Then DataColor(I) = ColSet1(9)
 
-        If Color(I) = 10 Then Color1(I) = ColSet1(10)
-        If Color(I) = 11 Then Color1(I) = ColSet1(11)
-        If Color(I) = 12 Then Color1(I) = ColSet1(12)
-        If Color(I) = 13 Then Color1(I) = ColSet1(13)
+        If Color(I) = 10 Then DataColor(I) = ColSet1(10)
+        If Color(I) = 11 Then DataColor(I) = ColSet1(11)
+        If Color(I) = 12 Then DataColor(I) = ColSet1(12)
+        If Color(I) = 13 Then DataColor(I) = ColSet1(13)
 
-        If Color(I) = 14 Then Color1(I) = ColSet1(14)
-        If Color(I) = 15 Then Color1(I) = ColSet1(15)
+        If Color(I) = 14 Then DataColor(I) = ColSet1(14)
+        If Color(I) = 15 Then DataColor(I) = ColSet1(15)
         Exit Sub
 ErrorHandler:
         Cursor.Current = Cursors.Default
@@ -590,7 +590,7 @@ ErrorHandler:
 
 
     ''' <summary>
-    ''' Clears other modes first, then sets up DrawLine1 to draw straight lines in Getcolor1 at
+    ''' Clears other modes first, then sets up DrawLine1 to draw straight lines in DrawColor at
     ''' width 1.
     ''' </summary>
     Public Sub LineDraw1()
@@ -601,7 +601,7 @@ ErrorHandler:
 
         DrawLine = True
         DrawLine1.Active = True
-        DrawLine1.Pen.Color = Getcolor1
+        DrawLine1.Pen.Color = DrawColor
         DrawLine1.Pen.Width = 1
         DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Line
 
@@ -614,37 +614,37 @@ ErrorHandler:
         ' Any error ends the undo silently.
         On Error GoTo ToolStripButton6_Click1Error
 
-        ' Undo is single-step: after one line or text is removed, UnDoDraw1 is set to 0 and both
+        ' Undo is single-step: after one line or text is removed, UndoCount is set to 0 and both
         ' undo controls are disabled.
-        If UndoDrawArray(UnDoDraw1) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
-            ' NumCounts is clamped to the line count so that index NumCounts - 1 stays inside the
+        If MoveText(UndoCount) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+            ' NumLines is clamped to the line count so that index NumLines - 1 stays inside the
             ' list.
-            If NumCounts > DrawLine1.Lines.Count Then NumCounts = DrawLine1.Lines.Count
+            If NumLines > DrawLine1.Lines.Count Then NumLines = DrawLine1.Lines.Count
 
-            DrawLine1.Selected = DrawLine1.Lines(NumCounts - 1)
+            DrawLine1.Selected = DrawLine1.Lines(NumLines - 1)
             DrawLine1.DeleteSelected()
-            NumCounts = NumCounts - 1
+            NumLines = NumLines - 1
             LastUndoDraw = "UndoLine"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
 
-            UnDoDraw1 = 0
+            UndoCount = 0
             TChart1.Refresh()
 
-        ElseIf UndoDrawArray(UnDoDraw1) = "UndoText" And NumTexts > 0 Then
+        ElseIf MoveText(UndoCount) = "UndoText" And NumObjects > 0 Then
 
             ' Texts are numbered from 1, so the highest number is the most recent annotation.
-            tAnnotationText(NumTexts).EndEdit()
-            tAnnotationText(NumTexts).Active = False
-            tAnnotationText(NumTexts).Dispose()
-            NumTexts = NumTexts - 1
+            GSel(NumObjects).EndEdit()
+            GSel(NumObjects).Active = False
+            GSel(NumObjects).Dispose()
+            NumObjects = NumObjects - 1
             LastUndoDraw = "UndoText"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
 
-            UnDoDraw1 = 0
+            UndoCount = 0
             TChart1.Refresh()
-        ElseIf NumTexts = 0 And NumCounts = 0 Then
+        ElseIf NumObjects = 0 And NumLines = 0 Then
 
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
@@ -675,11 +675,11 @@ ToolStripButton6_Click1Error:
         End If
 
         Dim i1 As Integer
-        For i1 = 1 To NumTexts
-            tAnnotationText(i1).EndEdit()
-            tAnnotationText(i1).Active = False
-            tAnnotationText(i1).Dispose()
-            tAnnotationText(i1).Invalidate()
+        For i1 = 1 To NumObjects
+            GSel(i1).EndEdit()
+            GSel(i1).Active = False
+            GSel(i1).Dispose()
+            GSel(i1).Invalidate()
 
         Next
 
@@ -699,7 +699,7 @@ ToolStripButton6_Click1Error:
         DrawLine6.Lines.Clear()
 
         UndoDrawBox1 = False
-        UnDoDrawBox = False
+        UndoDrawBox1 = False
         UndoDrawText1 = False
         LineDraw = False
 
@@ -710,11 +710,11 @@ ToolStripButton6_Click1Error:
 
 
         UnDoBox = False
-        DrawSymbol = False
+        DrawDelete = False
 
         DrawPen = False
         ' All drawing counters return to 0 so new drawings are numbered from the start.
-        UndoDrawCount = 0
+        UndoCount = 0
 
         TextNum1 = 0
 
@@ -722,11 +722,11 @@ ToolStripButton6_Click1Error:
 
         LineNum3 = 0
 
-        NumTexts = 0
+        NumObjects = 0
 
         NumSymbols = 0
 
-        NumCounts = 0
+        NumLines = 0
 
         LineNum1 = 0
 
@@ -760,7 +760,7 @@ ToolStripButton5_ClickError:
         DrawEllipse = True
 
         DrawLine1.Active = True
-        DrawLine1.Pen.Color = Getcolor1
+        DrawLine1.Pen.Color = DrawColor
         DrawLine1.Pen.Width = 1
         DrawLine1.Style = Steema.TeeChart.Tools.DrawLineStyle.Ellipse
 
@@ -784,15 +784,15 @@ ToolStripButton5_ClickError:
             Exit Sub
         End If
 
-        Getnetworkfont1 = FontDialog1.Font.Name
-        Fontsize1 = FontDialog1.Font.Size
-        Fontbold1 = FontDialog1.Font.Bold
+        CurFont = FontDialog1.Font.Name
+        CurFontSize = FontDialog1.Font.Size
+        AFontBo = FontDialog1.Font.Bold
 
-        Fontitalic1 = FontDialog1.Font.Italic
-        Fontunderline1 = FontDialog1.Font.Underline
+        AFontRo = FontDialog1.Font.Italic
+        AFontUn = FontDialog1.Font.Underline
 
 
-        Getcolor2 = FontDialog1.Color
+        AFontCo = FontDialog1.Color
 
         Exit Sub
 ErrorHandler:
@@ -815,18 +815,18 @@ ErrorHandler:
         UnDoStatus()
 
         DrawPen = True
-        DrawSymbol = True
+        DrawDelete = True
 
 
-        Getnetworkfont1 = NewSymbolFont.Name
-        Fontsize1 = NewSymbolFont.Size
-        Fontbold1 = NewSymbolFont.Bold
+        CurFont = NewSymbolFont.Name
+        CurFontSize = NewSymbolFont.Size
+        AFontBo = NewSymbolFont.Bold
 
-        Fontitalic1 = NewSymbolFont.Italic
-        Fontunderline1 = NewSymbolFont.Underline
+        AFontRo = NewSymbolFont.Italic
+        AFontUn = NewSymbolFont.Underline
 
 
-        Getcolor2 = NewSymbolColor
+        AFontCo = NewSymbolColor
 
         ' With no symbol selected, symbol mode stays on but SymbolType keeps its earlier value.
         If SelSymbol = "" Then Exit Sub

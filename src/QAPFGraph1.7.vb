@@ -51,7 +51,7 @@ Partial Public Class QAPFGraph1
     Dim XCoord1() As Single
     Dim DrawColor As Color
     Dim ShowGrid As Boolean
-    Dim UndoDraw As Boolean
+    Dim UndoDrawFlag As Boolean
     Dim DrawingLine As Boolean
     Dim EditEnded As Boolean
     Dim ReverseLabel As Boolean
@@ -155,10 +155,10 @@ DispError:
         DrawingLine = False
         DrawingPoints = False
         BoxText = False
-        UndoDraw = False
+        UndoDrawFlag = False
     End Sub
     Private Sub UndoDrawToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UndoDrawToolStripMenuItem.Click
-        UndoAllDraw()
+        UndoDraw()
     End Sub
     Public Sub DisplayGrid()
         'Displays values on grid

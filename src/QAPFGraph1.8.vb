@@ -12,7 +12,7 @@ Partial Public Class QAPFGraph1
     Dim nCls As Long
     Dim DatFileType As String
     Dim nSamples As Long
-    Dim Symbol() As String
+    Dim sSymbolName() As String
     Dim sngSymbol() As Single
     Dim sSampleNames() As String
     Dim SelectPlot As Boolean
@@ -64,7 +64,7 @@ Partial Public Class QAPFGraph1
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(CInt(sngSymbol(j)))
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & Symbol(j)
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & sSymbolName(j)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
         Next
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionStart = 1
@@ -86,7 +86,7 @@ ME1:    Cursor.Current = Cursors.Default
         LegendScrollBar1.Active = True
     End Sub
     Private Sub DeleteDiagram(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        DeleteAll()
+        UndoDrawBox()
     End Sub
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         On Error GoTo MF1
@@ -113,7 +113,7 @@ MF1:
     Private Sub AboutBox1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutZaldeToToolStripMenuItem.Click
         AboutBox1.Show()
     End Sub
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoxDraToolStripMenuItem.Click
+    Private Sub ToolStripButton6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BoxDraToolStripMenuItem.Click
         BoxDraw1()
     End Sub
     Private Sub LineDraw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LineDrawToolStripMenuItem.Click
@@ -356,7 +356,7 @@ Errorhand: Cursor.Current = Cursors.Default
         DrawLine1.EnableSelect = True
         SelectPlot = True
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
+    Private Sub ToolStripMenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim ExportDiagram As Object
         ExportDiagram = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
         LegendScrollBar1.Active = False

@@ -171,8 +171,8 @@ Partial Class QAPFGraph1
     Private flag15 As Boolean
     Private flag16 As Boolean
     Private font1 As Font
-    Private font2 As Font
-    Private color1 As Color
+    Private fontValue2 As Font
+    Private colorValue1 As Color
     Private color2 As Color
     Private text7 As String
     Private flag17 As Boolean

@@ -176,6 +176,18 @@ Partial Public Class QAPFGraph1
     Private MaxLabels As Integer
     Private cot2() As Single
     Private hoit2() As Single
+    Private RectTool10(4) As Steema.TeeChart.Tools.Annotation
+    Private RectTool10A(), RectTool10B() As Steema.TeeChart.Tools.RectangleTool
+    Private fx2(27), fy2(27), XScr(21), YScr(21), h, YTW As Single
+    Private xg2(27), yg2(27), YVal(21) As Double
+    Private LeftRect(4), TopRect(4), nLabelCounter, NTicks, py336, SavedFullHeight, SymbNum, CurrentPoint, ArrayStart, FirstPointToLabel As Integer
+    Private DisplayAxesLabels, DisplayKey, AutoScalePlot, ZoomBoxDrawn, DoingDraw, LotsOfLines, PastScreenPlot, Modifying, CloseProject1 As Boolean
+    Private PlotColor, AxisTickColor, AxisLabelColor As Color
+    Private DataFont, AxisTickFont, AxisLabelFont, SmallSymbolFont, SizeFont As Font
+    Private TheAxesFont, LastUndoDraw As String
+    Private TitleSize As Single
+    Private line1, UnDoLineArrow, UndoText, DrawEllipse, DrawEllipse1, DrawBox1, DrawBigText, UndoDrawBox1, LineDraw, ESpin, EditText, PolyDraw, UnDoBox, UndoDrawText1, DrawPen As Boolean
+    Private TextNum1, BoxNum4, BoxNum7, BoxNum12, LineNum1, LineNum3, NumSymbols, DrawArray As Integer
 #End Region
 
 

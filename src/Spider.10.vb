@@ -113,7 +113,7 @@ Partial Public Class Spider
             ' When symbol fill is off, the brush is hidden and its foreground is set to black. The
             ' fill-on branch does not reset that colour.
             Points1.Pointer.Brush.Visible = False
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
         Points1.Chart.Axes.Bottom.AxisPen.Color = Lab_Color
         Points1.Chart.Axes.Left.AxisPen.Color = Lab_Color

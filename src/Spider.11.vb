@@ -33,7 +33,7 @@ Partial Public Class Spider
         Select Case ᡤ
             Case "TAS-Le Bas, 1986"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 ' Grid lines cannot be selected, so a click never picks one up as a line the user
@@ -73,7 +73,7 @@ Partial Public Class Spider
 
             Case "TAS-Middlemost, 1994"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 DrawLine4.EnableSelect = False
@@ -105,7 +105,7 @@ Partial Public Class Spider
 
             Case "TAS-Plutonic"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 DrawLine4.EnableSelect = False
@@ -223,7 +223,7 @@ ShowGridError:
         YCoord1 = CInt(NewYCoord1)
 
     End Sub
-    Private Sub UndoDrawToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
+    Private Sub UndoDrawToolStripMenuItem_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
         Redo1()
     End Sub
     Sub Redo1()
@@ -260,10 +260,10 @@ ShowGridError:
         ᝏᙂ.PositionUnits = PositionUnits.Pixels
         ᝏᙂ.AllowEdit = False
         ᝏᙂ.AutoSize = True
-        ᝏᙂ.Shape.Color = Color.White
-        ᝏᙂ.Shape.Pen.Color = Color.Black
+        ᝏᙂ.Shape.Color = System.Drawing.Color.White
+        ᝏᙂ.Shape.Pen.Color = System.Drawing.Color.Black
         ᝏᙂ.Shape.Transparent = False
-        ᝏᙂ.Shape.Font.Color = Color.Black
+        ᝏᙂ.Shape.Font.Color = System.Drawing.Color.Black
         ᝏᙂ.Shape.Font.Name = "MS SansSerif"
         ᝏᙂ.Shape.Font.Size = 8
         ᝏᙂ.Shape.Font.Bold = False
@@ -272,7 +272,7 @@ ShowGridError:
         ᝏᙂ.Shape.CustomPosition = True
         ᝏᙂ.Callout.Visible = True
         ᝏᙂ.Callout.Arrow.Visible = True
-        ᝏᙂ.Callout.Arrow.Color = Color.Black
+        ᝏᙂ.Callout.Arrow.Color = System.Drawing.Color.Black
         ᝏᙂ.Callout.Visible = False
         ᝏᙂ.Active = False
         ᝏᙂ.Left = TChart1.Left
@@ -303,7 +303,7 @@ ShowGridError:
             ' box holds a 1-based number, while points are 0-based.
             Points1.Item(aia).Color = ᡠ(aia)
             NewPoint = CInt(ToolStripTextBox2.Text) - 1
-            Points1.Item(NewPoint).Color = Color.Red
+            Points1.Item(NewPoint).Color = System.Drawing.Color.Red
             aia = NewPoint
 
         End If
@@ -334,7 +334,7 @@ ShowGridError:
         Points1.Item(aia).Color = ᡠ(aia)
         Dim NewPoint As Long
         NewPoint = e.Row - 1
-        Points1.Item(NewPoint).Color = Color.Red
+        Points1.Item(NewPoint).Color = System.Drawing.Color.Red
         aia = NewPoint
 
 UpDownList1Error:
@@ -361,7 +361,7 @@ UpDownList1Error:
 
     Private Sub TChart1_ClickSeries(ByVal sender As Object, ByVal series As Steema.TeeChart.Styles.Series, ByVal valueIndex As Integer, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.ClickSeries
         aka = True
-        PointLabel(valueIndex, e.X, e.Y)
+        PlotAnnotatePoint(valueIndex, e.X, e.Y)
 
 
     End Sub
@@ -369,11 +369,11 @@ UpDownList1Error:
     Private Sub TChart1_GetAxisLabel(ByVal sender As Object, ByVal e As Steema.TeeChart.GetAxisLabelEventArgs) Handles TChart1.GetAxisLabel
         If CType(sender, Steema.TeeChart.Axis) Is TChart1.Axes.Bottom Then
 
-            ' Bottom-axis label k comes from ᙤᙂ(k + 1), so ᙤᙂ is used from index 1. Indexes at or
-            ' beyond ᙦᙂ keep their default text.
-            For k As Integer = 0 To ᙦᙂ - 1
+            ' Bottom-axis label k comes from GraphX(k + 1), so GraphX is used from index 1. Indexes at or
+            ' beyond NumSymbols keep their default text.
+            For k As Integer = 0 To NumSymbols - 1
                 If e.ValueIndex = k Then
-                    e.LabelText = ᙤᙂ(k + 1)
+                    e.LabelText = GraphX(k + 1)
                 End If
             Next k
 
@@ -383,8 +383,8 @@ UpDownList1Error:
     Private Sub TChart1_GetLegendText(ByVal sender As Object, ByVal e As Steema.TeeChart.GetLegendTextEventArgs) Handles TChart1.GetLegendText
 
         ' The Single quotient is rounded to the nearest integer index, with halves going to even.
-        ' For example, ᙦᙂ = 10 and Index 7 give 1.7, which reads ᡮ(2).
-        e.Text = ᡮ(e.Index / ᙦᙂ + 1)
+        ' For example, NumSymbols = 10 and Index 7 give 1.7, which reads GraphSample(2).
+        e.Text = GraphSample(e.Index / NumSymbols + 1)
     End Sub
 
     Private Sub TChart1_GetNextAxisLabel(ByVal sender As Object, ByVal e As Steema.TeeChart.GetNextAxisLabelEventArgs) Handles TChart1.GetNextAxisLabel
@@ -413,7 +413,7 @@ UpDownList1Error:
                     ' A selected text box is not removed. Its border and fill are hidden and ᢚ(ᢢ)
                     ' is cleared before the objects are compacted.
                     akc(ᢢ).Shape.Pen.Visible = True
-                    akc(ᢢ).Shape.Pen.Color = Color.Black
+                    akc(ᢢ).Shape.Pen.Color = System.Drawing.Color.Black
                     akc(ᢢ).Shape.Pen.Visible = False
                     akc(ᢢ).Shape.Transparent = True
                     ᢡ = False

@@ -334,7 +334,7 @@ err_Renamed:
     ''' </summary>
     Private Sub Points1_ClickPointer(ByVal ByValsender As Steema.TeeChart.Styles.CustomPoint, ByVal c As Integer, ByVal y1 As Integer, ByVal y2 As Integer) Handles Points1.ClickPointer
         Dragging = True
-        Points1_MousePress(c, y1, y2)
+        PlotAnnotatePoint(c, y1, y2)
 
     End Sub
 

@@ -30,7 +30,7 @@ Partial Public Class Spider
         Call GetColumns()
         Call GetGraphCoords()
 
-        ThisTitle = Title11
+        Title = Title11
 
         ThisGraphType = GraphType
         ' ThisGraphType defaults to GraphType, so any name not listed passes through unchanged.
@@ -99,12 +99,12 @@ Show:
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ZaldeTo.Click
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         ' Items 5 to 9 act as mutually exclusive options. Only the checked one sets the border
         ' size.
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
 
@@ -119,7 +119,7 @@ Show:
 
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 1
@@ -222,8 +222,8 @@ Show:
         ' keep their old values until the points are added below.
         Select Case hide100
             Case False
-                Lymax = ymax
-                Lymin = ymin
+                Lymax = YMax1
+                Lymin = YMin1
                 Lxmax = xmax
                 Lxmin = xmin
             Case InitScale
@@ -357,7 +357,7 @@ Show:
 
         LCount = 0
 
-        DrawLine3.Pen.Color = DrawLineColor
+        DrawLine3.Pen.Color = LineColor
         DrawLine3.Pen.Width = 1
         DrawLine3.Active = True
         ' The joined lines cannot be selected, and with EnableDraw off the mouse cannot add new
@@ -395,23 +395,23 @@ Show:
     End Sub
 
     Public Sub ConvertSymbol(ByRef i As Integer)
-        ' Codes outside 1 to 12 become 5. Symbol3 is always the code plus 32, for example 1 gives
+        ' Codes outside 1 to 12 become 5. tempArray is always the code plus 32, for example 1 gives
         ' 33 and 12 gives 44, so an out-of-range code ends up as 37.
-        If Symbol1(i) < 1 Or Symbol1(i) > 12 Then Symbol1(i) = 5
-        If Symbol1(i) = 1 Then Symbol3(i) = 33
-        If Symbol1(i) = 2 Then Symbol3(i) = 34
-        If Symbol1(i) = 3 Then Symbol3(i) = 35
-        If Symbol1(i) = 4 Then Symbol3(i) = 36
-        If Symbol1(i) = 5 Then Symbol3(i) = 37
-        If Symbol1(i) = 6 Then Symbol3(i) = 38
-        If Symbol1(i) = 7 Then Symbol3(i) = 39
-        If Symbol1(i) = 8 Then Symbol3(i) = 40
-        If Symbol1(i) = 9 Then Symbol3(i) = 41
-        If Symbol1(i) = 10 Then Symbol3(i) = 42
-        If Symbol1(i) = 11 Then Symbol3(i) = 43
-        If Symbol1(i) = 12 Then Symbol3(i) = 44
-        If Symbol1(i) = 13 Then Symbol3(i) = 45
-        If Symbol1(i) = 14 Then Symbol3(i) = 46
+        If Graphsymbol(i) < 1 Or Graphsymbol(i) > 12 Then Graphsymbol(i) = 5
+        If Graphsymbol(i) = 1 Then tempArray(i) = 33
+        If Graphsymbol(i) = 2 Then tempArray(i) = 34
+        If Graphsymbol(i) = 3 Then tempArray(i) = 35
+        If Graphsymbol(i) = 4 Then tempArray(i) = 36
+        If Graphsymbol(i) = 5 Then tempArray(i) = 37
+        If Graphsymbol(i) = 6 Then tempArray(i) = 38
+        If Graphsymbol(i) = 7 Then tempArray(i) = 39
+        If Graphsymbol(i) = 8 Then tempArray(i) = 40
+        If Graphsymbol(i) = 9 Then tempArray(i) = 41
+        If Graphsymbol(i) = 10 Then tempArray(i) = 42
+        If Graphsymbol(i) = 11 Then tempArray(i) = 43
+        If Graphsymbol(i) = 12 Then tempArray(i) = 44
+        If Graphsymbol(i) = 13 Then tempArray(i) = 45
+        If Graphsymbol(i) = 14 Then tempArray(i) = 46
     End Sub
 
     Public Sub ConvertColors(ByRef I As Integer)
@@ -446,12 +446,12 @@ Show:
     End Sub
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
-        DIsplayTitle1()
+        DeleteAllDrawing()
 
     End Sub
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton2.Click
-        DisplayGctDistrib1()
+        UndoDraw1()
     End Sub
 
     Private Sub ToolStripButton3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton3.Click

@@ -39,7 +39,7 @@ Partial Public Class Spider
     Dim Undo As Integer
     Dim SelectionNumber As Integer
     Dim IncRec As Boolean
-    Dim PlotXY As Boolean
+    Dim PlotXYFlag As Boolean
     Dim PointerMode As Boolean
     Dim PointNumber As Integer
     Dim SymbolChange As Boolean
@@ -63,6 +63,22 @@ Partial Public Class Spider
     ''' The array is used 1-based, with AnnoNum as the index of the newest annotation.
     ''' </summary>
     Dim Rectang() As RectangleTool
+    Dim ThisGraphType As String
+    Dim ColorSelect1, CreateLine1, GradientColor1, MilonitCat1, ShowMeanVal, LineFit1, ShowStDev1, MeanVal1, PlaneEven1, MoveSymb1, IAct1, IAct2, CirSym1, SquareSym1, TriaSym1, StarSym1, CrossSym1, XSym1 As Boolean
+    Dim Color8() As Long
+    Dim hide100 As Boolean
+    Dim Lxmax, Lxmin, Lymax, Lymin As Double
+    Dim Xcoord2(), Ycoord2() As Single
+    Dim PointColor1() As Color
+    Dim PointStyle1() As Integer
+    Dim TitleFontBold, TitleFontItalic, TitleFontUnderline, TitleFontStrikeOut As Boolean
+    Dim NumSymb2 As Integer
+    Dim SYMBORD(), SYMBORD2() As Integer
+    Dim SymbDescTT2() As String
+    Dim COLORREFB3() As Color
+    Dim Ser() As Steema.TeeChart.Styles.Points
+    Dim USE_MAXMIN999_ As Boolean
+    Dim xminmaxN, xminN, xmaxN, yminN, ymaxN As Single
 
     Private Sub ToolStripButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
         Call BoxDraw1()
@@ -165,7 +181,7 @@ cancelundo1:
         FillLine = False
         AddLine = False
         RemoveText = False
-        PlotXY = False
+        PlotXYFlag = False
         LineDrawn = False
         TextSet = False
         IncRec = False
@@ -253,21 +269,23 @@ cancelfont:
         On Error GoTo cancelgraph
         Dim y As Integer
         Dim Y1 As Single, W1 As Integer
-        ' GraphX and GraphX1 are fixed at 0 to 100, so Dividend must not exceed 100. tempstring
-        ' must already hold at least Dividend by TotalSamples entries.
+        ' GraphX, GraphX1 and arSpider hold elements 0 to 100, so NumSymbols must not exceed 100.
+        ' arSpider and asSpider_Element are the table and element names that NormSpider and LogPlot read.
         ReDim Preserve GraphX(100)
         ReDim Preserve GraphX1(100)
-        For W1 = 1 To TotalSamples
-            For y = 1 To Dividend 'Horizontal RESET
+        ReDim arSpider(100, NumRecords)
+        asSpider_Element = GraphX
+        For W1 = 1 To NumRecords
+            For y = 1 To NumSymbols 'Horizontal RESET
                 GraphX1(y) = SpiderCol(y)
                 GraphX(y) = SpiderX1(y)
                 ' The column entry is text, and Val turns it into the DataB column index, so "42"
                 ' gives 42. An empty label stores 0 instead of a data value.
                 Y1 = Val(GraphX1(y))
                 If SpiderX1(y) <> "" Then
-                    tempstring(y, W1) = Val(DataB(Y1, W1))
+                    arSpider(y, W1) = Val(DataB(Y1, W1))
                 Else
-                    tempstring(y, W1) = 0
+                    arSpider(y, W1) = 0
                 End If
             Next y
 
@@ -275,14 +293,14 @@ cancelfont:
             ' filled here.
             ReDim Preserve SymbolColor(W1)
             ReDim Preserve SymbolColor1(W1)
-            ReDim Preserve Graphsymbol(W1)
+            ReDim Preserve Graphsymbol(W1), tempArray(W1)
             ReDim Preserve GraphSample(W1)
             ReDim Preserve SampleName(W1)
             ConvertColors(W1)
             ' FromOle reads the value as an OLE colour with red in the low byte, so 255 gives pure
             ' red. The Long must fit in an Integer, or the conversion fails and the handler ends
             ' the sub.
-            SymbolColor1(W1) = ColorTranslator.FromOle(drivecol(W1))
+            SymbolColor1(W1) = ColorTranslator.FromOle(Color8(W1))
             SampleName(W1) = DataB(NameCol, W1)
             Graphsymbol(W1) = Symbol(W1)
             ' With no sample column, column 0 is blanked so GraphSample gets an empty string.
@@ -467,7 +485,7 @@ cancelfont:
         FillLine = False
         AddLine = False
         RemoveText = False
-        PlotXY = False
+        PlotXYFlag = False
         LineDrawn = False
         TextSet = False
         IncRec = False

@@ -13,10 +13,10 @@ Partial Public Class Spider
             CancelSelect = 0
             Exit Sub
         End If
-        MyAnnotationTool.Active = False
+        ᝏᙂ.Active = False
         ' The colour box is hidden in this dialog, so the axis title colour comes from
-        ' FontDrawColor, which the diagram colour handler sets.
-        AxesTFDrawColor = FontDrawColor
+        ' LabelColor, which the diagram colour handler sets.
+        AxesTFontColor = LabelColor
         AxesTFont1 = FontDialog1.Font.Name
         AxesTFontSize1 = FontDialog1.Font.Size
         AxesTFontItalic1 = FontDialog1.Font.Italic
@@ -25,7 +25,7 @@ Partial Public Class Spider
         AxesTFontStrikeOut1 = FontDialog1.Font.Strikeout
         ' Colours are kept in two forms: a Color for drawing, and an OLE integer from
         ' ColorTranslator.ToOle.
-        AxesTFontColor1 = ColorTranslator.ToOle(AxesTFDrawColor)
+        AxesTFontColor1 = ColorTranslator.ToOle(AxesTFontColor)
         InitXY()
         Call GetGraphType()
         Exit Sub
@@ -43,16 +43,16 @@ bye:
             Exit Sub
         End If
         ' Any point callout is turned off before the diagram is rebuilt with the new fonts.
-        MyAnnotationTool.Active = False
+        ᝏᙂ.Active = False
 
-        AxesFDrawColor = FontDialog1.Color
+        AxesFontColor = FontDialog1.Color
         AxesFont1 = FontDialog1.Font.Name
         AxesFontSize1 = FontDialog1.Font.Size
         AxesFontBold1 = FontDialog1.Font.Bold
         AxesFontItalic1 = FontDialog1.Font.Italic
         AxesFontUnderline1 = FontDialog1.Font.Underline
         AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
-        AxesFontColor1 = ColorTranslator.ToOle(FontDrawColor)
+        AxesFontColor1 = ColorTranslator.ToOle(LabelColor)
         'Axes labels
 
         Points1.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
@@ -78,9 +78,9 @@ bye:
 
         'Axes labels
 
-        Points1.Chart.Axes.Bottom.Labels.Font.Color = FontDrawColor
-        Points1.Chart.Axes.Right.Labels.Font.Color = FontDrawColor
-        Points1.Chart.Axes.Left.Labels.Font.Color = FontDrawColor
+        Points1.Chart.Axes.Bottom.Labels.Font.Color = LabelColor
+        Points1.Chart.Axes.Right.Labels.Font.Color = LabelColor
+        Points1.Chart.Axes.Left.Labels.Font.Color = LabelColor
         InitXY()
         Call GetGraphType()
         Exit Sub
@@ -96,10 +96,10 @@ bye:
             CancelSelect = 0
             Exit Sub
         End If
-        ' Both the OLE integer and the Color form of the chosen colour are kept. FontDrawColor is
+        ' Both the OLE integer and the Color form of the chosen colour are kept. LabelColor is
         ' what the axes font handlers read.
         DefaultColor = ColorTranslator.ToOle(ColorDialog1.Color)
-        FontDrawColor = ColorDialog1.Color
+        LabelColor = ColorDialog1.Color
         InitXY()
         Call GetGraphType()
         Exit Sub
@@ -113,9 +113,9 @@ bye:
 
     Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTitleToolStripMenuItem.Click
         On Error GoTo bye
-        ' Title11 is the copy the SetTitle dialog works on. It is written back to Title110 only
+        ' Title11 is the copy the SetTitle dialog works on. It is written back to Title only
         ' after both dialogs have been shown.
-        Title11 = Title110
+        Title11 = Title
         SetTitle.ShowDialog()
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -134,15 +134,15 @@ bye:
         TitleFontItalic1 = FontDialog1.Font.Italic
         TitleFontUnderline1 = FontDialog1.Font.Underline
         TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+        Module1.TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
         TitleFont = FontDialog1.Font.Name
         TitleFontSize = FontDialog1.Font.Size
         TitleFontBold = FontDialog1.Font.Bold
         TitleFontItalic = FontDialog1.Font.Italic
         TitleFontUnderline = FontDialog1.Font.Underline
         TitleFontStrikeOut = FontDialog1.Font.Strikeout
-        TitleFDrawColor = FontDialog1.Color
-        Title110 = Title11
+        TitleFontColor = FontDialog1.Color
+        Title = Title11
 
         ' These diagram names set the header through TChart1.Chart.Header and force it visible.
         ' All other diagrams go through PlotTitle, which also centres the text.
@@ -156,8 +156,8 @@ bye:
             TChart1.Chart.Header.Font.Bold = TitleFontBold1
             TChart1.Chart.Header.Font.Italic = TitleFontItalic1
             TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
-            TChart1.Chart.Header.Font.Color = TitleFDrawColor
-            TChart1.Chart.Header.Text = Title110
+            TChart1.Chart.Header.Font.Color = TitleFontColor
+            TChart1.Chart.Header.Text = Title
         Else
             Call PlotTitle()
 
@@ -175,7 +175,7 @@ bye:
         Dim Plotstring6 As String
         Dim i As Long
         i = 0
-        PointsCount3a = 0.0#
+        NumSymbols = 0.0#
         Delimiter1 = vbTab
 
         ' FileMode.Open requires the file to exist. A missing file raises an error, which jumps to
@@ -190,7 +190,7 @@ bye:
         Plotstring6 = myReader.ReadLine()
 
         ' Lines are taken in pairs: first the X label, then the Y value. i starts at 1, so
-        ' SpiderX1 and SpiderY1 must already hold at least PointsCount3a + 1 slots; an index past
+        ' SpiderX1 and f1SpiderL must already hold at least NumSymbols + 1 slots; an index past
         ' the end jumps to bye.
         While Not myReader.EndOfStream
             Plotstring6 = myReader.ReadLine
@@ -203,8 +203,8 @@ bye:
             Plotstring6 = Replace(Plotstring6, vbTab, "")
             ' Val reads only the leading numeric part with a period as the decimal point.
             ' "12.5abc" gives 12.5, and text with no leading number gives 0.
-            SpiderY1(i) = Val(Plotstring6)
-            PointsCount3a = PointsCount3a + 1
+            f1SpiderL(i) = Val(Plotstring6)
+            NumSymbols = NumSymbols + 1
         End While
 
         'Close the text file
@@ -228,10 +228,10 @@ bye:
         TChart1.Header.Font.Strikeout = TitleFontStrikeOut
 
 
-        ' The header colour comes from TitleFDrawColor, the Color form that the title handler
+        ' The header colour comes from TitleFontColor, the Color form that the title handler
         ' saves from the dialog.
-        TChart1.Header.Font.Color = TitleFDrawColor
-        TChart1.Header.Text = Title110
+        TChart1.Header.Font.Color = TitleFontColor
+        TChart1.Header.Text = Title
         TChart1.Header.TextAlign = StringAlignment.Center
         Exit Sub
 bye:
@@ -244,21 +244,21 @@ bye:
 
         ' Borderstyle1 is copied after the dialog closes, so whatever the dialog left in it
         ' becomes the active style.
-        Borderstyle = Borderstyle1
+        TitleStyle1 = Borderstyle1
         Call InitXY()
         Call GetGraphType()
     End Sub
 
     Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
-        MyAnnotationTool.Active = False
-        ' The menu check mark and TickMarksChecked are always flipped together, so they stay
+        ᝏᙂ.Active = False
+        ' The menu check mark and TickMarks are always flipped together, so they stay
         ' equal.
         If TickMarksToolStripMenuItem.Checked = True Then
             TickMarksToolStripMenuItem.Checked = False
-            TickMarksChecked = False
+            TickMarks = False
         Else
             TickMarksToolStripMenuItem.Checked = True
-            TickMarksChecked = True
+            TickMarks = True
 
         End If
         Call InitXY()
@@ -270,12 +270,12 @@ bye:
     End Sub
 
     Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
-        ' The menu check mark and ShowGridLines are flipped together, so they stay equal.
+        ' The menu check mark and GridCheck1 are flipped together, so they stay equal.
         If ShowGridToolStripMenuItem.Checked = True Then
             ShowGridToolStripMenuItem.Checked = False
-            ShowGridLines = False
+            GridCheck1 = False
         Else
-            ShowGridLines = True
+            GridCheck1 = True
             ShowGridToolStripMenuItem.Checked = True
 
         End If
@@ -288,7 +288,7 @@ bye:
         ' redraws through GetPlotType, not GetGraphType.
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = True
         ToolStripMenuItem9.Checked = False
 
@@ -299,7 +299,7 @@ bye:
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = True
 
@@ -325,7 +325,7 @@ bye:
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = True
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
 
@@ -339,7 +339,7 @@ bye:
 
         ' The dialog's choices are copied into the working symbol settings without checking
         ' whether it was cancelled.
-        SymbolSolid2 = SymbolSolid
+        SolidSymbol = SymbolSolid
         SymbSize = SymbSize1
         Call InitXY()
         Call GetGraphType()
@@ -366,7 +366,7 @@ bye:
 
         SymbolDesc.ShowDialog()
 
-        SymbolSolid2 = SymbolSolid
+        SolidSymbol = SymbolSolid
         SymbSize = SymbSize1
         Call InitXY()
         Call GetGraphType()
@@ -390,8 +390,8 @@ bye:
         If SampleToolStripMenuItem.Checked = True Then
             NumSymb2 = 0
             ' Index 0 of the target arrays is never filled. Source index k lands at k + 1, so
-            ' NumSpid = 3 gives NumSymb2 = 4 and filled slots 1 to 4.
-            For k = 0 To NumSpid
+            ' NumRecords = 3 gives NumSymb2 = 4 and filled slots 1 to 4.
+            For k = 0 To NumRecords
                 NumSymb2 = NumSymb2 + 1
                 ' The arrays grow by one on every pass, and Preserve keeps the entries already
                 ' copied.
@@ -399,32 +399,28 @@ bye:
                 ReDim Preserve SYMBORD(NumSymb2)
                 ReDim Preserve SymbDescTT2(NumSymb2)
                 ReDim Preserve COLORREFB3(NumSymb2)
-                SYMBORD(NumSymb2) = COLORREFB1(k)
-                SYMBORD2(NumSymb2) = COLORREFB1(k)
-                SymbDescTT2(NumSymb2) = SAMPLENO1(k)
-                COLORREFB3(NumSymb2) = COLORREFB2(k)
+                SYMBORD(NumSymb2) = tempArray(k)
+                SYMBORD2(NumSymb2) = tempArray(k)
+                SymbDescTT2(NumSymb2) = GraphSample(k)
+                COLORREFB3(NumSymb2) = SymbolColor1(k)
             Next k
         ElseIf RocknameToolStripMenuItem.Checked = True Then
             NumSymb2 = 0
-            For k = 0 To NumSpid
+            For k = 0 To NumRecords
                 NumSymb2 = NumSymb2 + 1
                 ReDim Preserve SYMBORD2(NumSymb2)
                 ReDim Preserve SYMBORD(NumSymb2)
                 ReDim Preserve SymbDescTT2(NumSymb2)
                 ReDim Preserve COLORREFB3(NumSymb2)
-                SYMBORD(NumSymb2) = COLORREFB1(k)
-                SYMBORD2(NumSymb2) = COLORREFB1(k)
-                SymbDescTT2(NumSymb2) = rocknameTT(k)
-                COLORREFB3(NumSymb2) = COLORREFB2(k)
+                SYMBORD(NumSymb2) = tempArray(k)
+                SYMBORD2(NumSymb2) = tempArray(k)
+                SymbDescTT2(NumSymb2) = SampleName(k)
+                COLORREFB3(NumSymb2) = SymbolColor1(k)
             Next k
         End If
         Exit Sub
 bye:
         Cursor.Current = Cursors.Default
-    End Sub
-
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
     End Sub
 
     Sub DisplaySymbols()
@@ -497,7 +493,7 @@ bye:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        Call ClearAll()
+        Call DeleteAllDrawing()
     End Sub
 
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
@@ -599,29 +595,29 @@ bye:
         On Error GoTo bye
         Dim samplen1 As String
         Dim sampleng As String
-        If xyClick = True Then
+        If ChangeMarks = True Then
             Dim ptgroup As Single
             ' Maps a zero-based point index to a one-based group, assuming each group holds
-            ' PointsCount3a points. For example, with 10 points per group, iii = 23 gives 23 / 10
+            ' NumSymbols points. For example, with 10 points per group, iii = 23 gives 23 / 10
             ' + 1 = 3.3, which Fix truncates to group 3.
-            ptgroup = iii / PointsCount3a + 1
+            ptgroup = iii / NumSymbols + 1
             ptgroup = Fix(ptgroup)
 
-            samplen1 = SAMPLENO1(ptgroup)
+            samplen1 = GraphSample(ptgroup)
             ' The same group number is computed again here and shown as text next to the sample
-            ' number taken from SAMPLENO1.
-            ptgroup = iii / PointsCount3a + 1
+            ' number taken from GraphSample.
+            ptgroup = iii / NumSymbols + 1
             ptgroup = Fix(ptgroup)
             sampleng = CStr(ptgroup)
             ' Argument {2} is vbCrLf, which splits the callout text into two lines.
-            MyAnnotationTool.Text = String.Format("Point Group: {0} {2}Sample #: {1} {2}", sampleng, samplen1, vbCrLf)
-            MyAnnotationTool.Shape.AutoSize = True
-            MyAnnotationTool.TextAlign = StringAlignment.Near
-            MyAnnotationTool.Shape.Color = Color.White
-            MyAnnotationTool.Shape.Transparency = 0
-            MyAnnotationTool.Callout.ArrowHead = Steema.TeeChart.Styles.ArrowHeadStyles.Line
-            MyAnnotationTool.Active = True
-            With MyAnnotationTool.Callout
+            ᝏᙂ.Text = String.Format("Point Group: {0} {2}Sample #: {1} {2}", sampleng, samplen1, vbCrLf)
+            ᝏᙂ.Shape.AutoSize = True
+            ᝏᙂ.TextAlign = StringAlignment.Near
+            ᝏᙂ.Shape.Color = System.Drawing.Color.White
+            ᝏᙂ.Shape.Transparency = 0
+            ᝏᙂ.Callout.ArrowHead = Steema.TeeChart.Styles.ArrowHeadStyles.Line
+            ᝏᙂ.Active = True
+            With ᝏᙂ.Callout
                 .Visible = True
                 ' ii10 and KCODE are used directly as the callout's X and Y positions.
                 .XPosition = ii10
@@ -630,8 +626,8 @@ bye:
             End With
         Else
             ' When xyClick is off, the callout is hidden and its position reset to the origin.
-            MyAnnotationTool.Active = False
-            With MyAnnotationTool.Callout
+            ᝏᙂ.Active = False
+            With ᝏᙂ.Callout
                 .Visible = False
                 .XPosition = 0
                 .YPosition = 0

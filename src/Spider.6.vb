@@ -32,7 +32,7 @@ Partial Public Class Spider
     Dim TitleFontColor As Color
     Dim TitleX1 As Single
     Dim TitleY5 As Single
-    Dim AxisTitles() As String
+    Dim AxisTitles(4) As String
     Dim LabelColor As Color
     Dim DisplayLabels As Boolean
     Dim TickMarks As Boolean
@@ -423,7 +423,7 @@ DoNothing:
             Points1.Marks.Style = MarksStyles.Label
             CType(Points1.Marks, TeeChart.Drawing.Shape).Transparent = True
             Points1.Marks.Arrow.Visible = True
-            Points1.Marks.Arrow.Color = Color.Black
+            Points1.Marks.Arrow.Color = System.Drawing.Color.Black
         Else
             CType(Points1.Marks, TeeChart.Drawing.Shape).Visible = False
         End If
@@ -456,7 +456,7 @@ DoNothing:
         CurFlag = False
 
         FontColor = ColorTranslator.FromOle(CInt(FontColor1))
-        PlotForeColor = Color.Black
+        PlotForeColor = System.Drawing.Color.Black
 
         FormPrinting = False
 
@@ -550,7 +550,7 @@ DoNothing:
         If (TitleFontStrikeOut1 = True) Then
             FontStyle2 = FontStyle2 Or FontStyle.Strikeout
         End If
-        TitleFontColor = ColorTranslator.FromOle(CInt(TitleFontColor1))
+        TitleFontColor = ColorTranslator.FromOle(CInt(Module1.TitleFontColor1))
 
         ScaleFontSize = New Font("Symbol", 8, FontStyle2, GraphicsUnit.Pixel)  'Print Log symbols
 

@@ -11,7 +11,7 @@ Partial Public Class Spider
         Dim I1 As Integer
         DrawLine1.EnableDraw = False
         For I1 = 1 To 20
-            LiN(i).Active = False
+            RectTool(i).Active = False
         Next I1
         ' Lines drawn by these tools for a previous diagram would otherwise stay on top of the new
         ' plot.
@@ -43,10 +43,10 @@ Partial Public Class Spider
         Ser(i).Chart.Axes.Right.Labels.Font.Strikeout = AxesFontStrikeOut1
         Ser(i).Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
         Ser(i).Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
-        Ser(i).Chart.Axes.Bottom.Labels.Font.Color = BorderC
-        Ser(i).Chart.Axes.Right.Labels.Font.Color = BorderC
-        Ser(i).Chart.Axes.Left.Labels.Font.Color = BorderC
-        Ser(i).Chart.Axes.Top.Labels.Font.Color = BorderC
+        Ser(i).Chart.Axes.Bottom.Labels.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Right.Labels.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Left.Labels.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Top.Labels.Font.Color = Lab_Color
 
         'Axis titles
         Ser(i).Chart.Axes.Bottom.Title.Font.Name = AxesTFont1
@@ -73,10 +73,10 @@ Partial Public Class Spider
         Ser(i).Chart.Axes.Right.Title.Font.Strikeout = AxesTFontStrikeOut1
         Ser(i).Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         Ser(i).Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
-        Ser(i).Chart.Axes.Bottom.Title.Font.Color = BorderC
-        Ser(i).Chart.Axes.Right.Title.Font.Color = BorderC
-        Ser(i).Chart.Axes.Left.Title.Font.Color = BorderC
-        Ser(i).Chart.Axes.Top.Title.Font.Color = BorderC
+        Ser(i).Chart.Axes.Bottom.Title.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Right.Title.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Left.Title.Font.Color = Lab_Color
+        Ser(i).Chart.Axes.Top.Title.Font.Color = Lab_Color
         Ser(i).Chart.Axes.Bottom.Title.AutoSize = True
         Ser(i).Chart.Axes.Right.Title.AutoSize = True
         Ser(i).Chart.Axes.Left.Title.AutoSize = True
@@ -85,22 +85,22 @@ Partial Public Class Spider
         Dim iii As Integer
         ' The symbol is a quarter of SymbolSize. CShort rounds halves to the even number, so 10
         ' gives 2 (2.5) and 14 gives 4 (3.5). A quotient above 32767 raises an OverflowException.
-        iii = CShort(SymbolSize / 4)
+        iii = CShort(SymbSize1 / 4)
         Ser(i).Pointer.HorizSize = iii
         Ser(i).Pointer.VertSize = iii
         Ser(i).Pointer.Visible = True
-        If SymbolFilled = True Then
+        If SymbFill1 = True Then
             Ser(i).Pointer.Brush.Visible = True
         Else
             ' With the brush hidden, only the outline of each symbol is drawn, so symbols appear
             ' hollow.
             Ser(i).Pointer.Brush.Visible = False
-            Ser(i).Pointer.Brush.ForegroundColor = Color.Black
+            Ser(i).Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
-        Ser(i).Chart.Axes.Bottom.AxisPen.Color = BorderC
-        Ser(i).Chart.Axes.Left.AxisPen.Color = BorderC
-        Ser(i).Chart.Axes.Right.AxisPen.Color = BorderC
-        Ser(i).Chart.Axes.Top.AxisPen.Color = BorderC
+        Ser(i).Chart.Axes.Bottom.AxisPen.Color = Lab_Color
+        Ser(i).Chart.Axes.Left.AxisPen.Color = Lab_Color
+        Ser(i).Chart.Axes.Right.AxisPen.Color = Lab_Color
+        Ser(i).Chart.Axes.Top.AxisPen.Color = Lab_Color
         Ser(i).Chart.Axes.Left.Ticks.Length = 7
         Ser(i).Chart.Axes.Right.Ticks.Length = 7
         Ser(i).Chart.Axes.Bottom.Ticks.Length = 7
@@ -109,14 +109,14 @@ Partial Public Class Spider
         Ser(i).Chart.Axes.Right.Ticks.Width = 1
         Ser(i).Chart.Axes.Bottom.Ticks.Width = 1
         Ser(i).Chart.Axes.Top.Ticks.Width = 1
-        Ser(i).Chart.Axes.Bottom.Ticks.Color = BorderC
-        Ser(i).Chart.Axes.Left.Ticks.Color = BorderC
-        Ser(i).Chart.Axes.Right.Ticks.Color = BorderC
-        Ser(i).Chart.Axes.Top.Ticks.Color = BorderC
-        Ser(i).Chart.Axes.Bottom.MinorTicks.Color = BorderC
-        Ser(i).Chart.Axes.Left.MinorTicks.Color = BorderC
-        Ser(i).Chart.Axes.Right.MinorTicks.Color = BorderC
-        Ser(i).Chart.Axes.Top.MinorTicks.Color = BorderC
+        Ser(i).Chart.Axes.Bottom.Ticks.Color = Lab_Color
+        Ser(i).Chart.Axes.Left.Ticks.Color = Lab_Color
+        Ser(i).Chart.Axes.Right.Ticks.Color = Lab_Color
+        Ser(i).Chart.Axes.Top.Ticks.Color = Lab_Color
+        Ser(i).Chart.Axes.Bottom.MinorTicks.Color = Lab_Color
+        Ser(i).Chart.Axes.Left.MinorTicks.Color = Lab_Color
+        Ser(i).Chart.Axes.Right.MinorTicks.Color = Lab_Color
+        Ser(i).Chart.Axes.Top.MinorTicks.Color = Lab_Color
 
         ' The top axis never shows labels, even when tick marks are on; only its ticks follow the
         ' menu.
@@ -159,8 +159,8 @@ Partial Public Class Spider
         Ser(i).Chart.Axes.Right.AxisPen.Width = BordSize1
         Ser(i).Chart.Axes.Left.AxisPen.Width = BordSize1
         Ser(i).Chart.Axes.Top.AxisPen.Width = BordSize1
-        ' Any AxesT other than 1, 2 or 3 leaves axis visibility as the previous diagram set it.
-        Select Case AxesT
+        ' Any TitleStyle1 other than 1, 2 or 3 leaves axis visibility as the previous diagram set it.
+        Select Case TitleStyle1
             Case 1
                 Ser(i).Chart.Axes.Right.Visible = False
                 Ser(i).Chart.Axes.Bottom.Visible = True
@@ -179,7 +179,7 @@ Partial Public Class Spider
         End Select
 
         'Grids
-        Select Case Grid
+        Select Case GridCheck1
             Case False
                 Ser(i).Chart.Axes.Bottom.Grid.Visible = False
                 Ser(i).Chart.Axes.Left.Grid.Visible = False
@@ -192,23 +192,23 @@ Partial Public Class Spider
         Ser(i).Visible = True
 
         'Headers
-        If TypePlot = "LogLog" Or TypePlot = "Y+Nb vs Rb, Pearce et al, 1984" Or TypePlot = "Y vs Nb, Pearce et al, 1984" Or TypePlot = "Ta+Yb vs Rb, Pearce et al, 1984" Or TypePlot = "Yb vs Ta, Pearce et al, 1984" Or TypePlot = "Nb/Y-Zr/TiO2-Winchester and Floyd 1977" Then
+        If Template1 = "LogLog" Or Template1 = "Y+Nb vs Rb, Pearce et al, 1984" Or Template1 = "Y vs Nb, Pearce et al, 1984" Or Template1 = "Ta+Yb vs Rb, Pearce et al, 1984" Or Template1 = "Yb vs Ta, Pearce et al, 1984" Or Template1 = "Nb/Y-Zr/TiO2-Winchester and Floyd 1977" Then
             TChart1.Chart.Header.Visible = True
             TChart1.Chart.Header.Font.Name = "Arial"
             TChart1.Chart.Header.Font.Size() = 8
             TChart1.Chart.Header.Font.Bold = TitleFontBold1
             TChart1.Chart.Header.Font.Italic = TitleFontItalic1
             TChart1.Chart.Header.Font.Underline = TitleFontUnderline1
-            TChart1.Chart.Header.Font.Color = TitleTC
-            TChart1.Chart.Header.Text = TitleT
+            TChart1.Chart.Header.Font.Color = TitleFontColor1
+            TChart1.Chart.Header.Text = Title1
         Else
             ' Visible is not changed here, so only the text is cleared.
             TChart1.Chart.Header.Text = ""
         End If
 
-        Ser(i).Chart.Axes.Bottom.Title.Text = AxesTitleX(1)
-        Ser(i).Chart.Axes.Left.Title.Text = AxesTitleX(2)
-        Select Case TypePlot
+        Ser(i).Chart.Axes.Bottom.Title.Text = XYZLabel1(1)
+        Ser(i).Chart.Axes.Left.Title.Text = XYZLabel1(2)
+        Select Case Template1
             Case "LogLog"
                 Ser(i).Chart.Axes.Bottom.Logarithmic = True
                 Ser(i).Chart.Axes.Right.Logarithmic = True

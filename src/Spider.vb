@@ -206,12 +206,12 @@ Partial Public Class Spider
     ''' NullReferenceException.
     ''' </summary>
     Dim font1 As System.Drawing.Font
-    Dim font2 As System.Drawing.Font
+    Dim fontValue2 As System.Drawing.Font
     ''' <summary>
     ''' An unassigned Color is Color.Empty, not Black. Test it with IsEmpty rather than comparing to
     ''' a named colour.
     ''' </summary>
-    Dim color1 As System.Drawing.Color
+    Dim colorValue1 As System.Drawing.Color
     Dim color2 As System.Drawing.Color
     Dim text7 As String
     Dim flag17 As Boolean

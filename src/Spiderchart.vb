@@ -4,7 +4,7 @@ Partial Public Class Spider
     Dim aiSpider As Long
     Dim asSpider_Element() As String
     Dim gl_lSpider_Elements As Single
-    Dim f1SpiderL() As Single
+    Dim f1SpiderL(100) As Single
     Dim arSpider(,) As Object
     ''' <summary>
     ''' Rescales arSpider in place: each factor is applied to the stored value, so a second call
@@ -18,10 +18,10 @@ Partial Public Class Spider
         Dim colSpider, rowSpider As Integer
         ' Rows are elements and columns are samples, both counted from 1. Index 0 of each
         ' dimension is never read.
-        For colSpider = 1 To aiSpider Step 1
+        For colSpider = 1 To NumRecords Step 1
             ' CInt rounds the Single count to the nearest whole number, with halves going to the
             ' even one, so 12.5 gives 12 rows.
-            For rowSpider = 1 To CInt(gl_lSpider_Elements) Step 1
+            For rowSpider = 1 To CInt(NumSymbols) Step 1
                 ' This step must run before the normalisation below. The divisors for K, Na, Ti,
                 ' Mn, Mg and P there expect ppm, not the percent values held before this step.
                 ' Rows with other names pass through unchanged.
@@ -51,8 +51,8 @@ Partial Public Class Spider
         ' value not matched by any case leaves the data converted but not normalised.
         Select Case SpiderNorm1
             Case "Morb"
-                For colSpider = 1 To aiSpider Step 1
-                    For rowSpider = 1 To CInt(gl_lSpider_Elements) Step 1
+                For colSpider = 1 To NumRecords Step 1
+                    For rowSpider = 1 To CInt(NumSymbols) Step 1
                         If asSpider_Element(rowSpider) = "Rb" Then
                             ' The result is a ratio to the reference. For example, Rb = 10 ppm
                             ' divided by 2.0 gives 5, which is five times the reference.
@@ -89,8 +89,8 @@ Partial Public Class Spider
                     Next rowSpider
                 Next colSpider
             Case "REEChon"
-                For colSpider = 1 To aiSpider Step 1
-                    For rowSpider = 1 To CInt(gl_lSpider_Elements)
+                For colSpider = 1 To NumRecords Step 1
+                    For rowSpider = 1 To CInt(NumSymbols)
                         If asSpider_Element(rowSpider) = "P" Then
                             arSpider(rowSpider, colSpider) = arSpider(rowSpider, colSpider) / 534
                         ElseIf asSpider_Element(rowSpider) = "La" Then
@@ -127,8 +127,8 @@ Partial Public Class Spider
                     Next rowSpider
                 Next colSpider
             Case "Org"
-                For colSpider = 1 To aiSpider Step 1
-                    For rowSpider = 1 To CInt(gl_lSpider_Elements) Step 1
+                For colSpider = 1 To NumRecords Step 1
+                    For rowSpider = 1 To CInt(NumSymbols) Step 1
                         ' This branch compares against "K2O", not "K", so the conversion step
                         ' above has not rescaled this row.
                         If asSpider_Element(rowSpider) = "K2O" Then
@@ -159,8 +159,8 @@ Partial Public Class Spider
                     Next rowSpider
                 Next colSpider
             Case "Prim"
-                For colSpider = 1 To aiSpider Step 1
-                    For rowSpider = 1 To CInt(gl_lSpider_Elements) Step 1
+                For colSpider = 1 To NumRecords Step 1
+                    For rowSpider = 1 To CInt(NumSymbols) Step 1
                         If asSpider_Element(rowSpider) = "Cs" Then
                             arSpider(rowSpider, colSpider) = arSpider(rowSpider, colSpider) / 0.0079
                         ElseIf asSpider_Element(rowSpider) = "Rb" Then
@@ -212,8 +212,8 @@ Partial Public Class Spider
             ' Reference values come from f1SpiderL, indexed by row, so every sample column is
             ' divided by the same per-element value.
             Case "File"
-                For colSpider = 1 To aiSpider Step 1
-                    For rowSpider = 1 To CInt(gl_lSpider_Elements) Step 1
+                For colSpider = 1 To NumRecords Step 1
+                    For rowSpider = 1 To CInt(NumSymbols) Step 1
                         ' A zero reference would make the division fail or give infinity. Such
                         ' rows are set to 0 instead, for every sample.
                         If f1SpiderL(rowSpider) <> 0 Then

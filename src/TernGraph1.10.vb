@@ -1,6 +1,28 @@
 Partial Class TernGraph1
     Inherits System.Windows.Forms.Form
 
+    Dim AddBox1 As Boolean
+    Dim MenuBoxD As Boolean
+    Dim MenuLineD As Boolean
+    Dim MenuSymb As Boolean
+    Dim MenuPenD As Boolean
+    Dim MenuEll As Boolean
+    Dim AddText1 As Boolean
+    Dim Undo1 As Boolean
+    Dim UndoMenu1 As Boolean
+    Dim UndoDrawMode As Boolean
+    Dim AxesTitleColor1 As Color
+    Dim AxesLabelColor1 As Color
+    Dim tbold1 As Boolean
+    Dim titalic1 As Boolean
+    Dim tunderline1 As Boolean
+    Dim tstrikeout1 As Boolean
+    Dim NumSymb12 As Integer
+    Dim SymbolCode11() As Single
+    Dim SymbolCode21() As Single
+    Dim Symbol4() As String
+    Dim SymbColor2() As Color
+
     ''' <summary>
     ''' Sets the drawing colour from the colour dialog.
     ''' </summary>
@@ -16,7 +38,7 @@ Partial Class TernGraph1
             Exit Sub
         End If
 
-        TernColour = ColorDialog1.Color
+        PaintColor = ColorDialog1.Color
 
 Exit Sub
 err_color:
@@ -51,36 +73,36 @@ err_color:
         Dim MGO1s As String
         Dim MNO1s As String
         ' Row 0 is the header row, so sample j goes in row j + 1. The row count follows
-        ' NumSamples, but at most 2000 samples are filled in (j from 0 to 1999), and any rows
+        ' VAM, but at most 2000 samples are filled in (j from 0 to 1999), and any rows
         ' after row 2000 stay blank.
-        Grid1.Rows = NumSamples + 1
+        Grid1.Rows = VAM + 1
         Grid1.Cols = 6
 
-        For j = 0 To NumSamples - 1
+        For j = 0 To VAM - 1
             If j > 1999 Then GoTo Leave1
             Grid1.Cell(j + 1, 0).Text = j + 1
             ' "##0" rounds to a whole number with no thousands separator, so 12.6 shows as "13"
             ' and 1234.4 as "1234".
-            TCO1s = Format(tco1(j), "##0")
-            FEO1s = Format(feo1(j), "##0")
-            MGO1s = Format(MgO1(j), "##0")
-            MNO1s = Format(MnO1(j), "##0")
-            ' For the QAPF and Diamond diagrams, column 2 holds tco1 when it is positive and MnO1
-            ' otherwise. For example, tco1 = 0 and MnO1 = 37.4 shows "37".
+            TCO1s = Format(YCor(j), "##0")
+            FEO1s = Format(YCor2(j), "##0")
+            MGO1s = Format(Min3D(j), "##0")
+            MNO1s = Format(Min4D(j), "##0")
+            ' For the QAPF and Diamond diagrams, column 2 holds YCor when it is positive and Min4D
+            ' otherwise. For example, YCor = 0 and Min4D = 37.4 shows "37".
             If GraphType = "QAPF-Plutonic, IUGS" Or GraphType = "QAPF-Volcanic, IUGS" Or GraphType = "Diamond" Then
-                If (tco1(j) > 0) Then
-                    Grid1.Cell(j + 1, 1).Text = Label1$(j)
+                If (YCor(j) > 0) Then
+                    Grid1.Cell(j + 1, 1).Text = NaOK(j)
                     Grid1.Cell(j + 1, 2).Text = TCO1s
                     Grid1.Cell(j + 1, 3).Text = FEO1s
                     Grid1.Cell(j + 1, 4).Text = MGO1s
                 Else
-                    Grid1.Cell(j + 1, 1).Text = Label1$(j)
+                    Grid1.Cell(j + 1, 1).Text = NaOK(j)
                     Grid1.Cell(j + 1, 2).Text = MNO1s
                     Grid1.Cell(j + 1, 3).Text = FEO1s
                     Grid1.Cell(j + 1, 4).Text = MGO1s
                 End If
             Else
-                Grid1.Cell(j + 1, 1).Text = Label1$(j)
+                Grid1.Cell(j + 1, 1).Text = NaOK(j)
                 Grid1.Cell(j + 1, 2).Text = TCO1s
                 Grid1.Cell(j + 1, 3).Text = FEO1s
                 Grid1.Cell(j + 1, 4).Text = MGO1s
@@ -88,9 +110,9 @@ err_color:
         Next
 Leave1:
         ' Focus moves to the first data cell only when that row exists.
-        If NumSamples >= 1 Then Grid1.Cell(1, 1).SetFocus()
+        If VAM >= 1 Then Grid1.Cell(1, 1).SetFocus()
         ' View is set only when there are no samples; one or more samples clears it.
-        If NumSamples < 1 Then View = True Else View = False
+        If VAM < 1 Then View = True Else View = False
 
         Exit Sub
 err_grid:
@@ -113,20 +135,20 @@ err_grid:
         End If
 
         Call UnDoStatus()
-        InsertTxt = True
+        drawLineTool = True
         AddText1 = True
-        TextFont1 = FontDialog1.Font.Name
-        TextSize1 = FontDialog1.Font.Size
-        TextBold1 = FontDialog1.Font.Bold
-        TextItalic1 = FontDialog1.Font.Italic
-        TextUnderline1 = FontDialog1.Font.Underline
-        TextColor1 = FontDialog1.Color
+        FontName = FontDialog1.Font.Name
+        FontSiz = FontDialog1.Font.Size
+        FontBold = FontDialog1.Font.Bold
+        FontItlic = FontDialog1.Font.Italic
+        FontUndrln = FontDialog1.Font.Underline
+        FontColr = FontDialog1.Color
 ' The label is reached both after a normal run and after an error, so the routine ends the same
 ' way in both cases.
 err_inst:
     End Sub
 
-    Private Sub TernGraph1_Activated(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub TernGraph1_Activated1(ByVal I1 As Object, ByVal I2 As System.EventArgs)
         If Not app Then
             app = True
         End If
@@ -139,16 +161,16 @@ err_inst:
         MenuBoxD = False
         MenuLineD = False
         MenuSymb = False
-        InsertTxt = False
+        drawLineTool = False
         MenuPenD = False
-        UndoDraw1 = False
+        UndoDrawMode = False
         AddText1 = False
         MenuEll = False
 
     End Sub
 
     Private Sub UndoDrawToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
-        Call UnDoDraw()
+        Call UnDoDraw1()
 
     End Sub
 
@@ -284,13 +306,13 @@ err_back:
         TitleFontUnderline1 = FontDialog1.Font.Underline
         TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
         TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        tfont1 = FontDialog1.Font.Name
-        tsize1 = FontDialog1.Font.Size
+        TitleFont = FontDialog1.Font.Name
+        TitleFontSize = FontDialog1.Font.Size
         tbold1 = FontDialog1.Font.Bold
         titalic1 = FontDialog1.Font.Italic
         tunderline1 = FontDialog1.Font.Underline
         tstrikeout1 = FontDialog1.Font.Strikeout
-        tcolor1 = FontDialog1.Color
+        TitleColor = FontDialog1.Color
         title1 = Title11
         Call PlotTitle()
 
@@ -305,12 +327,12 @@ err_title:
     ''' </summary>
     Sub PlotTitle()
         On Error GoTo err_title
-        TChart1.Header.Font.Name = tfont1
-        TChart1.Header.Font.Size = tsize1
+        TChart1.Header.Font.Name = TitleFont
+        TChart1.Header.Font.Size = TitleFontSize
         TChart1.Header.Font.Italic = titalic1
         TChart1.Header.Font.Underline = tunderline1
         TChart1.Header.Font.Strikeout = tstrikeout1
-        TChart1.Header.Font.Color = tcolor1
+        TChart1.Header.Font.Color = TitleColor
         TChart1.Header.Text = title1
         TChart1.Header.TextAlign = StringAlignment.Center
         Exit Sub
@@ -323,14 +345,14 @@ err_title:
     End Sub
 
     Private Sub TickMarksToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
-        ' The check mark and AxesTick1 are kept in step; each click flips both.
+        ' The check mark and TickmarksOn are kept in step; each click flips both.
         If TickMarksToolStripMenuItem.Checked = True Then
             TickMarksToolStripMenuItem.Checked = False
-            AxesTick1 = False
+            TickmarksOn = False
 
         Else
             TickMarksToolStripMenuItem.Checked = True
-            AxesTick1 = True
+            TickmarksOn = True
         End If
 
         InitXY()
@@ -346,11 +368,11 @@ err_title:
         ' This toggle changes only the labels and leaves the field lines as they are.
         If FieldLabelsToolStripMenuItem.Checked = True Then
             FieldLabelsToolStripMenuItem.Checked = False
-            FieldLabels1 = False
+            DisplayLabels = False
             DisplayLabels1 = False
         Else
             FieldLabelsToolStripMenuItem.Checked = True
-            FieldLabels1 = True
+            DisplayLabels = True
             DisplayLabels1 = True
         End If
 
@@ -363,17 +385,17 @@ err_title:
         If FieldsToolStripMenuItem.Checked = True Then
             FieldsToolStripMenuItem.Checked = False
             FieldLabelsToolStripMenuItem.Checked = False
-            FieldLabels1 = False
+            DisplayLabels = False
             DisplayLabels1 = False
-            ShowFieldLines1 = False
+            DisplayFieldLines = False
             Fieldlines1 = False
             DrawLine2.Lines.Clear()
         Else
             FieldsToolStripMenuItem.Checked = True
             FieldLabelsToolStripMenuItem.Checked = True
-            FieldLabels1 = True
+            DisplayLabels = True
             DisplayLabels1 = True
-            ShowFieldLines1 = True
+            DisplayFieldLines = True
             Fieldlines1 = True
         End If
         Call GetPlotType()
@@ -383,9 +405,9 @@ err_title:
     Private Sub ShowGridToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
         If ShowGridToolStripMenuItem.Checked = True Then
             ShowGridToolStripMenuItem.Checked = False
-            ShowGrid1 = False
+            ShowGrid = False
         Else
-            ShowGrid1 = True
+            ShowGrid = True
             ShowGridToolStripMenuItem.Checked = True
         End If
 
@@ -399,7 +421,7 @@ err_title:
         ' that item's value (2, 4 or 5 in these handlers).
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = True
         ToolStripMenuItem9.Checked = False
         BordSize1 = 4
@@ -410,7 +432,7 @@ err_title:
     Private Sub ToolStripMenuItem9_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem9.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = True
         BordSize1 = 5
@@ -434,7 +456,7 @@ err_title:
     Private Sub ToolStripMenuItem6_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem6.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = True
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 2
@@ -446,8 +468,8 @@ err_title:
         SymbolDesc.ShowDialog()
         ' The solid-symbol setting and the symbol size chosen in SymbolDesc are copied before the
         ' diagram is redrawn.
-        SymbolSolid1x = SymbolSolid
-        SymbolSize1x = SymbSize1
+        SymbolS = SymbolSolid
+        SymbSize = SymbSize1
         InitXY()
         Call GetGraphType()
     End Sub
@@ -467,8 +489,8 @@ err_title:
         RocknameToolStripMenuItem.Checked = False
         StandardToolStripMenuItem.Checked = True
         SymbolDesc.ShowDialog()
-        SymbolSolid1x = SymbolSolid
-        SymbolSize1x = SymbSize1
+        SymbolS = SymbolSolid
+        SymbSize = SymbSize1
         InitXY()
         Call GetGraphType()
     End Sub
@@ -494,7 +516,7 @@ err_title:
         ' stays 0 and the legend lists nothing.
         If SampleToolStripMenuItem.Checked = True Then
             NumSymb12 = 0
-            For I = 0 To NumSamples - 1
+            For I = 0 To VAM - 1
                 NumSymb12 = NumSymb12 + 1
                 ' Each ReDim Preserve grows the arrays by one element and keeps the entries
                 ' already written.
@@ -502,25 +524,25 @@ err_title:
                 ReDim Preserve SymbolCode21(NumSymb12)
                 ReDim Preserve Symbol4(NumSymb12)
                 ReDim Preserve SymbColor2(NumSymb12)
-                ' Both symbol code arrays take the same KMol value.
-                SymbolCode21(NumSymb12) = KMol(I)
-                SymbolCode11(NumSymb12) = KMol(I)
-                Symbol4(NumSymb12) = Label1$(I)
-                SymbColor2(NumSymb12) = SampleSolid(I)
+                ' Both symbol code arrays take the same ShapeArray value.
+                SymbolCode21(NumSymb12) = ShapeArray(I)
+                SymbolCode11(NumSymb12) = ShapeArray(I)
+                Symbol4(NumSymb12) = NaOK(I)
+                SymbColor2(NumSymb12) = StrColor(I)
             Next
 
         ElseIf RocknameToolStripMenuItem.Checked = True Then
             NumSymb12 = 0
-            For I = 0 To NumSamples - 1
+            For I = 0 To VAM - 1
                 NumSymb12 = NumSymb12 + 1
                 ReDim Preserve SymbolCode11(NumSymb12)
                 ReDim Preserve SymbolCode21(NumSymb12)
                 ReDim Preserve Symbol4(NumSymb12)
                 ReDim Preserve SymbColor2(NumSymb12)
-                SymbolCode21(NumSymb12) = KMol(I)
-                SymbolCode11(NumSymb12) = KMol(I)
-                Symbol4(NumSymb12) = RockName1(I)
-                SymbColor2(NumSymb12) = SampleSolid(I)
+                SymbolCode21(NumSymb12) = ShapeArray(I)
+                SymbolCode11(NumSymb12) = ShapeArray(I)
+                Symbol4(NumSymb12) = Labels(I)
+                SymbColor2(NumSymb12) = StrColor(I)
             Next
         End If
 
@@ -547,7 +569,7 @@ err_symbx:
         SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -571,7 +593,7 @@ err_symbx:
             ' ends the routine.
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(CInt(SymbolCode11(I)))
             SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & Symbol4(I)
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
         Next I
@@ -601,7 +623,7 @@ err_legend:
     End Sub
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-        Call DeleteAll()
+        Call DeleteADraw()
 
     End Sub
 

@@ -50,7 +50,7 @@ Partial Public Class TernGraph1
 
         On Error GoTo Error_Handler
 
-        DrawLine5.Pen.Color = Color.Gray
+        DrawLine5.Pen.Color = System.Drawing.Color.Gray
         Me.DrawLine5.Pen.Width = 1
         Me.DrawLine5.Active = True
         Me.DrawLine5.EnableSelect = False
@@ -184,7 +184,7 @@ Error_Handler:
             Alabel.Shape.AutoSize = True
 
             Alabel.TextAlign = StringAlignment.Near
-            Alabel.Shape.Color = Color.White
+            Alabel.Shape.Color = System.Drawing.Color.White
             Alabel.Shape.Transparency = 0
             Alabel.Callout.ArrowHead = Styles.ArrowHeadStyles.Line
             Alabel.Active = True
@@ -356,9 +356,6 @@ Error_Handler:
 
     End Sub
 
-    Private Sub TernGraph1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-    End Sub
-
     Private Sub TernGraph1_ResizeBegin(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeBegin
     End Sub
 
@@ -420,17 +417,17 @@ Error_Handler:
 
             TChart1.Dock = DockStyle.None
 
-            ' KeepMaxSize makes the chart fill that area; otherwise it returns to NormalWidth by
-            ' NormalHeight.
-            If KeepMaxSize = True Then
+            ' AutoScale makes the chart fill that area; otherwise it returns to PictureWidth by
+            ' PictureHeight.
+            If AutoScale = True Then
 
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
 
             Else
 
-                TChart1.Height = NormalHeight
-                TChart1.Width = NormalWidth
+                TChart1.Height = PictureHeight
+                TChart1.Width = PictureWidth
 
             End If
 
@@ -500,15 +497,15 @@ Error_Handler:
 
             TChart1.Dock = DockStyle.None
 
-            If KeepMaxSize = True Then
+            If AutoScale = True Then
 
                 TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
                 TChart1.Width = Me.Width
 
             Else
 
-                TChart1.Height = NormalHeight
-                TChart1.Width = NormalWidth
+                TChart1.Height = PictureHeight
+                TChart1.Width = PictureWidth
 
             End If
 

@@ -7,7 +7,7 @@ Partial Public Class TernGraph1
     Dim AxisNum As Integer
     Dim que1 As Boolean
     Dim Shift As Integer
-    Dim Num As Long
+    Dim VAM As Long
     Dim BadVariable2 As Integer
     Dim GraphTracking As Boolean
     Dim UndoB As Integer
@@ -26,8 +26,8 @@ Partial Public Class TernGraph1
     Dim TitleColor As Color
     Dim AnnotX As Integer
     Dim AnnotY As Integer
-    Dim AxesTitle() As String
-    Dim DefColor As Color
+    Dim AxesTitle(4) As String
+    Dim TernColour1 As Color
     Dim TextFontColor As Color
     Dim DisplayLabels As Boolean
     Dim TickmarksOn As Boolean
@@ -47,8 +47,8 @@ Partial Public Class TernGraph1
     Dim CenterXY As Boolean
     Dim RecLeft() As Single
     Dim RecTop() As Single
-    Dim AxeXPos() As Single
-    Dim AxeYPos() As Single
+    Dim AxeXPos(3) As Single
+    Dim AxeYPos(3) As Single
     Dim CallingOutPar As Boolean
     Dim FcsLabels As Boolean
     Dim PictureWidth As Single
@@ -59,7 +59,7 @@ Partial Public Class TernGraph1
     Dim RectToolA1() As Steema.TeeChart.Tools.RectangleTool
     Dim RectoolA() As Steema.TeeChart.Tools.RectangleTool
     Dim Annot1 As Steema.TeeChart.Tools.Annotation
-    Dim DrawAxe() As Steema.TeeChart.Tools.Annotation
+    Dim DrawAxe(3) As Steema.TeeChart.Tools.Annotation
 
     Public Sub ResizePlots1()
         Dim kr As Integer, Ls As Integer, Ts As Integer
@@ -338,7 +338,7 @@ Quit:
         FcsLabels = False
         DisplayFieldLines = Fieldlines1
         ' OLE colour integers are converted to .NET colours.
-        DefColor = System.Drawing.ColorTranslator.FromOle(DefaultColor)
+        TernColour1 = System.Drawing.ColorTranslator.FromOle(DefaultColor)
         ' -1 is True in VB, so tick marks always start on and their menu item starts checked.
         Tickmarks1 = -1
         TickmarksOn = Tickmarks1
@@ -368,7 +368,7 @@ Quit:
         ' Font sizes in this method are in pixels, not points.
         Symbfont = New System.Drawing.Font("Minsymbol", 12, FontStyle.Regular, GraphicsUnit.Pixel)
 
-        Num = Module1.Num
+        VAM = Module1.Num
 
         Dim styles As System.Drawing.FontStyle = System.Drawing.FontStyle.Regular
 

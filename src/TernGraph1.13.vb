@@ -56,8 +56,8 @@ Partial Public Class TernGraph1
         DrawLine2.Lines.Clear()
         DrawLine5.Lines.Clear()
 
-        Points1.Chart.Panel.Color = Color.White
-        Points1.Chart.Panel.Brush.Color = Color.White
+        Points1.Chart.Panel.Color = System.Drawing.Color.White
+        Points1.Chart.Panel.Brush.Color = System.Drawing.Color.White
 
         ' Assigning to Short rounds to the nearest integer, with halves going to even. PointerSize
         ' 10 gives 2.5, which is stored as 2.
@@ -73,7 +73,7 @@ Partial Public Class TernGraph1
         Else
             ' A fully transparent brush leaves hollow markers; only the pen outline shows.
             Points1.Pointer.Brush.Transparency = 100
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
             Points1.Pointer.Pen.Visible = True
             Points1.Pointer.Pen.Transparency = 0
         End If

@@ -3,9 +3,9 @@ Partial Public Class TernGraph1
 
     Dim Right1 As Single()
     Dim Top1 As Single()
-    Dim OldPointColors As Color()
+    Dim StrColor As Color()
     Dim NumPoints8 As Long
-    Dim LastVal1 As Double()
+    Dim YCor As Double()
     Dim BordColor As Color
     Dim ClassEnabled As Boolean
     Dim TernDone As Boolean
@@ -69,22 +69,22 @@ Partial Public Class TernGraph1
         ' was added with, so point i-1 stays paired with sample i-1 and its colour.
         Points1.XValues.Order = Steema.TeeChart.Styles.ValueListOrder.None
         Points1.YValues.Order = Steema.TeeChart.Styles.ValueListOrder.None
-        For i = 1 To NumPoints8
+        For i = 1 To VAM
             ConvertSymbol(i - 1)
             '''Find center
             ReDim Preserve Right1(i), Top1(i)
-            ' At height LastVal the triangle is 100 - LastVal wide and its left edge sits at
-            ' LastVal/2. For example, LastVal = 40 and xval = 50 give Span1 = 60 and Right1 = 30 +
+            ' At height YCor the triangle is 100 - YCor wide and its left edge sits at
+            ' YCor/2. For example, YCor = 40 and XValD = 50 give Span1 = 60 and Right1 = 30 +
             ' 20 = 50, the centre of that row.
-            Span1 = 100 - (LastVal1(i - 1) * 0.5) - (LastVal1(i - 1) * 0.5)
-            Right1(i - 1) = (Span1 * (xval1(i - 1) / 100)) + (LastVal1(i - 1) * 0.5)
-            Top1(i - 1) = LastVal1(i - 1)
+            Span1 = 100 - (YCor(i - 1) * 0.5) - (YCor(i - 1) * 0.5)
+            Right1(i - 1) = (Span1 * (XValD(i - 1) / 100)) + (YCor(i - 1) * 0.5)
+            Top1(i - 1) = YCor(i - 1)
 
-            Points1.Add(Right1(i - 1), Top1(i - 1), "", OldPointColors(i - 1))
+            Points1.Add(Right1(i - 1), Top1(i - 1), "", StrColor(i - 1))
         Next i
         ' With no samples, one transparent point is added so the series is not empty. It shows
         ' nothing.
-        If (NumPoints8 = 0) Then
+        If (VAM = 0) Then
             Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
         TChart1.Draw()
@@ -102,7 +102,7 @@ Err:
         Xcoord = RightVal + Math.Abs((TopVal / 2))
     End Sub
 
-    Private Sub TernGraph1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TernGraph1_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         Call InitXY()
         Call GetGraphType()
     End Sub

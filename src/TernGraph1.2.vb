@@ -51,6 +51,12 @@ Partial Public Class TernGraph1
     Private NumPointXPos() As Single
     Private NumPointYPos() As Single
     Private annotations() As Steema.TeeChart.Tools.RectangleTool
+    Private iSerNum As Integer
+    Private iPNum As Integer
+    Private strPName As String
+    Private SeriesX() As Integer
+    Private SeriesY() As Integer
+    Private Legend() As String
 
     Public Sub CheckObject1(ByVal XPix, ByVal YPix)
         ' Any runtime error, such as an annotation slot that is Nothing or an index past an
@@ -66,7 +72,7 @@ Partial Public Class TernGraph1
         'lies over a point.
         For I = 1 To numPoints
             annotations(I).Shape.Pen.Visible = True
-            annotations(I).Shape.Pen.Color = Color.Black
+            annotations(I).Shape.Pen.Color = System.Drawing.Color.Black
             annotations(I).Shape.Pen.Visible = False
             annotations(I).Shape.Transparent = True
             pntBool = False
@@ -84,7 +90,7 @@ Partial Public Class TernGraph1
                         pntBool = True
                         iBNum = I
                         annotations(I).Shape.Pen.Visible = True
-                        annotations(I).Shape.Pen.Color = Color.Black
+                        annotations(I).Shape.Pen.Color = System.Drawing.Color.Black
                         annotations(I).Shape.Pen.Visible = True
                         annotations(I).Shape.Transparent = False
                         Exit For

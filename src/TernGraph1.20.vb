@@ -285,11 +285,11 @@ Partial Public Class TernGraph1
         mAnnCall.AllowEdit = False
         mAnnCall.AutoSize = True
 
-        mAnnCall.Shape.Color = Color.White
-        mAnnCall.Shape.Pen.Color = Color.Black
+        mAnnCall.Shape.Color = System.Drawing.Color.White
+        mAnnCall.Shape.Pen.Color = System.Drawing.Color.Black
         mAnnCall.Shape.Transparent = False
 
-        mAnnCall.Shape.Font.Color = Color.Black
+        mAnnCall.Shape.Font.Color = System.Drawing.Color.Black
         mAnnCall.Shape.Font.Name = "MS SansSerif"
         mAnnCall.Shape.Font.Size = 8
         mAnnCall.Shape.Font.Bold = False
@@ -302,7 +302,7 @@ Partial Public Class TernGraph1
 
         mAnnCall.Callout.Visible = True
         mAnnCall.Callout.Arrow.Visible = True
-        mAnnCall.Callout.Arrow.Color = Color.Black
+        mAnnCall.Callout.Arrow.Color = System.Drawing.Color.Black
 
         ' The callout is left hidden, but the arrow settings above are kept for when it is
         ' switched on.

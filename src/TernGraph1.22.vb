@@ -9,7 +9,7 @@ Partial Public Class TernGraph1
 
     Dim maxrows As Long
 
-    Dim LabelText() As String
+    Dim NaOK() As String
     Dim ColorValue As Color
     Dim ColorFlag As Boolean
     Dim DInstrucFlag As Boolean
@@ -312,13 +312,13 @@ Partial Public Class TernGraph1
     End Sub
 
     ''' <summary>
-    ''' Custom mark text is used only while NoLabels is zero and the index is no more than maxrows.
-    ''' LabelText must have at least maxrows + 1 entries. Other points keep their default marks.
+    ''' Custom mark text is used only while NoLabels is zero and the index is below VAM, so each
+    ''' sample point shows its NaOK label. Other points keep their default marks.
     ''' </summary>
     Public Sub Points1__GetSeriesMark(series As Series, e As GetSeriesMarkEventArgs)
         If NoLabels = 0 Then
-            If e.ValueIndex <= maxrows Then
-                e.MarkText = LabelText(e.ValueIndex)
+            If e.ValueIndex < VAM Then
+                e.MarkText = NaOK(e.ValueIndex)
             End If
         End If
     End Sub

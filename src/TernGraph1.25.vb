@@ -7,7 +7,7 @@ Partial Public Class TernGraph1
 
     Private Sandstones_SpecialColor As Color
     Private SandstonesLabels As Boolean
-    Private Sandstones As Boolean
+    Private SandstonesLines As Boolean
     Private valueX() As Single
     Private valueY() As Single
     Private NumOfClasses As Integer
@@ -16,7 +16,7 @@ Partial Public Class TernGraph1
 
     Public Sub Sandstones2()
 
-        If Sandstones = True Then
+        If SandstonesLines = True Then
             DrawLine2.Pen.Color = Sandstones_SpecialColor
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True

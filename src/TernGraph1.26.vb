@@ -16,7 +16,7 @@ Partial Public Class TernGraph1
 #End Region
 
     ''' <summary>
-    ''' lastpoint is the index of the point drawn in red, and pointcolors keeps each point's own
+    ''' lastpoint is the index of the point drawn in red, and StrColor keeps each point's own
     ''' colour so the highlight can be undone.
     ''' </summary>
     Dim lastpoint As Integer
@@ -42,6 +42,7 @@ Partial Public Class TernGraph1
     Private countclass As Integer
 
     Dim mouseclickflag As Boolean
+    Dim JunkB1 As Integer
     Private RectangleTool0() As RectangleTool
     Private classnamelabel As Annotation
     Private point_label As Annotation
@@ -61,13 +62,13 @@ Partial Public Class TernGraph1
             Case Chr(13)
                 ' The old highlight is restored before the text is parsed, so a non-numeric entry
                 ' jumps to the handler and leaves no point highlighted.
-                Points1(lastpoint).Color = pointcolors(lastpoint)
+                Points1(lastpoint).Color = StrColor(lastpoint)
                 newpoint = ToolStripTextBox2.Text
                 ' The box takes a 1-based point number; the series index is 0-based.
                 newpoint = newpoint - 1
-                ' Numbers outside 1..pointcount are ignored, which leaves lastpoint unchanged.
-                If (newpoint >= 0 And newpoint <= pointcount - 1) = True Then
-                    Points1(newpoint).Color = Color.Red
+                ' Numbers outside 1..VAM are ignored, which leaves lastpoint unchanged.
+                If (newpoint >= 0 And newpoint <= VAM - 1) = True Then
+                    Points1(newpoint).Color = System.Drawing.Color.Red
                     lastpoint = newpoint
                     pixelx = Points1.CalcXPos(newpoint)
                     pixely = Points1.CalcYPos(newpoint)
@@ -105,13 +106,13 @@ handle:
 
         On Error GoTo handle
 
-        Points1(lastpoint).Color = pointcolors(lastpoint)
+        Points1(lastpoint).Color = StrColor(lastpoint)
         Dim myrow As Long
         myrow = e.Row
         ' Grid row N selects series point N-1. A row with no matching point raises an error that
         ' the handler absorbs, and then nothing stays highlighted.
         myrow = myrow - 1
-        Points1(myrow).Color = Color.Red
+        Points1(myrow).Color = System.Drawing.Color.Red
         lastpoint = myrow
 
 ' There is no Exit Sub before this label, so the cursor reset runs on both the normal path and the
@@ -518,7 +519,7 @@ handle:
 
     End Sub
 
-    Private Sub TChart1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TChart1.KeyDown
+    Private Sub TChart1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TChart1.KeyDown, RectangleTool1.KeyDown
 
         On Error GoTo handle
 
@@ -538,7 +539,7 @@ handle:
                 If drawarrowflag = True Then
                     UndoDrawToolStripMenuItem.Enabled = False
                     RectangleTool0(selectarrownumber).Shape.Pen.Visible = True
-                    RectangleTool0(selectarrownumber).Shape.Pen.Color = Color.Black
+                    RectangleTool0(selectarrownumber).Shape.Pen.Color = System.Drawing.Color.Black
                     RectangleTool0(selectarrownumber).Shape.Pen.Visible = False
                     ' The arrow is hidden by making its outline invisible and its fill
                     ' transparent, and pointvisible records it as gone before CompactObjects runs.
@@ -554,6 +555,309 @@ handle:
         Exit Sub
 handle:
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows the callout at point PointIndex, drawn at pixel (XPix, YPix), with the sample label,
+    ''' the rock name and the point's Top, Left and Right values. It shows nothing while Options >
+    ''' Data Information Display is off.
+    ''' </summary>
+    Private Sub arrowmouse(ByVal PointIndex As Integer, ByVal XPix As Integer, ByVal YPix As Integer)
+
+        On Error GoTo handle
+
+        If CallingOutPar = False Then Exit Sub
+
+        mAnnCall.Text = NaOK(PointIndex) & vbCrLf & Labels(PointIndex) & vbCrLf & _
+            "Top: " & Format(YCor(PointIndex), "##0") & "  Left: " & Format(YCor2(PointIndex), "##0") & _
+            "  Right: " & Format(Min3D(PointIndex), "##0")
+        mAnnCall.Left = XPix + 10
+        mAnnCall.Top = YPix - 10
+        mAnnCall.Callout.XPosition = XPix
+        mAnnCall.Callout.YPosition = YPix
+        mAnnCall.Callout.Visible = True
+        mAnnCall.Active = True
+
+        Exit Sub
+handle:
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Draws the clicked point in red and gives the point highlighted before its own colour back,
+    ''' as the find box and the table do.
+    ''' </summary>
+    Private Sub Highlight(ByVal PointIndex As Integer, ByVal XPix As Integer, ByVal YPix As Integer)
+
+        On Error GoTo handle
+
+        Points1(lastpoint).Color = StrColor(lastpoint)
+        Points1(PointIndex).Color = System.Drawing.Color.Red
+        lastpoint = PointIndex
+
+        Exit Sub
+handle:
+        System.Windows.Forms.Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub CloseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseToolStripMenuItem.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Reads a comma-separated template, one line per template line with six numbers in the order
+    ''' B, L, M, O, R, T, and draws it with PlotTemplate. Only one template is taken per window.
+    ''' </summary>
+    Private Sub OpenTemplateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenTemplateToolStripMenuItem.Click
+        On Error GoTo Err_Handler
+
+        If JunkB1 = -1 Then
+            MsgBox("A template is already opened", MsgBoxStyle.Exclamation, "Cannot Load Template")
+            Exit Sub
+        End If
+
+        Dim OpenFileDialog1 As New OpenFileDialog
+        Dim FileName1 As String
+        OpenFileDialog1.Filter = "Template Files (*.wrt)|*.wrt|All Files (*.*)|*.*"
+        If (OpenFileDialog1.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK) Then
+            Exit Sub
+        End If
+        FileName1 = OpenFileDialog1.FileName
+
+        ' Template files are always read as comma-separated.
+        Filter1 = 2
+        Delimiter1 = ","
+        Skip1 = 0
+
+        Dim myfile As System.IO.FileStream
+        Dim myreader As System.IO.StreamReader
+        Dim thingArray As Object
+
+        Dim i As Integer = 0
+        myfile = New IO.FileStream(FileName1, System.IO.FileMode.Open)
+        myreader = New System.IO.StreamReader(myfile)
+
+        ' The template arrays are read by PlotTemplate from index 1 to ArrayCount3.
+        While (myreader.EndOfStream <> True)
+            i = i + 1
+            ReDim Preserve BVArray3(i), LVArray3(i), MVArray3(i), OVArray3(i), RVArray3(i), TVArray3(i)
+            thingArray = Split(myreader.ReadLine(), Delimiter1)
+            BVArray3(i) = thingArray(0)
+            LVArray3(i) = thingArray(1)
+            MVArray3(i) = thingArray(2)
+            OVArray3(i) = thingArray(3)
+            RVArray3(i) = thingArray(4)
+            TVArray3(i) = thingArray(5)
+        End While
+        ArrayCount3 = i
+        myreader.Close()
+        myfile.Close()
+
+        PlotTemplate()
+        JunkB1 = -1
+        Exit Sub
+
+Err_Handler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    Private Sub ChartLegendToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChartLegendToolStripMenuItem.Click
+        If ChartLegendToolStripMenuItem.Checked = False Then
+            ChartLegendToolStripMenuItem.Checked = True
+
+            Points1.Chart.Legend.Transparency = 0
+            Points1.Chart.Legend.Alignment = LegendAlignments.Right
+            Points1.Chart.Legend.Height = 200
+            Points1.Chart.Legend.Width = 130
+            ' AutoSize off keeps the fixed size; ResizeChart off lays the legend over the plot.
+            Points1.Chart.Legend.AutoSize = False
+            Points1.Chart.Legend.ResizeChart = False
+            Points1.Chart.Legend.Visible = True
+
+            Points1.Chart.Legend.Title.Font.Name = "Arial"
+            Points1.Chart.Legend.Title.Font.Size = 12
+            Points1.Chart.Legend.Title.Text = "Legend"
+            Points1.Chart.Legend.Title.Visible = True
+
+            LegendScrollBar1.DrawStyle = ScrollBarDrawStyle.WhenNeeded
+            Points1.Chart.Legend.CustomPosition = False
+            Points1.Chart.Legend.TopLeftPos = 1
+        Else
+            Points1.Chart.Legend.Visible = False
+            ChartLegendToolStripMenuItem.Checked = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the field letters and rock names of the classification table, two values per line,
+    ''' into the legend window.
+    ''' </summary>
+    Private Sub ClassificationToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClassificationToolStripMenuItem1.Click
+        On Error GoTo Err_Handler
+
+        SymbLeg1.Show()
+        Dim thestring As String = ""
+
+        Dim row As DataGridViewRow
+        Dim cell As DataGridViewCell
+        Dim count As Integer = 1
+        For Each row In DataGridView2.Rows
+            For Each cell In row.Cells
+                If Not cell.Value Is Nothing Then
+                    count = count + 1
+                    If count Mod 2 = 0 Then
+                        thestring = thestring + vbCrLf
+                    End If
+
+                    thestring = thestring + cell.Value.ToString + "  "
+                End If
+            Next
+        Next
+
+        SymbLeg1.RichTextBoxPrintCtrl1.Rtf = ""
+        SymbLeg1.RichTextBoxPrintCtrl1.Visible = False
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0, FontStyle.Bold, GraphicsUnit.Pixel)
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "Classification Legend"
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12.0, FontStyle.Regular, GraphicsUnit.Pixel)
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
+
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = thestring
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCrLf
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionStart = 1
+        SymbLeg1.RichTextBoxPrintCtrl1.Visible = True
+        Exit Sub
+Err_Handler:
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
+    Private Sub TrueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
+        TChart1.Zoom.Direction = ZoomDirections.Both
+        TChart1.Zoom.FullRepaint = False
+    End Sub
+
+    Private Sub FalseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem.Click
+        TChart1.Zoom.Direction = ZoomDirections.None
+    End Sub
+
+    Private Sub TrueToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem1.Click
+        PointerVis = True
+        Points1.Pointer.Visible = True
+    End Sub
+
+    Private Sub FalseToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalseToolStripMenuItem1.Click
+        PointerVis = False
+        Points1.Pointer.Visible = False
+        TChart1.Draw()
+    End Sub
+
+    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
+        ' CallingOutPar lets a click on a point show the callout (arrowmouse).
+        If ToolStripMenuItem10.Checked = True Then
+            ToolStripMenuItem10.Checked = False
+            CallingOutPar = False
+            mAnnCall.Active = False
+        Else
+            ToolStripMenuItem10.Checked = True
+            CallingOutPar = True
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem14.Click
+        ' Lays the chart out again, then shows the scroll bars when it is larger than the window.
+        ResizePlots1()
+        Form_SizeChanged(sender, e)
+    End Sub
+
+    Private Sub ToolStripMenuItem15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem15.Click
+        Dim grafx As System.Drawing.Graphics
+        Dim DpiX As Single
+        Dim DpiY As Single
+        grafx = CreateGraphics()
+        DpiX = grafx.DpiX
+        DpiY = grafx.DpiY
+        grafx.Dispose()
+
+        ' The dialog works in centimetres; PictureWidth and PictureHeight are in pixels.
+        Xplotsize = PictureWidth / DpiX * 2.54
+        Yplotsize = PictureHeight / DpiY * 2.54
+        ResizePlot1.ShowDialog()
+        If Cancel1 = -1 Then
+            Cancel1 = 0
+            Exit Sub
+        End If
+        AutoScale = Autosizemap1
+        PictureWidth = Xplotsize / 2.54 * DpiX
+        PictureHeight = Yplotsize / 2.54 * DpiY
+
+        ToolStripMenuItem14_Click(sender, e)
+    End Sub
+
+    Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
+        If ToolStripMenuItem16.Checked = True Then
+            ToolStripMenuItem16.Checked = False
+            DisplayAxesLabels = False
+            DisplayAxesLabels1 = False
+        Else
+            ToolStripMenuItem16.Checked = True
+            DisplayAxesLabels = True
+            DisplayAxesLabels1 = True
+        End If
+
+        InitXY()
+        GetGraphType()
+    End Sub
+
+    Private Sub ToolStripMenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem18.Click
+        Points1.Chart.Aspect.Chart3DPercent = 50
+        Points1.Pointer.Draw3D = False
+    End Sub
+
+    Private Sub ToolStripMenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem19.Click
+        Points1.Chart.Aspect.Chart3DPercent = 10
+        Points1.Pointer.Draw3D = True
+    End Sub
+
+    Private Sub ToolStripMenuItem20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
+        Points1.Chart.Aspect.Chart3DPercent = 25
+        Points1.Pointer.Draw3D = True
+    End Sub
+
+    Private Sub ToolStripMenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem21.Click
+        Points1.Chart.Aspect.Chart3DPercent = 50
+        Points1.Pointer.Draw3D = True
+    End Sub
+
+    Private Sub ToolStripMenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem22.Click
+        Points1.Chart.Aspect.Chart3DPercent = 75
+        Points1.Pointer.Draw3D = True
+    End Sub
+
+    Private Sub DrawLine1_Select(ByVal sender As Steema.TeeChart.Tools.DrawLine) Handles DrawLine1.Select
+        ' Marks a drawn line as selected, so the Delete key removes it (TChart1_KeyDown).
+        DrawCFlag = True
+    End Sub
+
+    Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
+        ' The scroll value, as a percent of the chart width, is lined up with the form's centre.
+        TChart1.Left = (Me.Width / 2) - (TChart1.Width * (HScrollBar1.Value / 100))
+    End Sub
+
+    Private Sub VScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar1.Scroll
+        TChart1.Top = (Me.Height / 2) + (1 + ToolStrip1.Height + MenuStrip1.Height) - (TChart1.Height * (VScrollBar1.Value / 100))
+
+        ' The moved chart can slide over the strips, so they are raised back above it.
+        MenuStrip1.BringToFront()
+        ToolStrip1.BringToFront()
     End Sub
 
 End Class

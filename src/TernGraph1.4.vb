@@ -1,6 +1,40 @@
 Partial Public Class TernGraph1
     Inherits System.Windows.Forms.Form
 
+    Dim ChartScript As Boolean
+    Dim GraphTitle As String
+    Dim GraphName As String
+    Dim LNameArray() As String
+    Dim MNameArray() As String
+    Dim RNameArray() As String
+    Dim OTextArray2() As String
+    Dim ColorCount() As Long
+    Dim TemplateColor As Color
+    Dim BVArray3() As Single
+    Dim LVArray3() As Single
+    Dim MVArray3() As Single
+    Dim OVArray3() As Single
+    Dim RVArray3() As Single
+    Dim TVArray3() As Single
+    Dim UnDoZoom1 As Boolean
+    Dim UnZoomViewed1 As Boolean
+    Dim UndoDelSample As Boolean
+    Dim UnEditSample As Boolean
+    Dim UndoTKackground As Boolean
+    Dim UnDelT As Boolean
+    Dim UnEditT As Boolean
+    Dim UnDelL As Boolean
+    Dim UnMoveTex1 As Boolean
+    Dim UnMoveTex2 As Boolean
+    Dim UnDrawLine As Boolean
+    Dim UnDrawArrow As Boolean
+    Dim UndoPolyPoint1 As Boolean
+    Dim UndoPolyPoint2 As Boolean
+    Dim UndoStartPoint As Boolean
+    Dim UndoHelpLine As Boolean
+    Dim UndoTexArrow As Boolean
+    Dim UndoFoldIt As Boolean
+
     Private Sub TernGraph1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim NewP As Point 'declare a new point in case graph needs repositioning
@@ -31,7 +65,7 @@ Partial Public Class TernGraph1
             Grid1.Column(3).Width = 70
             Grid1.Column(4).Width = 70
             ' Keeps at least 50 rows so that the empty grid still fills the panel.
-            If SampleCount < 50 Then Grid1.Rows = 50
+            If VAM < 50 Then Grid1.Rows = 50
             Grid1.Cell(0, 0).Text = "Row #"
             Grid1.Cell(0, 1).Text = "Sample #"
             Grid1.Cell(0, 2).Text = "Top"
@@ -97,7 +131,7 @@ Partial Public Class TernGraph1
             FieldsToolStripMenuItem.Visible = False
             FieldLabelsToolStripMenuItem.Visible = False
         End If
-        If SampleCount = 0 Then
+        If VAM = 0 Then
             Panel1.Visible = False
             ToolStripTextBox2.Visible = False
             ToolStripLabel3.Visible = False
@@ -118,7 +152,7 @@ Partial Public Class TernGraph1
         Grid1.Enabled = False
         DataGridView2.Enabled = False
         If View = False Then
-            PointsToolStripLabel3.Text = SampleCount
+            PointsToolStripLabel3.Text = VAM
         Else : PointsToolStripLabel3.Text = 0
         End If
 
@@ -146,10 +180,10 @@ Err_Handler:
     ''' The border size items behave as one exclusive choice. Setting BordSize1 and then calling
     ''' GetPlotType redraws with the new width.
     ''' </summary>
-    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZaldeTo.Click
+    Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 3
@@ -160,7 +194,7 @@ Err_Handler:
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 1
@@ -201,86 +235,86 @@ Err_Handler:
         Dim i As Long, x As Long, s As Single, y, z As Long
 
         ' Any error jumps to the handler, which only resets the cursor. The arrays can be left
-        ' part scaled and SampleCount unchanged.
+        ' part scaled and VAM unchanged.
         On Error GoTo Err_Handler
 
         i = 0
 
-        ' QAPF and Diamond samples with positive T, B and L are scaled over T+B+L and M is set to
-        ' 0. Every other sample is scaled over M+B+L. Each branch advances i once per sample, so i
-        ' stays equal to y and SampleCount ends unchanged.
+        ' QAPF and Diamond samples with positive T, B and L (Min4D, YCor2, Min3D) are scaled over
+        ' T+B+L and M (YCor) is set to 0. Every other sample is scaled over M+B+L. Each branch advances i once per sample, so i
+        ' stays equal to y and VAM ends unchanged.
         If GraphType = "QAPF-Plutonic, IUGS" Or GraphType = "QAPF-Volcanic, IUGS" Or GraphType = "Diamond" Then
-            For y = 0 To SampleCount - 1
-                If TVArray(y) > 0 And BVArray(y) > 0 And LVArray(y) > 0 Then
-                    ReDim Preserve ReArray(i)
-                    s = TVArray(y) + BVArray(y) + LVArray(y)
+            For y = 0 To VAM - 1
+                If Min4D(y) > 0 And YCor2(y) > 0 And Min3D(y) > 0 Then
+                    ReDim Preserve XValD(i), LNameArray(i), MNameArray(i), RNameArray(i), OTextArray2(i)
+                    s = Min4D(y) + YCor2(y) + Min3D(y)
 
-                    If BVArray(y) > 0 Or LVArray(y) > 0 Then
+                    If YCor2(y) > 0 Or Min3D(y) > 0 Then
                         ' L as a percent of B+L. With B=30 and L=10 this gives 25. The guard keeps
                         ' a zero B+L from dividing by zero.
-                        ReArray(i) = 100 * ((LVArray(y)) / ((BVArray(y)) + (LVArray(y))))
+                        XValD(i) = 100 * ((Min3D(y)) / ((YCor2(y)) + (Min3D(y))))
 
                     Else
-                        ReArray(y) = 0
+                        XValD(y) = 0
                     End If
-                    MVArray(i) = 0
-                    TVArray(i) = 100 * (TVArray(y) / s)
-                    BVArray(i) = 100 * (BVArray(y) / s)
-                    LVArray(i) = 100 * (LVArray(y) / s)
+                    YCor(i) = 0
+                    Min4D(i) = 100 * (Min4D(y) / s)
+                    YCor2(i) = 100 * (YCor2(y) / s)
+                    Min3D(i) = 100 * (Min3D(y) / s)
                     LNameArray(i) = LNameArray(y)
                     MNameArray(i) = MNameArray(y)
-                    ReArray(i) = ReArray(y)
+                    XValD(i) = XValD(y)
                     RNameArray(i) = RNameArray(y)
-                    SymbolArray2(i) = Symbol(y)
+                    SymbolD(i) = SymbolD(y)
                     OTextArray2(i) = OTextArray2(y)
                     i = i + 1
                 Else
-                    ReDim Preserve ReArray(i)
-                    s = MVArray(y) + BVArray(y) + LVArray(y)
-                    If BVArray(y) > 0 Or LVArray(y) > 0 Then
-                        ReArray(i) = 100 * ((LVArray(y)) / ((BVArray(y)) + (LVArray(y))))
+                    ReDim Preserve XValD(i), LNameArray(i), MNameArray(i), RNameArray(i), OTextArray2(i)
+                    s = YCor(y) + YCor2(y) + Min3D(y)
+                    If YCor2(y) > 0 Or Min3D(y) > 0 Then
+                        XValD(i) = 100 * ((Min3D(y)) / ((YCor2(y)) + (Min3D(y))))
                     Else
-                        ReArray(y) = 0
+                        XValD(y) = 0
                     End If
-                    MVArray(i) = 100 * (MVArray(y) / s)
-                    BVArray(i) = 100 * (BVArray(y) / s)
-                    LVArray(i) = 100 * (LVArray(y) / s)
+                    YCor(i) = 100 * (YCor(y) / s)
+                    YCor2(i) = 100 * (YCor2(y) / s)
+                    Min3D(i) = 100 * (Min3D(y) / s)
                     LNameArray(i) = LNameArray(y)
                     MNameArray(i) = MNameArray(y)
-                    ReArray(i) = ReArray(y)
+                    XValD(i) = XValD(y)
                     RNameArray(i) = RNameArray(y)
-                    SymbolArray2(i) = Symbol(y)
+                    SymbolD(i) = SymbolD(y)
                     OTextArray2(i) = OTextArray2(y)
                     i = i + 1
                 End If
             Next y
-            SampleCount = i
+            VAM = i
         Else
 
             i = 0
 
-            For y = 0 To SampleCount - 1
-                ReDim Preserve ReArray(i)
+            For y = 0 To VAM - 1
+                ReDim Preserve XValD(i), LNameArray(i), MNameArray(i), RNameArray(i), OTextArray2(i)
                 ' Scaling makes the three parts sum to 100. M=10, B=10 and L=20 give s=40 and
                 ' become 25, 25 and 50.
-                s = MVArray(y) + BVArray(y) + LVArray(y)
-                If BVArray(y) > 0 Or LVArray(y) > 0 Then
-                    ReArray(i) = 100 * ((LVArray(y)) / ((BVArray(y)) + (LVArray(y))))
+                s = YCor(y) + YCor2(y) + Min3D(y)
+                If YCor2(y) > 0 Or Min3D(y) > 0 Then
+                    XValD(i) = 100 * ((Min3D(y)) / ((YCor2(y)) + (Min3D(y))))
                 Else
-                    ReArray(i) = 0
+                    XValD(i) = 0
                 End If
-                MVArray(i) = 100 * (MVArray(y) / s)
-                BVArray(i) = 100 * (BVArray(y) / s)
-                LVArray(i) = 100 * (LVArray(y) / s)
+                YCor(i) = 100 * (YCor(y) / s)
+                YCor2(i) = 100 * (YCor2(y) / s)
+                Min3D(i) = 100 * (Min3D(y) / s)
                 LNameArray(i) = LNameArray(y)
                 MNameArray(i) = MNameArray(y)
-                ReArray(i) = ReArray(y)
+                XValD(i) = XValD(y)
                 RNameArray(i) = RNameArray(y)
-                SymbolArray2(i) = Symbol(y)
+                SymbolD(i) = SymbolD(y)
                 OTextArray2(i) = OTextArray2(y)
                 i = i + 1
             Next y
-            SampleCount = i
+            VAM = i
         End If
         Exit Sub
 
@@ -294,8 +328,8 @@ Err_Handler:
         Dim intArray3 As Long
         On Error GoTo Err_Handler
         ' Indexing starts at 1, so ColorCount(0) is never filled. ColorCount is grown so that its
-        ' last index is SampleCount.
-        For intArray3 = 1 To SampleCount
+        ' last index is VAM.
+        For intArray3 = 1 To VAM
 
             ReDim Preserve ColorCount(intArray3)
             ' Codes outside 1 to 14 fall back to 5, so every sample gets a colour from ColSet1.
@@ -408,11 +442,11 @@ Err_Handler:
 
         On Error GoTo Err_Handler
         If GraphName = "Charnockites" Then Charnockites()
-        If GraphName = "Carbonatites" Then Carbonatites()
+        If GraphName = "Carbonatites" Then arq()
         If GraphName = "Melilite-Plutonic" Then MelilitePlutonic()
         If GraphName = "Melilite-Volcanic" Then MeliliteVolcanic()
         If GraphName = "QAP-Plutonic" Then QAPPlutonic()
-        If GraphName = "FAP-Plutonic" Then FAPPlutonic()
+        If GraphName = "FAP-Plutonic" Then ReadTernFoidGraphClass1()
         If GraphName = "PlagPxOl-Gabbroic" Then PlagPxOlGabbroic()
         If GraphName = "PlagPxHbl-Gabbroic" Then PlagPxHblGabbroic()
         If GraphName = "OlOpxCpx-UMafic" Then OlOpxCpxUMafic()
@@ -423,7 +457,7 @@ Err_Handler:
         If GraphName = "AFM" Then AFM()
         If GraphName = "Sandstones" Then Sandstones()
         If GraphName = "Sandstones2" Then Sandstones2()
-        If GraphName = "Arenites" Then Arenites()
+        If GraphName = "Arenites" Then ClassGrid()
         If GraphName = "Wackes" Then Wackes()
         If GraphName = "Ti/Zr/Y, PearceCann, 1973" Then PearceCann2()
         If GraphName = "MnO/TiO2/P2O5, Mullen, 1983" Then Mullen()

@@ -10,7 +10,7 @@ Partial Public Class TernGraph1
 
     Private ShapeArray() As Single
     Private Fill() As Long
-    Private Colors() As Single
+    Private SymbolD() As Single
 
     Private TrendCol As Color
     Private UseLabels As Boolean
@@ -225,55 +225,55 @@ Partial Public Class TernGraph1
     End Sub
 
     ''' <summary>
-    ''' Maps the sample code in Colors(i) to a marker code in ShapeArray(i). Code n becomes 32 + n;
+    ''' Maps the sample code in SymbolD(i) to a marker code in ShapeArray(i). Code n becomes 32 + n;
     ''' for example, 3 gives 35.
     ''' </summary>
     Public Sub ConvertSymbol(ByRef i As Integer)
-        ' Codes outside 1 to 12 are written back as 5 in Colors itself, so the sample ends up with
+        ' Codes outside 1 to 12 are written back as 5 in SymbolD itself, so the sample ends up with
         ' marker 37.
-        If Colors(i) < 1 Or Colors(i) > 12 Then
-            Colors(i) = 5
+        If SymbolD(i) < 1 Or SymbolD(i) > 12 Then
+            SymbolD(i) = 5
         End If
-        If Colors(i) = 1 Then
+        If SymbolD(i) = 1 Then
             ShapeArray(i) = 33
         End If
-        If Colors(i) = 2 Then
+        If SymbolD(i) = 2 Then
             ShapeArray(i) = 34
         End If
-        If Colors(i) = 3 Then
+        If SymbolD(i) = 3 Then
             ShapeArray(i) = 35
         End If
-        If Colors(i) = 4 Then
+        If SymbolD(i) = 4 Then
             ShapeArray(i) = 36
         End If
-        If Colors(i) = 5 Then
+        If SymbolD(i) = 5 Then
             ShapeArray(i) = 37
         End If
-        If Colors(i) = 6 Then
+        If SymbolD(i) = 6 Then
             ShapeArray(i) = 38
         End If
-        If Colors(i) = 7 Then
+        If SymbolD(i) = 7 Then
             ShapeArray(i) = 39
         End If
-        If Colors(i) = 8 Then
+        If SymbolD(i) = 8 Then
             ShapeArray(i) = 40
         End If
-        If Colors(i) = 9 Then
+        If SymbolD(i) = 9 Then
             ShapeArray(i) = 41
         End If
-        If Colors(i) = 10 Then
+        If SymbolD(i) = 10 Then
             ShapeArray(i) = 42
         End If
-        If Colors(i) = 11 Then
+        If SymbolD(i) = 11 Then
             ShapeArray(i) = 43
         End If
-        If Colors(i) = 12 Then
+        If SymbolD(i) = 12 Then
             ShapeArray(i) = 44
         End If
-        If Colors(i) = 13 Then
+        If SymbolD(i) = 13 Then
             ShapeArray(i) = 45
         End If
-        If Colors(i) = 14 Then
+        If SymbolD(i) = 14 Then
             ShapeArray(i) = 46
         End If
     End Sub

@@ -616,4 +616,41 @@ exit_handler:
 
     End Sub
 
+    ''' <summary>
+    ''' Charnockitic (orthopyroxene-bearing) rocks use the QAP plutonic fields, so QAPPlutonic
+    ''' draws the fields and labels and fills the table; only the rock names of fields C to Q are
+    ''' then replaced. Rows 2 to 22 are the rows QAPPlutonic fills for those fields.
+    ''' </summary>
+    Public Sub Charnockites()
+        On Error GoTo exit_handler
+
+        QAPPlutonic()
+
+        DataGridView2.Item(1, 2).Value = "Alkali Feldspar Charnockite"
+        DataGridView2.Item(1, 3).Value = "Charnockite (Opx Syenogranite)"
+        DataGridView2.Item(1, 4).Value = "Charnockite (Opx Monzogranite)"
+        DataGridView2.Item(1, 5).Value = "Charnoenderbite (Opx Granodiorite)"
+        DataGridView2.Item(1, 6).Value = "Enderbite (Opx Tonalite)"
+        DataGridView2.Item(1, 7).Value = "Opx Quartz Alkali Feldspar Syenite"
+        DataGridView2.Item(1, 8).Value = "Opx Quartz Syenite"
+        DataGridView2.Item(1, 9).Value = "Quartz Mangerite (Opx Quartz Monzonite)"
+        DataGridView2.Item(1, 10).Value = "Quartz Jotunite (Opx Quartz Monzodiorite, An < 50%)"
+        DataGridView2.Item(1, 11).Value = "Quartz Monzonorite (An > 50%)"
+        DataGridView2.Item(1, 12).Value = "Opx Quartz Diorite (An < 50%)"
+        DataGridView2.Item(1, 13).Value = "Quartz Norite (An > 50%)"
+        DataGridView2.Item(1, 14).Value = "Opx Quartz Anorthosite (M < 10%)"
+        DataGridView2.Item(1, 15).Value = "Opx Alkali Feldspar Syenite"
+        DataGridView2.Item(1, 16).Value = "Opx Syenite"
+        DataGridView2.Item(1, 17).Value = "Mangerite (Opx Monzonite)"
+        DataGridView2.Item(1, 18).Value = "Jotunite (Opx Monzodiorite, An < 50%)"
+        DataGridView2.Item(1, 19).Value = "Monzonorite (An > 50%)"
+        DataGridView2.Item(1, 20).Value = "Opx Diorite (An < 50%)"
+        DataGridView2.Item(1, 21).Value = "Norite (An > 50%)"
+        DataGridView2.Item(1, 22).Value = "Opx Anorthosite (M < 10%)"
+
+exit_handler:
+        Cursor.Current = Cursors.Default
+
+    End Sub
+
 End Class

@@ -18,8 +18,8 @@ Partial Public Class TernGraph1
     Private TextDraw1 As Boolean
     Private LineDrawOn As Boolean
     Private SetTernNumber As Boolean
-    Private TextFont As String
-    Private TextSize As Single
+    Private TextFont() As String
+    Private TextSize() As Single
     Private TextBold As Boolean
     Private TextItalic As Boolean
     Private TextUnderline As Boolean
@@ -411,12 +411,12 @@ L0:
             CancelSelect = 0
             Exit Sub
         Else
-            TextFont = FontDialog1.Font.Name
-            TextSize = FontDialog1.Font.Size
-            TextBold = FontDialog1.Font.Bold
-            TextItalic = FontDialog1.Font.Italic
-            TextUnderline = FontDialog1.Font.Underline
-            TextColor = FontDialog1.Color
+            FontName = FontDialog1.Font.Name
+            FontSiz = FontDialog1.Font.Size
+            FontBold = FontDialog1.Font.Bold
+            FontItlic = FontDialog1.Font.Italic
+            FontUndrln = FontDialog1.Font.Underline
+            FontColr = FontDialog1.Color
 
         End If
         Exit Sub
@@ -436,12 +436,12 @@ L0:
             UnDoStatus()
             SymbolFont = True
             SelectSymbol = True
-            TextFont = NewSymbolFont.Name
-            TextSize = NewSymbolFont.Size
-            TextBold = NewSymbolFont.Bold
-            TextItalic = NewSymbolFont.Italic
-            TextUnderline = NewSymbolFont.Underline
-            TextColor = NewSymbolColor
+            FontName = NewSymbolFont.Name
+            FontSiz = NewSymbolFont.Size
+            FontBold = NewSymbolFont.Bold
+            FontItlic = NewSymbolFont.Italic
+            FontUndrln = NewSymbolFont.Underline
+            FontColr = NewSymbolColor
             ' With no symbol chosen, the font and color are already applied and the symbol modes
             ' are on, but SymbolType keeps its old value.
             If SelSymbol = "" Then

@@ -1,6 +1,28 @@
 Partial Public Class TernGraph1
     Inherits System.Windows.Forms.Form
 
+    Dim XValD As Single()
+    Dim YCor2 As Double()
+    Dim Min3D As Double()
+    Dim Min4D As Double()
+    Dim Labels As String()
+    Dim SymbSizeD As Single()
+    Dim DeltaFlag As Boolean
+    Dim XMax1 As Single
+    Dim XMin1 As Single
+    Dim YMax1 As Single
+    Dim YMin1 As Single
+    Dim XMaxIn As Single
+    Dim XMinIn As Single
+    Dim YMaxIn As Single
+    Dim YMinIn As Single
+    Dim TernXMax As Single
+    Dim TernXMin As Single
+    Dim TernYMax As Single
+    Dim TernYMin As Single
+    Dim LogXMax As Single
+    Dim LogXMin As Single
+
     Sub GetGraphCoords()
         On Error GoTo ErrorHandler
 
@@ -26,7 +48,7 @@ Partial Public Class TernGraph1
             ReDim Preserve Min3D(j)
             ReDim Preserve Min4D(j)
             ReDim Preserve StrColor(j)
-            ReDim Preserve SymbolC(j)
+            ReDim Preserve ShapeArray(j)
             ReDim Preserve NaOK(j)
             ReDim Preserve Labels(j)
             ReDim Preserve SymbolD(j)
@@ -53,9 +75,9 @@ Partial Public Class TernGraph1
             End If
             SymbolD(j) = Symbol(j)
             Labels(j) = DataB(NameCol, j)
-            SymbolC(j) = Symbol(j)
-            ' bsColor holds OLE colour values, which FromOle turns into Color values for plotting.
-            StrColor(j) = ColorTranslator.FromOle(bsColor(j))
+            ShapeArray(j) = Symbol(j)
+            ' Fill holds OLE colour values, which FromOle turns into Color values for plotting.
+            StrColor(j) = ColorTranslator.FromOle(Fill(j))
 
             ' This copies slot j into slot j - 1. A sample kept later with i = j - 1 overwrites
             ' these values.
@@ -66,7 +88,7 @@ Partial Public Class TernGraph1
             NaOK(j - 1) = NaOK(j)
             XValD(j - 1) = XValD(j)
             Labels(j - 1) = DataB(NameCol, j)
-            SymbolC(j - 1) = Symbol(j)
+            ShapeArray(j - 1) = Symbol(j)
             SymbolD(j - 1) = SymbolD(j)
 
             '  ========================================================================================================
@@ -87,7 +109,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(47, j)) * 3
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         ' XValD is Z's share of the Y-plus-Z pair. It is taken before normalising,
@@ -113,7 +135,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(42, j))
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -140,7 +162,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -161,7 +183,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -179,7 +201,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -201,7 +223,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Min3D(i) * 3
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -226,7 +248,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(11, j))        'MgO
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -247,7 +269,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(ZCol, j))
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -268,7 +290,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(9, j)) + Val(DataB(8, j)) + Val(DataB(10, j))
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -311,7 +333,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -326,7 +348,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -340,7 +362,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -356,7 +378,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -370,7 +392,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -386,7 +408,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -400,7 +422,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -416,7 +438,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -436,7 +458,7 @@ Partial Public Class TernGraph1
                         YCor(i) = YCor(i) + Min4D(i)      'FeO total
                         NaOK(i) = NaOK(j)            'DataB has rock data, NaOK is sample labels
                         SymbolD(i) = SymbolD(j)      'symbol Numbers
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))    'symbol colors
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))    'symbol colors
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -460,7 +482,7 @@ Partial Public Class TernGraph1
                             Min3D(i) = Val(DataB(15, j))
                             NaOK(i) = NaOK(j)
                             SymbolD(i) = SymbolD(j)
-                            StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                            StrColor(i) = ColorTranslator.FromOle(Fill(j))
                             Labels(i) = Labels(j)
                             ' MnO and P2O5 are scaled by 10 before normalising. TiO2 1.5, MnO 0.2
                             ' and P2O5 0.3 become 1.5, 2 and 3, summing to 6.5, which gives about
@@ -505,7 +527,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = 1000 * Min3D(i) / 40.3044 * 1
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -528,7 +550,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(9, j)) + Val(DataB(10, j)) + Val(DataB(11, j))
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -551,7 +573,7 @@ Partial Public Class TernGraph1
                         Min3D(i) = Val(DataB(9, j)) + Val(DataB(10, j)) + Val(DataB(11, j))
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         zz = YCor(i) + YCor2(i) + Min3D(i)
                         If YCor2(i) > 0 Or Min3D(i) > 0 Then XValD(i) = 100 * (Min3D(i) / (YCor2(i) + Min3D(i))) Else XValD(i) = 0
@@ -576,7 +598,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -591,7 +613,7 @@ Partial Public Class TernGraph1
                         YCor2(i) = YCor2(j)
                         NaOK(i) = NaOK(j)
                         SymbolD(i) = SymbolD(j)
-                        StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                        StrColor(i) = ColorTranslator.FromOle(Fill(j))
                         Labels(i) = Labels(j)
                         i = i + 1
                     End If
@@ -612,7 +634,7 @@ Partial Public Class TernGraph1
                             YCor2(i) = YCor2(j)
                             NaOK(i) = NaOK(j)
                             SymbolD(i) = SymbolD(j)
-                            StrColor(i) = ColorTranslator.FromOle(bsColor(j))
+                            StrColor(i) = ColorTranslator.FromOle(Fill(j))
                             Labels(i) = Labels(j)
                             i = i + 1
                         End If

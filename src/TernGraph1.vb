@@ -509,7 +509,7 @@ Partial Public Class TernGraph1
     ''' already index them.
     ''' </summary>
     Public Sub New()
-        ᙃ()
+        InitializeComponent()
     End Sub
 
     ''' <summary>

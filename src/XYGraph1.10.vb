@@ -8,6 +8,13 @@ Imports Steema.TeeChart.Tools
 Partial Public Class XYGraph1
     Inherits System.Windows.Forms.Form
 
+    Private gTASPlut1994 As Boolean
+    Private CurveColour As Color
+    Private gPointLocationsOn As Boolean
+    Private ClassLabelCount As Integer
+    Private ClassLabelXPix(14), ClassLabelYPix(14) As Single
+    Private ClassLabelX(14), ClassLabelY(14) As Single
+
     ''' <summary>
     ''' Draws the plutonic silica against total alkalis boundaries when gTASPlut1994 is set. It
     ''' always writes the fourteen field letters and names into DataGridView2. It places the

@@ -12,6 +12,9 @@ Imports Steema.TeeChart.Drawing
 Partial Public Class XYGraph1
     Inherits Form
 
+    Private ppx(16), ppy(16) As Double
+    Private uk As Integer
+
     Public Sub TASVolcanic()
         ' Any runtime error jumps to Err_Handler, which only exits, so a failure partway leaves
         ' some boundaries drawn or the grid half filled, with no message. A normal run also falls
@@ -425,6 +428,7 @@ Partial Public Class XYGraph1
 
             ' 16 equals the highest slot index used below. Slot 3 is not set here.
             uk = 16
+            Dim X(16), Y(16) As Single
             ' The label position is given in diagram units, like the boundaries, and is converted
             ' before use. A at (37, 11) lies left of x = 41, the far edge of B and C.
             Dim A10 As Single = 37 'Xpos

@@ -621,4 +621,11 @@ ConvertColorsEnd:
 UndrawLine1EndIf:
 
     End Sub
+
+    ''' <summary>
+    ''' Undoes any zoom by plotting the diagram again, which restores its own axis ranges.
+    ''' </summary>
+    Public Sub ReZoom()
+        GetPlotType()
+    End Sub
 End Class

@@ -6,6 +6,15 @@ Imports LogicNP.CryptoLicensing
 Imports Steema.TeeChart.Tools
 Partial Public Class XYGraph1
 	Inherits System.Windows.Forms.Form
+	Private TitleFontBold, TitleFontItalic, TitleFontUnderline, TitleFontStrikeOut As Boolean
+	Private AnnotationTools() As RectangleTool
+	Private OldColor, oldcolor1 As Color
+	Private tickmark1, Fieldlines, SymbolSolid1 As Boolean
+	Private SymbSize As Single
+	Private numsymb As Integer
+	Private symbcode(), symbucode() As Integer
+	Private Sname() As String
+	Private tsymbcolor() As Color
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
 #Disable Warning BC42105 ' Function doesn't return a value on all code paths
@@ -25,7 +34,7 @@ Partial Public Class XYGraph1
 			CancelSelect = 0
 			Exit Sub
 		End If
-		annotool1.Active = False
+		Annotation1.Active = False
 		
 		oldcolor1 = FontDialog1.Color
 		AxesFont1 = FontDialog1.Font.Name
@@ -94,8 +103,8 @@ EndHere:
 		On Error GoTo EndHere
 		
 		' Title11 is seeded with the current title so SetTitle can start from it. The result is
-		' copied back to OurTitle1 only after the font dialog.
-		Title11 = OurTitle1
+		' copied back to GraphTitle only after the font dialog.
+		Title11 = GraphTitle
 		
 		SetTitle.ShowDialog()
 		
@@ -117,14 +126,14 @@ EndHere:
 		TitleFontUnderline1 = FontDialog1.Font.Underline
 		TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
 		TitleFontColor1 = System.Drawing.ColorTranslator.ToOle(FontDialog1.Color)
-		TitleFont = FontDialog1.Font.Name
+		TitleFontName = FontDialog1.Font.Name
 		TitleFontSize = FontDialog1.Font.Size
 		TitleFontBold = FontDialog1.Font.Bold
 		TitleFontItalic = FontDialog1.Font.Italic
 		TitleFontUnderline = FontDialog1.Font.Underline
 		TitleFontStrikeOut = FontDialog1.Font.Strikeout
 		TitleFontColor = FontDialog1.Color
-		OurTitle1 = Title11
+		GraphTitle = Title11
 		
 		PlotTitle()
 EndHere: 
@@ -133,6 +142,7 @@ EndHere:
 		On Error GoTo EndHere
 		Dim Xf1 As Single
 		Dim Yf1 As Single
+		Dim x1, y1 As Single
 		
 		' AutoSize is set before Bounds is read below, so the width and height used for centring
 		' fit the text.
@@ -151,7 +161,7 @@ EndHere:
 		AnnotationTools(1).Shape.Font.Strikeout = TitleFontStrikeOut1
 		AnnotationTools(1).Shape.CustomPosition = True
 		AnnotationTools(1).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
-		AnnotationTools(1).Text = OurTitle1
+		AnnotationTools(1).Text = GraphTitle
 		AnnotationTools(1).Active = True
 		AnnotationTools(1).TextAlign = System.Drawing.StringAlignment.Center
 		' Horizontal midpoint of the bottom axis in data units. For example, a minimum of 35 and a
@@ -176,13 +186,13 @@ EndHere:
 	Public Sub PlotTitle()
 		On Error GoTo EndHere
 		
-		TChart1.Header.Font.Name = TitleFont
+		TChart1.Header.Font.Name = TitleFontName
 		TChart1.Header.Font.Size = TitleFontSize
 		TChart1.Header.Font.Italic = TitleFontItalic
 		TChart1.Header.Font.Underline = TitleFontUnderline
 		TChart1.Header.Font.Strikeout = TitleFontStrikeOut
 		TChart1.Header.Font.Color = TitleFontColor
-		TChart1.Header.Text = OurTitle1
+		TChart1.Header.Text = GraphTitle
 		TChart1.Header.TextAlign = System.Drawing.StringAlignment.Center
 		' GraphType must match these strings exactly. Types that match no case, or the empty
 		' cases, keep the header where it already was.
@@ -218,13 +228,13 @@ EndHere:
 	End Sub
 	Private Sub BordersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BordersToolStripMenuItem.Click
 		Borders1.ShowDialog()
-		PlotBorderStyle = Borderstyle1
+		ងᙂ = Borderstyle1
 		InitXY()
 		GetGraphType()
 	End Sub
 	Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
 		
-		annotool1.Active = False
+		Annotation1.Active = False
 		
 		If (TickMarksToolStripMenuItem.Checked = True) Then
 			TickMarksToolStripMenuItem.Checked = False
@@ -280,9 +290,9 @@ EndHere:
 	Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
 		If (ShowGridToolStripMenuItem.Checked = True) Then
 			ShowGridToolStripMenuItem.Checked = False
-			ShwGrid = False
+			awi = False
 		Else
-			ShwGrid = True
+			awi = True
 			ShowGridToolStripMenuItem.Checked = True
 		End If
 		
@@ -295,7 +305,7 @@ EndHere:
 		' BordSize1 to 4.
 		ToolStripMenuItem5.Checked = False
 		ToolStripMenuItem6.Checked = False
-		ZaldeTo.Checked = False
+		ToolStripMenuItem7.Checked = False
 		ToolStripMenuItem8.Checked = True
 		ToolStripMenuItem9.Checked = False
 		BordSize1 = 4
@@ -307,7 +317,7 @@ EndHere:
 	Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
 		ToolStripMenuItem5.Checked = False
 		ToolStripMenuItem6.Checked = False
-		ZaldeTo.Checked = False
+		ToolStripMenuItem7.Checked = False
 		ToolStripMenuItem8.Checked = False
 		ToolStripMenuItem9.Checked = True
 		BordSize1 = 5
@@ -331,7 +341,7 @@ EndHere:
 	Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
 		ToolStripMenuItem5.Checked = False
 		ToolStripMenuItem6.Checked = True
-		ZaldeTo.Checked = False
+		ToolStripMenuItem7.Checked = False
 		ToolStripMenuItem8.Checked = False
 		ToolStripMenuItem9.Checked = False
 		BordSize1 = 2
@@ -375,7 +385,7 @@ EndHere:
 	Sub GetNumSymbols2()
 		On Error GoTo EndHere
 		
-		' i is Short, so TotalSymbols above 32767 overflows it and the error handler ends the
+		' i is Short, so NumVal above 32767 overflows it and the error handler ends the
 		' routine.
 		Dim i As Short
 		
@@ -384,7 +394,7 @@ EndHere:
 		numsymb = 0
 		If (SampleToolStripMenuItem.Checked = True) Then
 			numsymb = 0
-			For i = 0 To TotalSymbols - 1
+			For i = 0 To NumVal - 1
 				'Increment symbol value
 				numsymb = numsymb + 1
 
@@ -395,14 +405,14 @@ EndHere:
 				ReDim Preserve Sname(numsymb)
 				ReDim Preserve tsymbcolor(numsymb)
 
-				symbucode(numsymb) = SymbolNumber(i)
-				symbcode(numsymb) = SymbolNumber(i)
-				Sname(numsymb) = SymbolName(i)
-				tsymbcolor(numsymb) = qcolor(i)
+				symbucode(numsymb) = SymbolV(i)
+				symbcode(numsymb) = SymbolV(i)
+				Sname(numsymb) = SampleNo(i)
+				tsymbcolor(numsymb) = ColorV(i)
 			Next i
 		ElseIf (RocknameToolStripMenuItem.Checked = True) Then 
 			numsymb = 0
-			For i = 0 To TotalSymbols - 1
+			For i = 0 To NumVal - 1
 				'Increment symbol value
 				numsymb = numsymb + 1
 
@@ -411,12 +421,12 @@ EndHere:
 				ReDim Preserve Sname(numsymb)
 				ReDim Preserve tsymbcolor(numsymb)
 
-				symbucode(numsymb) = SymbolNumber(i)
-				symbcode(numsymb) = SymbolNumber(i)
-				' The Rockname view takes names from SymbolName2, while the Sample view uses
-				' SymbolName. Codes and colours are the same in both views.
-				Sname(numsymb) = SymbolName2(i)
-				tsymbcolor(numsymb) = qcolor(i)
+				symbucode(numsymb) = SymbolV(i)
+				symbcode(numsymb) = SymbolV(i)
+				' The Rockname view takes names from SampleName, while the Sample view uses
+				' SampleNo. Codes and colours are the same in both views.
+				Sname(numsymb) = SampleName(i)
+				tsymbcolor(numsymb) = ColorV(i)
 			Next i
 		End If
 EndHere: 
@@ -489,7 +499,7 @@ EndHere:
 		LegendScrollBar1.Active = True
 	End Sub
 	Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
-		DeleteAll()
+		DeleteAllDrawings()
 	End Sub
 	Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
 		On Error GoTo EndHere

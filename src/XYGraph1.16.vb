@@ -84,7 +84,7 @@ PrintErr:
             newy = Format((Val(newy)), "##0.000")
             ' Sample names share the series point index, so SampleArray must have at least as many
             ' entries as Points1.
-            newname = SampleArray(index)
+            newname = SampleNo(index)
 
             ' The String operand of + is converted to a number, so index 3 shows as "Point: 4".
             ' The displayed point number is one-based, while index stays zero-based for the series
@@ -92,7 +92,7 @@ PrintErr:
             PointLabel.Text = String.Format("Point: {0} {4}Value: {1} {2} {4}Sample #: {3}", index.ToString + 1, newx, newy, newname, vbCrLf)
             PointLabel.Shape.AutoSize = True
             PointLabel.TextAlign = StringAlignment.Near
-            PointLabel.Shape.Color = Color.White
+            PointLabel.Shape.Color = System.Drawing.Color.White
             PointLabel.Shape.Transparency = 0
             PointLabel.Callout.ArrowHead = ArrowHeadStyles.Line
             PointLabel.Active = True

@@ -45,7 +45,7 @@ Partial Public Class XYGraph1
     Private fieldLabelSize As Integer
     Private firstPlot As Boolean
     Private calloutActive As Boolean
-    Private lineStyle As Short
+    Private plotLineStyle As Short
     Private selectRect() As RectangleTool
     Private fieldLabelRects() As RectangleTool
     Private titleRect() As RectangleTool
@@ -94,7 +94,7 @@ Partial Public Class XYGraph1
             Points1.Marks.Style = Steema.TeeChart.Styles.MarksStyles.Label
             CType(Points1.Marks, Steema.TeeChart.Drawing.Shape).Transparent = True
             Points1.Marks.Arrow.Visible = True
-            Points1.Marks.Arrow.Color = Color.Black
+            Points1.Marks.Arrow.Color = System.Drawing.Color.Black
         Else
             CType(Points1.Marks, Steema.TeeChart.Drawing.Shape).Visible = False
         End If
@@ -134,7 +134,7 @@ Partial Public Class XYGraph1
         symbolSize = SymbSize1
         solidSymbols = SymbolSolid
         plotLines = LinePlot
-        lineStyle = 1
+        plotLineStyle = 1
         autoScale = AutoPlotScale
 
         ' Chart area is the client height minus both strips. For example, 600 - 25 - 24 = 551.
@@ -236,7 +236,7 @@ Partial Public Class XYGraph1
         'Get data values from file
         firstSample = 1
         ' Samples are counted from 1 through Num. If Num is 0 the range is empty and View is True.
-        lastSample = Num
+        NumVal = Num
 
         'Display sample labels
         If NoLabels = 0 Then

@@ -290,7 +290,7 @@ Partial Public Class XYGraph1
         x = Points1.Count
         ' With no samples, one transparent point is added so the series is not empty. The value 33
         ' is positive, so it is valid on a log axis.
-        If nog = 0 Then Points1.Add(33, 33, "", Color.Transparent)
+        If nog = 0 Then Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
         PlotTitle()
 
@@ -417,7 +417,7 @@ Partial Public Class XYGraph1
         Next
 
         ay = Points1.Count
-        If nog = 0 Then Points1.Add(33, 33, "", Color.Transparent)
+        If nog = 0 Then Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
 
         PlotTitle()
 booboo:

@@ -19,6 +19,27 @@ Partial Public Class XYGraph1
     Friend WithEvents ToolStripMenuItem30 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem31 As System.Windows.Forms.ToolStripMenuItem
 
+    Private FieldsFlag As Boolean
+    Private FieldsColor As Color
+    Private FieldLabelsFlag As Boolean
+    Private ClassLabelPixX(3), ClassLabelPixY(3) As Single
+    Private bacnt As Integer
+    Private baTextTag() As Object
+    Private bafarb() As Color
+    Private BAfasize() As Single
+    Private BAfaStyle() As String
+    Private Bafbold(), Bafitalic(), Bafunder() As Boolean
+    Private baText() As String
+    Private baVisFlag(), baPlaceFlag() As Boolean
+    Private baMemo() As String
+    Private baXPos(), baYPos() As Double
+    Private FormLoadedFlag As Boolean
+    Private GraphTitle As String
+    Private baobKeepFlag, baobKeepFlag2, baobKeepFlag3, asMazPt, bibCreateFlag, IntervalTogglerValue As Boolean
+    Private bibKeepFlag, bibKeepFlag2, bibKeepFlag3, bibKeepFlag4 As Boolean
+    Private bibMoverFlag, bibMoverFlag2, bibMoverFlag3, bibMoverFlag4, bibMoverFlag5, bibMoverFlag6 As Boolean
+    Private saveflag, saveflag2 As Boolean
+
 #Region "Wackes, QUartz, Feldspathic, Lithic"
     ''' <summary>
     ''' The Wackes diagram has one vertical boundary at X = 10 * 0.5 + 45 = 50 from Y 0 to 90. Two
@@ -307,7 +328,7 @@ NoObjects:
             Grid1.Column(4).Width = 70
 
             ' The grid shows at least 50 rows, even for smaller data sets.
-            If PointCount < 50 Then
+            If NumVal < 50 Then
                 Grid1.Rows = 50
             End If
 
@@ -409,7 +430,7 @@ NoObjects:
 
         ' This runs after the generic-plot block, so with no points ToolStripMenuItem12 ends up
         ' disabled even where that block enabled it.
-        If PointCount = 0 Then
+        If NumVal = 0 Then
             Panel1.Visible = False
             ToolStripTextBox2.Visible = False
             ToolStripLabel3.Visible = False
@@ -437,7 +458,7 @@ NoObjects:
         DataGridView2.Enabled = False
 
         If View = False Then
-            PointsToolStripLabel3.Text = CStr(PointCount)
+            PointsToolStripLabel3.Text = CStr(NumVal)
         Else
             PointsToolStripLabel3.Text = CStr(0)
 
@@ -480,10 +501,10 @@ NoObjects:
     ''' The border-size items behave as a radio group: exactly one is checked. BordSize1 is set
     ''' before the chart is rebuilt by InitXY and GetGraphType.
     ''' </summary>
-    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ZaldeTo.Click
+    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = True
+        ToolStripMenuItem7.Checked = True
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 3
@@ -494,7 +515,7 @@ NoObjects:
     Private Sub ToolStripMenuItem5_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem5.Click
         ToolStripMenuItem5.Checked = True
         ToolStripMenuItem6.Checked = False
-        ZaldeTo.Checked = False
+        ToolStripMenuItem7.Checked = False
         ToolStripMenuItem8.Checked = False
         ToolStripMenuItem9.Checked = False
         BordSize1 = 1

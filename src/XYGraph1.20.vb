@@ -45,8 +45,8 @@ Partial Public Class XYGraph1
             Me.DChartToolStripMenuItem.Checked = False
         End If
 
-        Points1.Chart.Panel.Color = Color.White
-        Points1.Chart.Panel.Brush.Color = Color.White
+        Points1.Chart.Panel.Color = System.Drawing.Color.White
+        Points1.Chart.Panel.Brush.Color = System.Drawing.Color.White
 
         'Fonts
         Points1.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
@@ -137,7 +137,7 @@ Partial Public Class XYGraph1
             Points1.Pointer.Brush.Visible = False
             ' When the fill is hidden, the foreground colour is forced to black. When the fill is
             ' shown, the colour is left as it was.
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = System.Drawing.Color.Black
         End If
 
         'Axes color

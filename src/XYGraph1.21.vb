@@ -15,7 +15,7 @@ Partial Public Class XYGraph1
         Select Case ᢀ
             Case "TAS-Le Bas, 1986"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 DrawLine4.EnableSelect = False
@@ -53,7 +53,7 @@ Partial Public Class XYGraph1
 
             Case "TAS-Middlemost, 1994"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 DrawLine4.EnableSelect = False
@@ -86,7 +86,7 @@ Partial Public Class XYGraph1
 
             Case "TAS-Plutonic, Middlemost, 1994"
 
-                DrawLine4.Pen.Color = Color.Gray
+                DrawLine4.Pen.Color = System.Drawing.Color.Gray
                 DrawLine4.Pen.Width = 1
                 DrawLine4.Active = True
                 DrawLine4.EnableSelect = False
@@ -233,10 +233,10 @@ errhandler:
         ទᙂ.PositionUnits = Steema.TeeChart.PositionUnits.Pixels
         ទᙂ.AllowEdit = False
         ទᙂ.AutoSize = True
-        ទᙂ.Shape.Color = Color.White
-        ទᙂ.Shape.Pen.Color = Color.Black
+        ទᙂ.Shape.Color = System.Drawing.Color.White
+        ទᙂ.Shape.Pen.Color = System.Drawing.Color.Black
         ទᙂ.Shape.Transparent = False
-        CType(ទᙂ.Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = Color.Black
+        CType(ទᙂ.Shape, Steema.TeeChart.Drawing.TextShape).Font.Color = System.Drawing.Color.Black
         CType(ទᙂ.Shape, Steema.TeeChart.Drawing.TextShape).Font.Name = "MS SansSerif"
         CType(ទᙂ.Shape, Steema.TeeChart.Drawing.TextShape).Font.Size = 8
         CType(ទᙂ.Shape, Steema.TeeChart.Drawing.TextShape).Font.Bold = False
@@ -245,11 +245,12 @@ errhandler:
         ទᙂ.Shape.CustomPosition = True
         ទᙂ.Callout.Visible = True
         ទᙂ.Callout.Arrow.Visible = True
-        ទᙂ.Callout.Arrow.Color = Color.Black
+        ទᙂ.Callout.Arrow.Color = System.Drawing.Color.Black
         ទᙂ.Callout.Visible = False
         ទᙂ.Active = False
         ទᙂ.Left = TChart1.Left
         ទᙂ.Top = TChart1.Top
+        PointLabel = ទᙂ
     End Sub
     Public Sub Points1__GetSeriesMark(ByVal series As Steema.TeeChart.Styles.Series, ByVal e As Steema.TeeChart.Styles.GetSeriesMarkEventArgs)
         On Error GoTo handler
@@ -275,12 +276,12 @@ handler:
                 'flexcell row numbers begin with 1, whereas
                 'points in array are numbered from 0 to n
                 If NewPt2 >= 0 And NewPt2 <= ᢳ - 1 Then
-                    Points1.Item(NewPt2).Color = Color.Red
+                    Points1.Item(NewPt2).Color = System.Drawing.Color.Red
                     ᢄ = NewPt2
-                    ' These are the pixel positions of the chosen point, passed on to axy.
+                    ' These are the pixel positions of the chosen point, passed on to DisplayPoint.
                     Dim XPix As Integer = Points1.CalcXPos(NewPt2)
                     Dim YPix As Integer = Points1.CalcYPos(NewPt2)
-                    axy(NewPt2, XPix, YPix)
+                    DisplayPoint(NewPt2, XPix, YPix)
                 End If
         End Select
 handler1:
@@ -309,7 +310,7 @@ handler1:
         ' fails and the handler jumps out, leaving no point red.
         Points1.Item(ᢄ).Color = ᢔ(ᢄ) 'this needed if click on header
         Dim NewPt1 As Long = e.Row - 1
-        Points1.Item(NewPt1).Color = Color.Red
+        Points1.Item(NewPt1).Color = System.Drawing.Color.Red
         ᢄ = NewPt1
 handler:
     End Sub
@@ -419,7 +420,7 @@ handler:
         i = Points1.Count() 'allows Charts to load with no selected rows
         ' With no samples, one transparent point at (33, 33), inside the 1 to 1000 range, is added
         ' so the series still has a point.
-        If ᢳ = 0 Then Points1.Add(33, 33, "", Color.Transparent)
+        If ᢳ = 0 Then Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         PlotTitle()
         Exit Sub
 ' Any error keeps the points added so far and skips PlotTitle.

@@ -100,7 +100,7 @@ Partial Public Class XYGraph1
         ' With no samples, a transparent point is added so the series is never empty. At (33, 33)
         ' it lies outside every axis range set here, so nothing shows.
         If ᢳ = 0 Then
-            Points1.Add(33, 33, "", Color.Transparent)
+            Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
 
         PlotTitle()
@@ -204,7 +204,7 @@ ExitSub:
 
         i = Points1.Count
         If ᢳ = 0 Then
-            Points1.Add(33, 33, "", Color.Transparent)
+            Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
 
         PlotTitle()

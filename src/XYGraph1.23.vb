@@ -9,6 +9,11 @@ Imports System.Drawing.Drawing2D
 
 Partial Public Class XYGraph1
 	Inherits System.Windows.Forms.Form
+	Private bFirstClassDiagram, bPrintClassDiagram As Boolean
+	Private lDiagramLineColor2 As Color
+	Private CurrentLabelNumber As Integer
+	Private PixelX(19), PixelY(19) As Single
+	Private ClassX(19), ClassY(19) As Double
 
 #Region "Volcanic Rock Classification of Streckeisen (1978)"
 	''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

@@ -28,7 +28,7 @@ Partial Public Class XYGraph1
     Private Sub TChart1_ClickSeries(ByVal sender As System.Object, ByVal series As Steema.TeeChart.Styles.Series, ByVal valueIndex As Integer, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.ClickSeries
 
         axr = True
-        axy(valueIndex, e.X, e.Y)
+        DisplayPoint(valueIndex, e.X, e.Y)
     End Sub
 
     Private Sub TChart1_GetLegendText(ByVal sender As System.Object, ByVal e As Steema.TeeChart.GetLegendTextEventArgs) Handles TChart1.GetLegendText
@@ -59,7 +59,7 @@ Finish:
                 If ᣟ = True Then
                     UndoDrawToolStripMenuItem.Enabled = False
                     ណᙂ(ᣠ).Shape.Pen.Visible = True
-                    ណᙂ(ᣠ).Shape.Pen.Color = Color.Black
+                    ណᙂ(ᣠ).Shape.Pen.Color = System.Drawing.Color.Black
                     ណᙂ(ᣠ).Shape.Pen.Visible = False
                     ណᙂ(ᣠ).Shape.Transparent = True
                     ᣟ = False

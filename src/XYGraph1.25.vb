@@ -12,6 +12,31 @@ Imports Steema.TeeChart.Drawing
 Partial Public Class XYGraph1
     Inherits System.Windows.Forms.Form
 
+    Private mouseX, mouseY As Integer
+    Private Test, AddDraw, SetSymbol, Draw, Dbox, DRect, DEllipse, Dcircle As Boolean
+    Private pointer, nSV, nSO, NumLine As Integer
+    Private Mrc() As String
+    Private Ilg() As RectangleTool
+    Private TextColor, Pen_Color As Color
+    Private LineFont As String
+    Private LineSize, PenSize As Integer
+    Private FontBold, FontItalic, FontUnderLine As Boolean
+    Private PenStyle As DashStyle
+    Private FillHatchStyle As HatchStyle
+    Private LineCompCol() As Color
+    Private LineTextName(), LineText() As String
+    Private LineTextSize() As Integer
+    Private LineTextBold(), LineTextItalic(), LineTextUnderLine(), IsText() As Boolean
+    Private ItemLeft(), ItemTop() As Integer
+    Private ItemPosX(), ItemPosY() As Double
+    Private LineStyle() As DashStyle
+    Private ShapeType() As String
+    Private FillBr() As HatchStyle
+    Private FillBrCol() As Color
+    Private lFIll() As Boolean
+    Private StartX(), StartY() As Integer
+    Private ValueStartX(), ValueStartY() As Double
+
     Private Sub TChart1_MouseDown(ByVal sender As System.Object,
  ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseDown
 

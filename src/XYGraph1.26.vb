@@ -2,6 +2,22 @@ Imports System.IO
 
 Partial Public Class XYGraph1
 	Inherits System.Windows.Forms.Form
+	Private TDragPointOK, Template1 As Boolean
+	Private TemplateX6(), TemplateY6() As Single
+	Private TemplateTitle6() As String
+	Private TemplateColor6() As Object
+	Private TemplateMaxIndex6 As Long
+	Private ErrMsg1 As String
+	Private MaxIndex6, MaxIndex8, MaxIndex5, Index8 As Integer
+	Private CurveFit1Button, SelectedFlag1, ok10, N_Title As Boolean
+	Private x6(), y6(), ID6(), Angle6() As Single
+	Private LineTitle6(), Label6() As String
+	Private Color6() As Color
+	Private TmaxX, TmaxY As Double
+	Private ANNOT9(), Annotation9(), ANNOT6() As Steema.TeeChart.Tools.RectangleTool
+	Private Flag8() As Boolean
+	Private X8(), Y8() As Double
+	Private x7(), y7() As Single
 
 	Private Sub TChart1_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.MouseEnter
 	End Sub
@@ -37,7 +53,7 @@ ErrHand:
 		TDragPointOK = True
 		' p is the clicked point's index and x, y are its pixel coordinates. Clicking the series
 		' elsewhere clears TDragPointOK.
-		TDragPoint(p, x, y)
+		DisplayPoint(p, x, y)
 	End Sub
 
 	Private Sub DrawLine2_Select(ByVal t As Steema.TeeChart.Tools.DrawLine) Handles DrawLine2.Select
@@ -167,7 +183,7 @@ ErrHand:
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
 
-		SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+		SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
@@ -180,7 +196,7 @@ ErrHand:
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
-		SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+		SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = strSymb1
 
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbNewLine
@@ -297,7 +313,7 @@ ErrHand:
 		Dim Y6a As Single
 		Dim X7a As Single
 		Dim Y7a As Single
-		DrawLine6.Pen.Color = Color1
+		DrawLine6.Pen.Color = CancelPointColor
 		DrawLine6.Pen.Width = 1
 
 		DrawLine6.Active = True
@@ -417,7 +433,7 @@ ErrHand:
 
 		For Index = 1 To MaxIndex8
 			ANNOT9(Index).Shape.Pen.Visible = True
-			ANNOT9(Index).Shape.Pen.Color = Color.Black
+			ANNOT9(Index).Shape.Pen.Color = System.Drawing.Color.Black
 			ANNOT9(Index).Shape.Pen.Visible = False
 			ANNOT9(Index).Shape.Transparent = True
 			ok10 = False
@@ -438,7 +454,7 @@ ErrHand:
 				ok10 = True
 				Index8 = Index
 				ANNOT9(Index).Shape.Pen.Visible = True
-				ANNOT9(Index).Shape.Pen.Color = Color.Black
+				ANNOT9(Index).Shape.Pen.Color = System.Drawing.Color.Black
 				ANNOT9(Index).Shape.Pen.Visible = True
 				ANNOT9(Index).Shape.Transparent = False
 
@@ -467,7 +483,7 @@ ErrHand:
 				ChartLegendToolStripMenuItem.Checked = True
 				Points1.Chart.Legend.Alignment = Steema.TeeChart.LegendAlignments.Right
 				Points1.Chart.Legend.LegendStyle = Steema.TeeChart.LegendStyles.Values
-				TChart1.Legend.Color = Color.White
+				TChart1.Legend.Color = System.Drawing.Color.White
 				TChart1.Legend.Series = Points1
 				Points1.Chart.Legend.Transparent = False
 				Points1.Chart.Legend.Transparency = 0
@@ -530,18 +546,18 @@ ErrHand:
 
 			TChart1.Dock = DockStyle.None
 
-			If ChartVersion = True Then
+			If Autosizemap = True Then
 				TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
 				TChart1.Width = Me.Width
 			Else
-				TChart1.Height = CInt(ScreenResolutionHeight1)
-				TChart1.Width = CInt(ScreenResolutionWidth1)
+				TChart1.Height = CInt(Phgt)
+				TChart1.Width = CInt(Pwid)
 			End If
 
 			'Positions TeeChart1
 			Dim TmpPoint7 As New Point
 			' Centres the chart horizontally. For example, form width 1000 and chart width 800
-			' give X = 100; when ChartVersion is True the widths match and X is 0.
+			' give X = 100; when Autosizemap is True the widths match and X is 0.
 			TmpPoint7.X = CInt((Me.Width / 2) - (TChart1.Width / 2))
 			' Places the chart just below both strips, which the height above already subtracts.
 			TmpPoint7.Y = ToolStrip1.Height + MenuStrip1.Height
@@ -594,12 +610,12 @@ ErrHand:
 
 			TChart1.Dock = DockStyle.None
 
-			If ChartVersion = True Then
+			If Autosizemap = True Then
 				TChart1.Height = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
 				TChart1.Width = Me.Width
 			Else
-				TChart1.Height = CInt(ScreenResolutionHeight1)
-				TChart1.Width = CInt(ScreenResolutionWidth1)
+				TChart1.Height = CInt(Phgt)
+				TChart1.Width = CInt(Pwid)
 			End If
 
 			'Positions TeeChart1
@@ -669,17 +685,14 @@ ErrHand:
 		'THIS ALLOWS THE USER TO DRAW ANNOTATIONS
 		If ToolStripMenuItem13.Checked = True Then
 			ToolStripMenuItem13.Checked = False
-			TACTION6 = False
+			AddClassLabels = False
 
 		Else
 			' Callouts are initialised only when drawing is switched on.
 			InitAnnotCallout()
 			ToolStripMenuItem13.Checked = True
-			TACTION6 = True
+			AddClassLabels = True
 		End If
-	End Sub
-
-	Private Sub ToolStripMenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	End Sub
 
 	Private Sub TChart1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.Resize

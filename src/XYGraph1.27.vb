@@ -12,7 +12,7 @@ Partial Public Class XYGraph1
     Private DpiX As Single
     Private DpiY As Single
 
-    Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
+    Private Sub TrueToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         ' Zoom is allowed along both axes at once.
         TChart1.Zoom.Direction = Steema.TeeChart.ZoomDirections.Both
         TChart1.Zoom.FullRepaint = False
@@ -29,7 +29,7 @@ Partial Public Class XYGraph1
         TChart1.Draw()
     End Sub
 
-    Private Sub ToolStripMenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem1.Click
+    Private Sub TrueToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem1.Click
         PointerVis = True
     End Sub
 

@@ -174,7 +174,7 @@ Partial Public Class XYGraph1
         If g_NumberOfPoints = 0 Then
             ' A transparent point at (50, 7) lies inside every TAS range above, so the series is
             ' not empty while nothing shows.
-            Points1.Add(50, 7, "", Color.Transparent)
+            Points1.Add(50, 7, "", System.Drawing.Color.Transparent)
         End If
         PlotTitle()
         TChart1.Draw()

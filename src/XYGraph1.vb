@@ -549,6 +549,6 @@ Partial Public Class XYGraph1
     ''' body runs. The controls stay Nothing until something assigns them.
     ''' </summary>
     Public Sub New()
-        ᙃ()
+        InitializeComponent()
     End Sub
 End Class

@@ -74,10 +74,10 @@ Partial Public Class Spider
         Points1.Chart.Axes.Right.Labels.Style = AxisLabelStyle.Auto
         Points1.Chart.Axes.Top.Labels.Style = AxisLabelStyle.Auto
 
-        ' When LogAxis is set, all four axes take their range from the data. Otherwise minY and
+        ' When AutoPlot is set, all four axes take their range from the data. Otherwise minY and
         ' maxY fix the vertical range, and the bottom axis is fixed at 0 to 10 to match maxX.
-        If LogAxis = True Then
-            If LogAxis = LogLogMin Then
+        If AutoPlot = True Then
+            If AutoPlot = LogLogMin Then
                 Points1.Chart.Axes.Right.AutomaticMaximum = True
                 Points1.Chart.Axes.Bottom.AutomaticMaximum = True
                 Points1.Chart.Axes.Left.AutomaticMaximum = True
@@ -238,22 +238,22 @@ Partial Public Class Spider
         slope2D = 0
         Dim tmcount1 As Integer
         tmcount1 = 0
-        For k As Integer = 1 To Axisnumber
+        For k As Integer = 1 To NumRecords
             ConvertSymbol(k)
-            For j = 1 To xIncrement
-                ReDim Preserve xp(xIncrement)
-                ReDim Preserve yp(xIncrement)
+            For j = 1 To NumSymbols
+                ReDim Preserve xp(NumSymbols)
+                ReDim Preserve yp(NumSymbols)
                 ' Points are spread evenly inside 0 to maxX and never touch either end. With maxX
-                ' = 10 and xIncrement = 9, the step is 1 and the points sit at x = 1 to 9.
-                xp(j) = maxX / (xIncrement + 1) * j
+                ' = 10 and NumSymbols = 9, the step is 1 and the points sit at x = 1 to 9.
+                xp(j) = maxX / (NumSymbols + 1) * j
                 ' Row j is the element and column k is the sample. A cell holding Nothing converts
                 ' to 0 and is then handled as missing.
-                yp(j) = DataTable(j, k)
+                yp(j) = arSpider(j, k)
                 Dim mycol As Color
-                mycol = cp(k)
+                mycol = SymbolColor1(k)
                 ' A zero value is still added so that the x positions stay aligned across samples,
                 ' but it is drawn transparent.
-                If yp(j) = 0 Then mycol = Color.Transparent
+                If yp(j) = 0 Then mycol = System.Drawing.Color.Transparent
                 Points1.Add(xp(j), yp(j), "", mycol)
                 ' delta tracks the last non-zero value, which becomes the end of the next line.
                 If yp(j) <> 0 Then
@@ -292,7 +292,7 @@ Partial Public Class Spider
                         x2 = xp(delta)
                         y2 = yp(delta)
 
-                        DrawLine3.Pen.Color = cp(k)
+                        DrawLine3.Pen.Color = SymbolColor1(k)
 
                         Line(tmcount1) = New DrawLineItem(DrawLine3)
                         Line(tmcount1).StartPos = New PointDouble(x1, y1)
@@ -309,10 +309,10 @@ Partial Public Class Spider
         Next k
 
         Dim nao As Integer = Points1.Count
-        ' Axisnumber is compared with False, which holds when it is 0. With no samples, one
+        ' NumRecords is compared with False, which holds when it is 0. With no samples, one
         ' transparent point is added so the series is not empty while nothing shows.
-        If Axisnumber = False Then
-            Points1.Add(33, 33, "", Color.Transparent)
+        If NumRecords = False Then
+            Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
         End If
         ' Keeps the normal path from running into the error handler.
         Exit Sub

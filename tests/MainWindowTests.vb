@@ -1,0 +1,19 @@
+Imports ZaldeTo
+
+' The main window and its data sheets, driven through the program's own menu handlers.
+Public Class MainWindowTests
+
+    <Fact>
+    Public Sub FileNewOpensA100By100SheetWithNumberedColumns()
+        Dim main As MDIForm1 = ZaldeTo.My.MyProject.Forms.MDIForm1
+        main.Show()
+        main.NewToolStripMenuItem.PerformClick()
+        Dim sheet As Main1 = CType(main.ActiveMdiChild, Main1)
+        Assert.NotNull(sheet)
+        Assert.Equal(101, sheet.Grid1.Rows)
+        Assert.Equal(101, sheet.Grid1.Cols)
+        Assert.Equal("1", sheet.Grid1.Cell(0, 1).Text)
+        Assert.Equal("100", sheet.Grid1.Cell(0, 100).Text)
+        Assert.StartsWith("Sheet", sheet.Text)
+    End Sub
+End Class
