@@ -5,10 +5,7 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub FileNewOpensA100By100SheetWithNumberedColumns()
-        Dim main As MDIForm1 = ZaldeTo.My.MyProject.Forms.MDIForm1
-        main.Show()
-        main.NewToolStripMenuItem.PerformClick()
-        Dim sheet As Main1 = CType(main.ActiveMdiChild, Main1)
+        Dim sheet As Main1 = NewSheet()
         Assert.NotNull(sheet)
         Assert.Equal(101, sheet.Grid1.Rows)
         Assert.Equal(101, sheet.Grid1.Cols)
