@@ -1,9 +1,9 @@
 ''' <summary>
 ''' Options of a bar chart (Plot > Bar Chart): title, bars or lines, one series or three stacked
 ''' series and value labels; Define Columns opens Multiplebars for the bar columns. Plot sets
-''' GraphType "Bar Chart", Title11, MultiBar1, NoLabels and Series1Title..Series3Title (the
-''' headings of the bar columns), reads the active sheet (ReadGridbar) and opens a BarGraph window,
-''' or a LineGraph window for lines.
+''' GraphType "Bar Chart" (or "Line Chart"), Title11, MultiBar1, NoLabels and Series1Title to
+''' Series3Title (the headings of the bar columns), reads the active sheet (ReadGridbar) and opens
+''' a BarGraph window, or a LineGraph window for lines.
 ''' </summary>
 Public Class BarChartOpt
 
@@ -26,7 +26,7 @@ Public Class BarChartOpt
         End If
         Cursor.Current = Cursors.WaitCursor
 
-        GraphType = "Bar Chart"
+        If RadioButton4.Checked Then GraphType = "Line Chart" Else GraphType = "Bar Chart"
         Title11 = Trim(TextBox1.Text)
         MultiBar1 = RadioButton2.Checked
         If CheckBox1.Checked = True Then NoLabels = False Else NoLabels = True

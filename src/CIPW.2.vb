@@ -211,7 +211,7 @@ Partial Module CIPW
             c(CO2Col) = Val(DataB(ZRCol, I))
             c(OtherCol) = Val(DataB(H2O1Col, I))
             c(ZRCol) = Val(DataB(H2O2Col, I))
-            c(CR2O3Col) = Val(DataB(52, I))
+            c(CR2O3Col) = Val(DataB(50, I))
 
             c(1) = c(1)
             c(2) = c(2)

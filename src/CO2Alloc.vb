@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class CO2Alloc
 
-    Private Sub CO2Alloc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CO2Alloc_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         Select Case CO2Allocation
             Case IUGSNorm.ECO2Usage.kCO2AsNaCarb
                 RadioButton2.Checked = True

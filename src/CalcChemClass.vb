@@ -7,7 +7,10 @@
 ''' </summary>
 Public Class CalcChemClass
 
-    Private Sub CalcChemClass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CalcChemClass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         CheckBox1.Checked = ClassPlutonic Or Not (ClassVolc Or ClassUMafic Or ClassTAS)
         CheckBox2.Checked = ClassVolc
         CheckBox3.Checked = ClassUMafic

@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class CurveFit
 
-    Private Sub CurveFit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CurveFit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         If MDEG >= NumericUpDown1.Minimum And MDEG <= NumericUpDown1.Maximum Then NumericUpDown1.Value = MDEG
     End Sub
 

@@ -6,7 +6,10 @@
 ''' </summary>
 Public Class FeRatio
 
-    Private Sub FeRatio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FeRatio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         TextBox1.Text = CStr(CIPW.FR)
         RadioButton1.Checked = Not CalcLeBas
         RadioButton2.Checked = CalcLeBas

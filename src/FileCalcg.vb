@@ -6,7 +6,10 @@
 ''' </summary>
 Public Class FileCalcg
 
-    Private Sub FileCalcg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FileCalcg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         RadioButton1.Checked = Not Usebatchfiles
         RadioButton2.Checked = Usebatchfiles
         RadioButton3.Checked = (FileType1 <> "ROK")

@@ -156,10 +156,10 @@ MinerError:
 		Dim x2 As Long
 		For x2 = 1 To Num ''''------------------Loop to classify
 			' Rescales Min3 to its share of Min2 plus Min3. For example, Min2 = 20 and Min3 = 30
-			' gives 60.
+			' gives 60. That share names the wacke: at most 50 feldspathic, above 50 lithic.
 			Min3(x2) = Min3(x2) / (Min2(x2) + Min3(x2)) * 100
-			If Min1(x2) <= 95 And Min2(x2) <= 50 Then DataB(NameCol, x2) = "Feldspathic Wacke"
-			If Min1(x2) <= 95 And Min2(x2) > 50 Then DataB(NameCol, x2) = "Lithic Wacke"
+			If Min1(x2) <= 95 And Min3(x2) <= 50 Then DataB(NameCol, x2) = "Feldspathic Wacke"
+			If Min1(x2) <= 95 And Min3(x2) > 50 Then DataB(NameCol, x2) = "Lithic Wacke"
 			If Min1(x2) <= 100 And Min1(x2) > 95 Then DataB(NameCol, x2) = "Quartz Wacke"
 		Next x2
 		x2 = 1
@@ -172,7 +172,7 @@ MinerError:
 		ColTitle(3) = "Symbol"
 		ColTitle(4) = "Color"
 		ColTitle(5) = "Qtz"
-		ColTitle(6) = "Clay"
+		ColTitle(6) = "Felds"
 		ColTitle(7) = "RF"
 		If CalcFromFile1 = True Then Call Writetofile()
         Exit Sub

@@ -130,9 +130,8 @@ Partial Public Class FileProcOpt
 
             '----------------------------Foids---------------------------
             If Min4(i) <> 0 Then
-                ' The foid rules read the first mineral column as the foid percent. Min1 is copied
-                ' into Min4 and then zeroed, so every "Min1(i) = 0" test below holds.
-                Min4(i) = Min1(i)
+                ' ConvertXYZ2 keeps F (column 8) in Min4 only where Q is 0, so Min4 holds the foid
+                ' percent here and every "Min1(i) = 0" test below holds.
                 Min1(i) = 0
 
 
@@ -186,9 +185,6 @@ Partial Public Class FileProcOpt
                     If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Foid Diorite"
                     If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Foid Gabbro"
                 End If
-                ' This puts Min1 back. Min4 is left holding the copy of Min1, so its original
-                ' nonzero value is not kept after the loop.
-                Min1(i) = Min4(i)
             End If
         Next i
 
@@ -284,9 +280,7 @@ err_:
 
             '----------------------------Foids---------------------------
             If Min4(i) <> 0 Then
-                ' As in the plutonic routine, the first column is read as the foid percent so that
-                ' the Min1 = 0 tests hold.
-                Min4(i) = Min1(i)
+                ' As in the plutonic routine, Min4 holds the foid percent and Min1 is 0.
                 Min1(i) = 0
                 ' Foid-Bearing Alkali Feldspar Trachyte
                 If Min1(i) = 0 And Min4(i) <= 10 And colx2(i) <= 10 Then DataB(NameCol, i) = "Foid-Bearing Alkali Feldspar Trachyte"
@@ -326,8 +320,6 @@ err_:
                     If VolOl(i) <= 10 Then DataB(NameCol, i) = "Tephrite"
                     If VolOl(i) > 10 Then DataB(NameCol, i) = "Basanite"
                 End If
-                ' Min1 is restored here, and Min4 is left equal to it.
-                Min1(i) = Min4(i)
             End If
 
         Next i

@@ -29,6 +29,7 @@ Partial Public Class FileProcOpt
         UsefromForm = True
         CalcModalClass = False
 
+        NumProcFiles = 0
 		NumFilesDir = 0
 
         Cancel1 = 0

@@ -8,7 +8,10 @@ Public Class Font2
     Private ChosenFont As Font
     Private ChosenColor As System.Drawing.Color
 
-    Private Sub Font2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Font2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         Dim K As Integer
         If NewSymbolFont IsNot Nothing Then
             ChosenFont = NewSymbolFont

@@ -293,11 +293,11 @@ Module IUGSNorm
                 ' Row 1 holds the titles, and sample n goes to row n+1.
                 Grid.Rows = MaxCount + 2
 
-                For Count = 1 To LastCol + 1
+                For Count = 1 To LastCol + StartCol
                     Grid.Cell(1, Count).Text = ColTitle(Count)
                 Next Count
                 For Count = 1 To MaxCount
-                    For Count1 = 1 To LastCol + 1
+                    For Count1 = 1 To LastCol + StartCol
                         DummyS = DataB(Count1, Count)
                         Grid.Cell(Count + 1, Count1).Text = DummyS
                     Next Count1
@@ -369,8 +369,8 @@ Err_Renamed:
         ColTitle(33 + StartCol) = "sid"
         ColTitle(34 + StartCol) = "H2O+"
         ColTitle(35 + StartCol) = "H2O-"
-        ColTitle(36 + StartCol) = "Fsd"
-        ColTitle(37 + StartCol) = "Other"
+        ColTitle(36 + StartCol) = "Other"
+        ColTitle(37 + StartCol) = "Fsd"
         ColTitle(38 + StartCol) = "P2O5+"
         ColTitle(39 + StartCol) = "CO2+"
         ColTitle(40 + StartCol) = "Cr2O3+"
@@ -441,7 +441,7 @@ Err_Renamed:
         LastCol = 69
         MaxCount = Num
         StartCol = 4
-        For Iplot = 1 To 100
+        For Iplot = LastCol + StartCol + 1 To 100
             ColTitle(Iplot) = ""
         Next Iplot
         Dim oxSiO2, oxTiO2, oxAl2O3, oxFe2O3, oxFeO, oxMnO, oxMgO, oxCaO, oxNa2O, oxK2O, oxP2O5, oxH2O As Double
@@ -531,7 +531,7 @@ Err_Renamed:
             Oxide(18) = Val(DataB(20, Iplot))
             Oxide(19) = Val(DataB(16, Iplot))
             Oxide(20) = Val(DataB(17, Iplot))
-            Oxide(21) = Val(DataB(52, Iplot))
+            Oxide(21) = Val(DataB(50, Iplot))
             totnw = Val(0.0)
             For Count = 1 To 20
                 totnw = Oxide(Count) + totnw
@@ -954,7 +954,7 @@ Err_Renamed:
             nDi *= molWt_di + CorFac(9)
             nHy *= molWt_hy + CorFac(10)
             nWo *= molWt_wo + CorFac(3)
-            nOl *= molWt_ol
+            nOl *= molWt_ol + CorFac(11)
             nCs *= molWt_cs + CorFac(6)
             nCm *= molWt_cm + CorFac(5)
             nHm *= 79.8461 + CorFac(4)
@@ -1250,13 +1250,13 @@ Err_Renamed:
                 DataChem1(Iplot, 55) = 100 * nOr / FspSum
             End If
         Next Iplot
-        ColTitle(LastCol + 1) = "Silica Grade"
+        ColTitle(LastCol + StartCol) = "Silica Grade"
         For Iplot = 1 To Num
             For Count = 1 To LastCol
                 ' Computed column n lands in DataB column n+4, after the four descriptor columns.
                 DataB(Count + 4, Iplot) = Format(DataChem1(Iplot, Count), "##0.000")
             Next Count
-            DataB(LastCol + 1, Iplot) = RockType(Iplot)
+            DataB(LastCol + StartCol, Iplot) = RockType(Iplot)
         Next Iplot
         ' The iron re-split applies to one run only. The reset happens only on this success path.
         CalcFr = 0

@@ -165,7 +165,7 @@ Partial Class LogOpt
         Me.RadioButton4.Location = New System.Drawing.Point(200, 106)
         Me.RadioButton4.Name = "RadioButton4"
         Me.RadioButton4.TabIndex = 11
-        Me.RadioButton4.Text = "Log X, linear Y"
+        Me.RadioButton4.Text = "Log Y, linear X"
         Me.RadioButton4.UseVisualStyleBackColor = True
         '
         'GroupBox2

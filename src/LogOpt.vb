@@ -1,8 +1,8 @@
 ''' <summary>
-''' Options of a log plot (Plot > Log Plot): the X and Y columns, log-log or log X / linear Y,
+''' Options of a log plot (Plot > Log Plot): the X and Y columns, log-log or log Y / linear X,
 ''' title, axes titles, sample labels and the axis scale. Plot sets XCol, YCol, GraphType "LogLog"
-''' or "LogLinear", Title11, AxesTitle(), NoLabels, AutoPlotScale and MinXT1..MaxYT1, reads the
-''' active sheet (ReadGrid) and opens an XYGraph1 window.
+''' or "LogLinear", Title11, AxesTitle(), NoLabels, AutoPlotScale and MinXT1..MaxYT1 (the data
+''' range when automatic), reads the active sheet (ReadGrid) and opens an XYGraph1 window.
 ''' </summary>
 Public Class LogOpt
 
@@ -60,7 +60,8 @@ Public Class LogOpt
         If RadioButton1.Checked = True Then NoLabels = True Else NoLabels = False
         LinePlot = False
         AutoPlotScale = CheckBox2.Checked
-        If Not AutoPlotScale And (Val(TextBox4.Text) <= 0 Or (RadioButton3.Checked And Val(TextBox6.Text) <= 0)) Then
+        ' The Y axis is logarithmic in both kinds, the X axis in log-log only.
+        If Not AutoPlotScale And (Val(TextBox6.Text) <= 0 Or (RadioButton3.Checked And Val(TextBox4.Text) <= 0)) Then
             MsgBox("The minimum of a log axis must be above 0", MsgBoxStyle.Exclamation, "Axis Scale")
             Cursor.Current = Cursors.Default
             Exit Sub
@@ -78,6 +79,21 @@ Public Class LogOpt
             MsgBox("Insufficient data points", MsgBoxStyle.Exclamation, "Plot Error")
             Cursor.Current = Cursors.Default
             Exit Sub
+        End If
+        ' An automatic scale spans the data: ReadGrid leaves the ranges of the X and Y columns in
+        ' GlobXMin..GlobYMax.
+        If AutoPlotScale Then
+            MinXT1 = GlobXMin
+            MaxXT1 = GlobXMax
+            MinYT1 = GlobYMin
+            MaxYT1 = GlobYMax
+            ' A log axis starts above 0: its automatic minimum is the smallest positive value, so
+            ' the window leaves out the samples at or below 0, which lie outside the axis.
+            Dim K As Long
+            For K = 1 To Num
+                If Min2(K) > 0 And (MinYT1 <= 0 Or Min2(K) < MinYT1) Then MinYT1 = Min2(K)
+                If RadioButton3.Checked And Min1(K) > 0 And (MinXT1 <= 0 Or Min1(K) < MinXT1) Then MinXT1 = Min1(K)
+            Next
         End If
 
         ArrayCount3 = ArrayCount3 + 1

@@ -104,6 +104,7 @@ Partial Public Class MDIForm1
 		NumCols = 32
 		
 		If Calcfromfile1 = True Then
+			Writetofile()
 		Else
 			PlaceNorm()
 		End If

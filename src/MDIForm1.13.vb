@@ -560,7 +560,7 @@ Error_handler:
         IgnoreMafics = False
         ᙆᙂ = True
         QAPFVolcanic()
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "FAP Plutonic"
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "FAP Volcanic"
         ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
 
         If Main Is Nothing Then Exit Sub

@@ -391,10 +391,10 @@ Partial Public Class MDIForm1
             ' afterwards sees this ratio, not the converted value.
             Min3(I) = Min3(I) / (Min2(I) + Min3(I)) * 100
 
-            ' Min2 = 50 still counts as Feldspathic, and anything above 50 is Lithic. Quartz Wacke
-            ' then overrides both when Min1 exceeds 95.
-            If Min1(I) <= 95 And Min2(I) <= 50 Then DataB(NameCol, I) = "Feldspathic Wacke"
-            If Min1(I) <= 95 And Min2(I) > 50 Then DataB(NameCol, I) = "Lithic Wacke"
+            ' That ratio decides: rock fragments at most half of Felds + RF is Feldspathic, more is
+            ' Lithic. Quartz Wacke then overrides both when Min1 exceeds 95.
+            If Min1(I) <= 95 And Min3(I) <= 50 Then DataB(NameCol, I) = "Feldspathic Wacke"
+            If Min1(I) <= 95 And Min3(I) > 50 Then DataB(NameCol, I) = "Lithic Wacke"
             If Min1(I) <= 100 And Min1(I) > 95 Then DataB(NameCol, I) = "Quartz Wacke"
 
         Next I
@@ -408,5 +408,11 @@ Partial Public Class MDIForm1
 98:
 
         Cursor.Current = Cursors.Default
+    End Sub
+
+    ' Options > File Processing... and Modal > Calc Modal Classification > File Processing (hidden)
+    ' open the batch dialog; its Done, Cancel and Closing clear the batch flags it sets.
+    Private Sub FileProcessingToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem34.Click, ToolStripMenuItem33.Click
+        FileProcOpt.ShowDialog()
     End Sub
 End Class

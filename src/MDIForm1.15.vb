@@ -103,12 +103,12 @@ Partial Public Class MDIForm1
             Dim MD As Grid
             MD = CType(ActiveMdiChild.ActiveControl, Grid)
             If Not MD Is Nothing Then
-                MD.Cell(1, 32).Text = "A"
-                MD.Cell(1, 33).Text = "C"
-                MD.Cell(1, 34).Text = "F"
-                MD.Cell(1, 35).Text = "A'"
-                MD.Cell(1, 36).Text = "K"
-                MD.Cell(1, 37).Text = "F"
+                MD.Cell(1, 33).Text = "A"
+                MD.Cell(1, 34).Text = "C"
+                MD.Cell(1, 35).Text = "F"
+                MD.Cell(1, 36).Text = "A'"
+                MD.Cell(1, 37).Text = "K"
+                MD.Cell(1, 38).Text = "F"
 
             End If
 
@@ -323,9 +323,9 @@ L0:
                 B(J) = A(I, J) + B(J)
             Next I
 
-            ' Slots 1 to 22 are written back to columns 5 to 26, so columns 16 to 18 hold 0 after
+            ' Slots 1 to 14 are written back to columns 5 to 18, so columns 16 to 18 hold 0 after
             ' this command.
-            For K = 1 To 22
+            For K = 1 To 14
                 DataB(K + 5 - 1, J) = A(K, J)
             Next K
             DataB(31, J) = Format(B(J), "##0.00")

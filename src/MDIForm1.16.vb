@@ -134,7 +134,7 @@ Partial Public Class MDIForm1
             Next j
             m(as1) = m(as1)
 
-            For j As Short = 1 To 20
+            For j As Short = 1 To 14
                 ' Two decimals; these strings replace the values ReadGrid read.
                 DataB(j + 4, as1) = Format(i(j, as1), "##0.00")
             Next j

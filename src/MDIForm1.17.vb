@@ -143,13 +143,13 @@ errorhandle:
             Dim Gridd As Grid
             Gridd = ActiveMdiChild.ActiveControl
             If Not Gridd Is Nothing Then
-                Gridd.Cell(1, 32).Text = "LOI"
-                Gridd.Cell(1, 33).Text = "K2O+Na2O"
-                Gridd.Cell(1, 34).Text = "FeOt"
-                Gridd.Cell(1, 35).Text = "MgRatio"
-                Gridd.Cell(1, 36).Text = "Felsic Index"
-                Gridd.Cell(1, 37).Text = "Mafic Index"
-                Gridd.Cell(1, 38).Text = "SIndex"
+                Gridd.Cell(1, 31).Text = "Total"
+                Gridd.Cell(1, 32).Text = "K2O+Na2O"
+                Gridd.Cell(1, 33).Text = "FeOt"
+                Gridd.Cell(1, 34).Text = "MgRatio"
+                Gridd.Cell(1, 35).Text = "Felsic Index"
+                Gridd.Cell(1, 36).Text = "Mafic Index"
+                Gridd.Cell(1, 37).Text = "SIndex"
             End If
         End If
         ReadGrid()
@@ -232,9 +232,8 @@ errorhandle:
                 ' rounding.
                 sumdata(i) = Data(j, i) + sumdata(i) - Data(12, i) - Data(13, i)
             Next
-            ' This writes slots 1 to 20 to DataB 5 to 24 in order. Slots 15 to 20 were read from
-            ' DataB 29, 28, 30, 21, 20 and 22, so those values land in DataB 19 to 24 here.
-            For j = 1 To 20
+            ' This writes slots 1 to 14 back to DataB 5 to 18 in order.
+            For j = 1 To 14
                 DataB(j + 4, i) = Format(Data(j, i), "##0.00")
             Next
 

@@ -203,6 +203,59 @@ Partial Public Class MDIForm1
         ShowPicture1.PictureBox1.Image = bmp
     End Sub
 
+    Private Sub GeneralRockClassificationGSLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneralRockClassificationGSLToolStripMenuItem.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "RockClassGSL" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+    End Sub
+
+    Private Sub ToolStripMenuItem35_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "ColorchartGSL" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+
+    Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "RockHardness" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+
+    Private Sub ToolStripMenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem37.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Weathering" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+
+    Private Sub ToolStripMenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem38.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "OreDeposits" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+
+    Private Sub ToolStripMenuItem39_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem39.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "MohsHardness" & ".jpg"
+        Dim bmp As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bmp
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
+
     Private Sub DiscriminationPlotToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         DiscrimOpt.Show()
     End Sub

@@ -77,9 +77,8 @@ Partial Public Class MDIForm1
             VolCalc(21, Q) = Val(DataB(25, Q))
             VolCalc(22, Q) = Val(DataB(26, Q))
             VolCalc(23, Q) = Val(DataB(27, Q))
-            ' Columns 28 and 29 are read in crossed order here.
-            VolCalc(24, Q) = Val(DataB(29, Q))
-            VolCalc(25, Q) = Val(DataB(28, Q))
+            VolCalc(24, Q) = Val(DataB(28, Q))
+            VolCalc(25, Q) = Val(DataB(29, Q))
             VolCalc(26, Q) = Val(DataB(30, Q))
             VolCalc(27, Q) = Val(DataB(31, Q))
             VFeot(Q) = VolCalc(9, Q) + VolCalc(10, Q)
@@ -100,9 +99,8 @@ Partial Public Class MDIForm1
                 Y(Q) = VolCalc(A, Q) + Y(Q)
             Next
             For A = 1 To 28
-                ' Writes values 1 to 28 back to columns 5 to 32, so the values read from columns
-                ' 29 and 28 come back in columns 28 and 29. Columns 31 and 32 are overwritten just
-                ' below.
+                ' Writes values 1 to 28 back to columns 5 to 32. Columns 31 and 32 are overwritten
+                ' just below.
                 DataB(A + 5 - 1, Q) = VolCalc(A, Q)
             Next
             DataB(31, Q) = Format((Y(Q)), "##0.00")

@@ -223,6 +223,7 @@ oniupuscw1click:
         ConvtoVolume = True
         ' The CO2 usage here is passed as a fixed value.
         CalcCIPWIUGS1(IUGSNorm.ECO2Usage.kCO2AsOthers)
+        ConvtoVolume = False
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -410,7 +411,7 @@ onviewf76:
                 For i = 1 To 100
                     r.Cell(1, i).Text = ""
                 Next i
-                FState(Val(ActiveMdiChild.Tag)).GraphType = "XY Plot"
+                FState(Val(ActiveMdiChild.Tag)).GraphType = "Pie Chart"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
                 r.Cell(1, 1).Text = "Sample"
                 r.Cell(1, 2).Text = "Name"
@@ -477,23 +478,22 @@ onviewf76:
         Dim i As Long
         Dim j As Int16
         Dim EachPart As Single
-        ' The total is summed over the rows loaded by this first ReadGrid, before the dialog runs.
-        For j = 1 To Num
-            TotalNormal = CSng(DataB(NormalizeCol, j)) + TotalNormal
-        Next j
         Normalize1.ShowDialog()
         If Cancel1 = -1 Then
             Cancel1 = 0
             Exit Sub
         End If
         ' The grid is read again after the dialog, and the rows are rescaled against the total
-        ' taken earlier.
+        ' of the column chosen there.
         ReadGrid()
         If Num <= 0 Then
             MsgBox("Insufficient Data", MsgBoxStyle.Exclamation, "Calculation Error")
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
+        For j = 1 To Num
+            TotalNormal = CSng(DataB(NormalizeCol, j)) + TotalNormal
+        Next j
         For i = 1 To Num
             ' Each value becomes its share of that total. For example, with values 10 and 30 the
             ' total is 40, so they become 25 and 75. A zero total yields Infinity or NaN under

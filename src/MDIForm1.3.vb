@@ -70,7 +70,9 @@ EndSub:
 EndHere:
     End Sub
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
-        Application.Exit()
+        ' Closing the main window ends the program; under Mono, Application.Exit left the process
+        ' running once a sheet's save prompt had been answered.
+        Me.Close()
     End Sub
 
     Private Sub CutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CutToolStripMenuItem.Click

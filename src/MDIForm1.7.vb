@@ -227,7 +227,34 @@ Partial Public Class MDIForm1
     End Sub
 
     Private Sub PyroclasticsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PyroclasticsToolStripMenuItem.Click
-
+		Dim Grid As FlexCell.Grid
+		
+		If Not (Main Is Nothing) Then
+			Grid = ActiveMdiChild.ActiveControl
+			If Not Grid Is Nothing Then
+				Dim i As Short
+				For i = 1 To 100
+					Grid.Cell(1, i).Text = ""
+				Next i
+				FState(Val(ActiveMdiChild.Tag)).GraphType = "Modal-Pyroclastics"
+				ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+				Grid.Cell(1, 1).Text = "Sample #"
+				Grid.Cell(1, 2).Text = "Rockname"
+				Grid.Cell(1, 3).Text = "Symbol"
+				Grid.Cell(1, 4).Text = "Color"
+				' The pyroclastic sizes of the Mixed Pyro/Epiclastics layout, without its epiclastic
+				' grains: Total Ash in column 9 closes columns 7 and 8, the grand Total is in column 13.
+				Grid.Cell(1, 5).Text = "Bomb/Block"
+				Grid.Cell(1, 6).Text = "Lapillus"
+				Grid.Cell(1, 7).Text = "Coarse Ash"
+				Grid.Cell(1, 8).Text = "Fine Ash"
+				Grid.Cell(1, 9).Text = "Total Ash"
+				Grid.Cell(1, 10).Text = "Access.1"
+				Grid.Cell(1, 11).Text = "Access.2"
+				Grid.Cell(1, 12).Text = "Access.3"
+				Grid.Cell(1, 13).Text = "Total"
+			End If
+		End If
     End Sub
 
     Private Sub MixedPyroEpiclasticsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MixedPyroEpiclasticsToolStripMenuItem.Click

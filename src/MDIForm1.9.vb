@@ -126,9 +126,9 @@ Partial Public Class MDIForm1
                 ' empty folder means nothing is classified.
                 files = Directory.GetFiles(CalcFolder1, "*.CSV", SearchOption.TopDirectoryOnly)
                 ' Filename1 is declared outside this method, so it holds the current file path
-                ' while the routines below run.
+                ' while the routines below run; Readfromfile reads it as CalcFilename1.
                 For Each Filename1 In files
-
+                    CalcFilename1 = Filename1
                     ConvtoVolume = True
 
                     ' More than one class may be selected; they run for the same file in the order

@@ -73,8 +73,9 @@ GraphState_error:
                 If saveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     Filename1 = saveFileDialog1.FileName
                     ' FilterIndex is 1-based and follows the order of the Filter string (1 = .rok,
-                    ' 8 = all files), so reordering the entries changes what SaveAs1 receives.
-                    Filter1 = saveFileDialog1.FilterIndex
+                    ' 8 = all files); this list has no .flx entry, so one is added to reach the
+                    ' Save As numbering SaveAs1 uses (2 = .rok).
+                    Filter1 = saveFileDialog1.FilterIndex + 1
                     SaveAs1(Filename1, Filter1)
                     e.Cancel = False
                 Else

@@ -333,7 +333,17 @@ Module Module1
     Public EnteredCell1 As Boolean
     Public FE2O3Ratio1() As Single
     Public ConvtoVolume As Boolean
-    Public GraphicsFile1 As String
+    ' The picture handlers build "\diagrams\X.jpg" and hand it to New Bitmap, which does not map
+    ' "\" on other systems; the setter turns it into the system's separator (no change on Windows).
+    Private GraphicsFile1Path As String
+    Public Property GraphicsFile1() As String
+        Get
+            Return GraphicsFile1Path
+        End Get
+        Set(ByVal value As String)
+            GraphicsFile1Path = value.Replace("\"c, Path.DirectorySeparatorChar)
+        End Set
+    End Property
     Public Filter2 As Boolean
     Public Xplotsize As Single
     Public Yplotsize As Single
@@ -675,7 +685,7 @@ Err1:
                             DataB(Num2 + 1, Num1) = StringArray(Num2)
                         Next
                     Loop
-                    Num = Num1 - 2
+                    Num = Num1
                     objReader.Close()
                     fs.Close()
             End Select
@@ -966,8 +976,8 @@ Err1:
                 StartCol = grid1.ActiveCell.Col
                 If StartCol < 1 Then StartCol = 1
                 StartCol = StartCol
-                If grid1.Cell(Y, X).Text = Search1 Then
-                    grid1.Cell(Y, X).Text = Replace1
+                If grid1.Cell(StartRow, StartCol).Text = Search1 Then
+                    grid1.Cell(StartRow, StartCol).Text = Replace1
                 End If
                 Exit Sub
             End If
@@ -1588,7 +1598,7 @@ Err1:
                 If ColTitle(Num3) = "TOTAL" Then
                     DataB(31, Num2) = DataD(Num3, Num2)
                 End If
-                If ColTitle(Num3) = "K2O+N2O" Then
+                If ColTitle(Num3) = "K2O+NA2O" Then
                     DataB(32, Num2) = DataD(Num3, Num2)
                 End If
                 If ColTitle(Num3) = "FEOT" Then
@@ -2191,9 +2201,9 @@ Err1:
         MinVal1 = Min1(1)
         Half1 = Num / 2
         If Half1 - Fix(Half1) = 0 Then
-            Median1 = Min1(Half1)
+            Median1 = (Min1(Half1) + Min1(Half1 + 1)) / 2
         Else
-            Median1 = (Min1(Half1 - 0.5) + Min1(Half1 + 0.5)) / 2
+            Median1 = Min1(Half1 + 0.5)
         End If
         Mean = 0
         For Num1 = 1 To Num
@@ -2310,7 +2320,8 @@ Err1:
             Select Case Filter1
                 Case 1
                 Case 2, 3
-                    Delimiter1 = ","
+                    ' Joins with its own commas: Delimiter1 stays as the batch set it for reading
+                    ' the next file (tab for .ROK).
                     Dim fs As New System.IO.FileStream(Filename1, FileMode.Create)
                     Dim objWriter As New System.IO.StreamWriter(fs)
                     Dim num1 As Long

@@ -4,8 +4,10 @@
 ''' </summary>
 Public Class Normalize1
 
-    Private Sub Normalize1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        DefCols.FillColumns(ComboBox1, NormalizeCol)
+    Private Sub Normalize1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the headings are re-read each time it
+        ' is shown.
+        If Visible Then DefCols.FillColumns(ComboBox1, NormalizeCol)
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click

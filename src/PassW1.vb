@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class PassW1
 
-    Private Sub PassW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub PassW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         TextBox1.Text = ""
     End Sub
 

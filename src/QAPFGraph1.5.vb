@@ -213,12 +213,12 @@ Partial Public Class QAPFGraph1
             ConvYtoPix2(xLeft, yTop, yTop)
             ' From here on xLeft and yTop are treated as screen positions, because XScreenToValue
             ' reads them back into axis values.
-            XScr(1) = xLeft
-            YScr(1) = yTop
-            ' XVal and YVal keep the label position in axis units, next to its screen position in
-            ' XScr and YScr.
-            XVal(1) = TChart1.Series(0).XScreenToValue(XScr(1))
-            YVal(1) = TChart1.Series(0).YScreenToValue(YScr(1))
+            fx2(1) = xLeft
+            fy2(1) = yTop
+            ' xg2 and yg2 keep the label position in axis units, next to its screen position in
+            ' fx2 and fy2.
+            xg2(1) = TChart1.Series(0).XScreenToValue(fx2(1))
+            yg2(1) = TChart1.Series(0).YScreenToValue(fy2(1))
             Label2 = "A."
             InitClassLabel(1, xLeft, yTop, Label2)
 
@@ -226,10 +226,10 @@ Partial Public Class QAPFGraph1
             yTop = 59
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(2) = xLeft
-            YScr(2) = yTop
-            XVal(2) = TChart1.Series(0).XScreenToValue(XScr(2))
-            YVal(2) = TChart1.Series(0).YScreenToValue(YScr(2))
+            fx2(2) = xLeft
+            fy2(2) = yTop
+            xg2(2) = TChart1.Series(0).XScreenToValue(fx2(2))
+            yg2(2) = TChart1.Series(0).YScreenToValue(fy2(2))
             Label2 = "B."
             InitClassLabel(2, xLeft, yTop, Label2)
 
@@ -237,10 +237,10 @@ Partial Public Class QAPFGraph1
             yTop = 59
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(3) = xLeft
-            YScr(3) = yTop
-            XVal(3) = TChart1.Series(0).XScreenToValue(XScr(3))
-            YVal(3) = TChart1.Series(0).YScreenToValue(YScr(3))
+            fx2(3) = xLeft
+            fy2(3) = yTop
+            xg2(3) = TChart1.Series(0).XScreenToValue(fx2(3))
+            yg2(3) = TChart1.Series(0).YScreenToValue(fy2(3))
             Label2 = "C."
             InitClassLabel(3, xLeft, yTop, Label2)
 
@@ -250,10 +250,10 @@ Partial Public Class QAPFGraph1
             yTop = 19
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(4) = xLeft
-            YScr(4) = yTop
-            XVal(4) = TChart1.Series(0).XScreenToValue(XScr(4))
-            YVal(4) = TChart1.Series(0).YScreenToValue(YScr(4))
+            fx2(4) = xLeft
+            fy2(4) = yTop
+            xg2(4) = TChart1.Series(0).XScreenToValue(fx2(4))
+            yg2(4) = TChart1.Series(0).YScreenToValue(fy2(4))
             Label2 = "D."
             InitClassLabel(4, xLeft, yTop, Label2)
 
@@ -261,10 +261,10 @@ Partial Public Class QAPFGraph1
             yTop = 19
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(5) = xLeft
-            YScr(5) = yTop
-            XVal(5) = TChart1.Series(0).XScreenToValue(XScr(5))
-            YVal(5) = TChart1.Series(0).YScreenToValue(YScr(5))
+            fx2(5) = xLeft
+            fy2(5) = yTop
+            xg2(5) = TChart1.Series(0).XScreenToValue(fx2(5))
+            yg2(5) = TChart1.Series(0).YScreenToValue(fy2(5))
             Label2 = "E."
             InitClassLabel(5, xLeft, yTop, Label2)
 
@@ -272,10 +272,10 @@ Partial Public Class QAPFGraph1
             yTop = 19
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(6) = xLeft
-            YScr(6) = yTop
-            XVal(6) = TChart1.Series(0).XScreenToValue(XScr(6))
-            YVal(6) = TChart1.Series(0).YScreenToValue(YScr(6))
+            fx2(6) = xLeft
+            fy2(6) = yTop
+            xg2(6) = TChart1.Series(0).XScreenToValue(fx2(6))
+            yg2(6) = TChart1.Series(0).YScreenToValue(fy2(6))
             Label2 = "F"
             InitClassLabel(6, xLeft, yTop, Label2)
 
@@ -283,10 +283,10 @@ Partial Public Class QAPFGraph1
             yTop = 19
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(7) = xLeft
-            YScr(7) = yTop
-            XVal(7) = TChart1.Series(0).XScreenToValue(XScr(7))
-            YVal(7) = TChart1.Series(0).YScreenToValue(YScr(7))
+            fx2(7) = xLeft
+            fy2(7) = yTop
+            xg2(7) = TChart1.Series(0).XScreenToValue(fx2(7))
+            yg2(7) = TChart1.Series(0).YScreenToValue(fy2(7))
             Label2 = "G."
             InitClassLabel(7, xLeft, yTop, Label2)
 
@@ -296,10 +296,10 @@ Partial Public Class QAPFGraph1
             yTop = 6
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(8) = xLeft
-            YScr(8) = yTop
-            XVal(8) = TChart1.Series(0).XScreenToValue(XScr(8))
-            YVal(8) = TChart1.Series(0).YScreenToValue(YScr(8))
+            fx2(8) = xLeft
+            fy2(8) = yTop
+            xg2(8) = TChart1.Series(0).XScreenToValue(fx2(8))
+            yg2(8) = TChart1.Series(0).YScreenToValue(fy2(8))
             Label2 = "H."
             InitClassLabel(8, xLeft, yTop, Label2)
 
@@ -307,10 +307,10 @@ Partial Public Class QAPFGraph1
             yTop = 6
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(9) = xLeft
-            YScr(9) = yTop
-            XVal(9) = TChart1.Series(0).XScreenToValue(XScr(9))
-            YVal(9) = TChart1.Series(0).YScreenToValue(YScr(9))
+            fx2(9) = xLeft
+            fy2(9) = yTop
+            xg2(9) = TChart1.Series(0).XScreenToValue(fx2(9))
+            yg2(9) = TChart1.Series(0).YScreenToValue(fy2(9))
             Label2 = "I."
             InitClassLabel(9, xLeft, yTop, Label2)
 
@@ -318,10 +318,10 @@ Partial Public Class QAPFGraph1
             yTop = 6
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
-            XScr(10) = xLeft
-            YScr(10) = yTop
-            XVal(10) = TChart1.Series(0).XScreenToValue(XScr(10))
-            YVal(10) = TChart1.Series(0).YScreenToValue(YScr(10))
+            fx2(10) = xLeft
+            fy2(10) = yTop
+            xg2(10) = TChart1.Series(0).XScreenToValue(fx2(10))
+            yg2(10) = TChart1.Series(0).YScreenToValue(fy2(10))
             Label2 = "J."
             InitClassLabel(10, xLeft, yTop, Label2)
 
@@ -519,12 +519,12 @@ Partial Public Class QAPFGraph1
             ' m_ClassLabel(1) to exist, which the upper-label block creates under the same DisplayFields1
             ' condition.
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(11) = xLeft
-            YScr(11) = yTop
+            fx2(11) = xLeft
+            fy2(11) = yTop
             ' The lower labels convert screen positions back through Points1, while the upper
             ' labels use TChart1.Series(0).
-            XVal(11) = Points1.XScreenToValue(XScr(11))
-            YVal(11) = Points1.YScreenToValue(YScr(11))
+            xg2(11) = Points1.XScreenToValue(fx2(11))
+            yg2(11) = Points1.YScreenToValue(fy2(11))
             Label2 = "A2."
             InitClassLabel(11, xLeft, yTop, Label2)
 
@@ -534,10 +534,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(12) = xLeft
-            YScr(12) = yTop
-            XVal(12) = Points1.XScreenToValue(XScr(12))
-            YVal(12) = Points1.YScreenToValue(YScr(12))
+            fx2(12) = xLeft
+            fy2(12) = yTop
+            xg2(12) = Points1.XScreenToValue(fx2(12))
+            yg2(12) = Points1.YScreenToValue(fy2(12))
             Label2 = "B2."
             InitClassLabel(12, xLeft, yTop, Label2)
 
@@ -547,10 +547,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(13) = xLeft
-            YScr(13) = yTop
-            XVal(13) = Points1.XScreenToValue(XScr(13))
-            YVal(13) = Points1.YScreenToValue(YScr(13))
+            fx2(13) = xLeft
+            fy2(13) = yTop
+            xg2(13) = Points1.XScreenToValue(fx2(13))
+            yg2(13) = Points1.YScreenToValue(fy2(13))
             Label2 = "C2."
             InitClassLabel(13, xLeft, yTop, Label2)
 
@@ -559,10 +559,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(14) = xLeft
-            YScr(14) = yTop
-            XVal(14) = Points1.XScreenToValue(XScr(14))
-            YVal(14) = Points1.YScreenToValue(YScr(14))
+            fx2(14) = xLeft
+            fy2(14) = yTop
+            xg2(14) = Points1.XScreenToValue(fx2(14))
+            yg2(14) = Points1.YScreenToValue(fy2(14))
             Label2 = "D2."
             InitClassLabel(14, xLeft, yTop, Label2)
 
@@ -573,10 +573,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(15) = xLeft
-            YScr(15) = yTop
-            XVal(15) = Points1.XScreenToValue(XScr(15))
-            YVal(15) = Points1.YScreenToValue(YScr(15))
+            fx2(15) = xLeft
+            fy2(15) = yTop
+            xg2(15) = Points1.XScreenToValue(fx2(15))
+            yg2(15) = Points1.YScreenToValue(fy2(15))
             Label2 = "E2."
             InitClassLabel(15, xLeft, yTop, Label2)
 
@@ -585,10 +585,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(16) = xLeft
-            YScr(16) = yTop
-            XVal(16) = Points1.XScreenToValue(XScr(16))
-            YVal(16) = Points1.YScreenToValue(YScr(16))
+            fx2(16) = xLeft
+            fy2(16) = yTop
+            xg2(16) = Points1.XScreenToValue(fx2(16))
+            yg2(16) = Points1.YScreenToValue(fy2(16))
             Label2 = "F2."
             InitClassLabel(16, xLeft, yTop, Label2)
 
@@ -597,10 +597,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(17) = xLeft
-            YScr(17) = yTop
-            XVal(17) = Points1.XScreenToValue(XScr(17))
-            YVal(17) = Points1.YScreenToValue(YScr(17))
+            fx2(17) = xLeft
+            fy2(17) = yTop
+            xg2(17) = Points1.XScreenToValue(fx2(17))
+            yg2(17) = Points1.YScreenToValue(fy2(17))
             Label2 = "G2."
             InitClassLabel(17, xLeft, yTop, Label2)
 
@@ -609,10 +609,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(18) = xLeft
-            YScr(18) = yTop
-            XVal(18) = Points1.XScreenToValue(XScr(18))
-            YVal(18) = Points1.YScreenToValue(YScr(18))
+            fx2(18) = xLeft
+            fy2(18) = yTop
+            xg2(18) = Points1.XScreenToValue(fx2(18))
+            yg2(18) = Points1.YScreenToValue(fy2(18))
             Label2 = "H2."
             InitClassLabel(18, xLeft, yTop, Label2)
 
@@ -625,10 +625,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(19) = xLeft
-            YScr(19) = yTop
-            XVal(19) = Points1.XScreenToValue(XScr(19))
-            YVal(19) = Points1.YScreenToValue(YScr(19))
+            fx2(19) = xLeft
+            fy2(19) = yTop
+            xg2(19) = Points1.XScreenToValue(fx2(19))
+            yg2(19) = Points1.YScreenToValue(fy2(19))
             Label2 = "I2."
             InitClassLabel(19, xLeft, yTop, Label2)
 
@@ -637,10 +637,10 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(20) = xLeft
-            YScr(20) = yTop
-            XVal(20) = Points1.XScreenToValue(XScr(20))
-            YVal(20) = Points1.YScreenToValue(YScr(20))
+            fx2(20) = xLeft
+            fy2(20) = yTop
+            xg2(20) = Points1.XScreenToValue(fx2(20))
+            yg2(20) = Points1.YScreenToValue(fy2(20))
             Label2 = "J2."
             InitClassLabel(20, xLeft, yTop, Label2)
 
@@ -650,11 +650,11 @@ Partial Public Class QAPFGraph1
             ConvXtoPix2(xLeft, yTop, xLeft)
             ConvYtoPix2(xLeft, yTop, yTop)
             yTop = yTop - m_ClassLabel(1).Bounds.Height / 2
-            XScr(21) = xLeft
-            YScr(21) = yTop
-            XVal(21) = Points1.XScreenToValue(XScr(21))
-            YVal(21) = Points1.YScreenToValue(YScr(21))
-            XScr(11) = xLeft
+            fx2(21) = xLeft
+            fy2(21) = yTop
+            xg2(21) = Points1.XScreenToValue(fx2(21))
+            yg2(21) = Points1.YScreenToValue(fy2(21))
+            fx2(11) = xLeft
             Label2 = "K2."
             InitClassLabel(21, xLeft, yTop, Label2)
 

@@ -178,8 +178,8 @@ Partial Public Class QAPFGraph1
     Private hoit2() As Single
     Private RectTool10(4) As Steema.TeeChart.Tools.Annotation
     Private RectTool10A(), RectTool10B() As Steema.TeeChart.Tools.RectangleTool
-    Private fx2(27), fy2(27), XScr(21), YScr(21), h, YTW As Single
-    Private xg2(27), yg2(27), YVal(21) As Double
+    Private fx2(27), fy2(27), h, YTW As Single
+    Private xg2(27), yg2(27) As Double
     Private LeftRect(4), TopRect(4), nLabelCounter, NTicks, py336, SavedFullHeight, SymbNum, CurrentPoint, ArrayStart, FirstPointToLabel As Integer
     Private DisplayAxesLabels, DisplayKey, AutoScalePlot, ZoomBoxDrawn, DoingDraw, LotsOfLines, PastScreenPlot, Modifying, CloseProject1 As Boolean
     Private PlotColor, AxisTickColor, AxisLabelColor As Color

@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class ResizePlot1
 
-    Private Sub ResizePlot1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ResizePlot1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         TextBox1.Text = Format(Xplotsize, "0.0")
         TextBox2.Text = Format(Yplotsize, "0.0")
         CheckBox1.Checked = Autosizemap1

@@ -33,6 +33,20 @@ Public Class RichTextBoxPrintCtrl
         Public chrg As CHARRANGE      ' characters to draw
     End Structure
 
+    ''' <summary>
+    ''' The legend code ends its lines with Chr(13), which a Windows rich-text box takes as a new
+    ''' paragraph; the Mono box breaks lines only at Chr(10), so a lone Chr(13) is written as that.
+    ''' </summary>
+    Public Overrides Property SelectedText() As String
+        Get
+            Return MyBase.SelectedText
+        End Get
+        Set(ByVal value As String)
+            If value = vbCr Then value = vbLf
+            MyBase.SelectedText = value
+        End Set
+    End Property
+
     Private Const WM_USER As Integer = &H400
     Private Const EM_FORMATRANGE As Integer = WM_USER + 57
 

@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class SetTicks1
 
-    Private Sub SetTicks1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SetTicks1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         If NumTicks1 >= NumericUpDown1.Minimum And NumTicks1 <= NumericUpDown1.Maximum Then NumericUpDown1.Value = NumTicks1
     End Sub
 

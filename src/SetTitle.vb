@@ -4,7 +4,10 @@
 ''' </summary>
 Public Class SetTitle
 
-    Private Sub SetTitle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SetTitle_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+        ' A modal dialog is only hidden when it closes, so the values are read again each time it
+        ' is shown.
+        If Not Visible Then Exit Sub
         TextBox1.Text = Title11
         TextBox1.SelectAll()
     End Sub

@@ -223,7 +223,7 @@ Error_Handler:
         SPLabels(LabelIndex).AllowDrag = False
         SPLabels(LabelIndex).AutoSize = True
         SPLabels(LabelIndex).Shape.Transparent = True
-        SPLabels(LabelIndex).Shape.Font.Color = LabelColor
+        SPLabels(LabelIndex).Shape.Font.Color = TernColour1
         SPLabels(LabelIndex).Shape.Font.Name = ("MS Sans Serif")
         SPLabels(LabelIndex).Shape.Font.Size = (6)
         SPLabels(LabelIndex).Shape.Font.Bold = False

@@ -293,6 +293,9 @@ Quit:
             RectToolA1(NsurNB%) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             RectToolA1(NsurNB%).Active = False
         Next NsurNB%
+        ' The field labels of the diagrams (SPLabels, TeeClassLabel) are these tools; InitXY hides
+        ' them (ScaleText) before a diagram draws its labels again.
+        SPLabels = RectToolA1 : TeeClassLabel = RectToolA1 : ScaleText = RectToolA1
 
         Dim NsurNB101 As Integer
         For NsurNB101 = 1 To 3
@@ -300,6 +303,9 @@ Quit:
             DrawAxe(NsurNB101) = New Steema.TeeChart.Tools.Annotation(TChart1.Chart)
             DrawAxe(NsurNB101).Active = False
         Next NsurNB101
+        ' The corner titles of PlotTicks are the DrawAxe annotations, showing AxesTitle.
+        ScaleTextChart = DrawAxe : AxisLabels = AxesTitle
+        ReDim TextPosX(3), TextPosY(3)
         Annot1 = New Steema.TeeChart.Tools.Annotation(TChart1.Chart)
         Annot1.Active = False
 

@@ -45,6 +45,9 @@ Partial Public Class TernGraph1
         ' Any runtime error skips the rest of the setup. The handler only resets the cursor,
         ' leaving the chart partly configured.
         On Error GoTo InitErr
+        ' The window's settings (menus, symbol options) under the names InitXY and PlotTicks read.
+        AxesTextColor = TernColour1 : PointerSize = SymbSize : ShowLegendPoints = SymbolS
+        ShowScales = TickmarksOn : ShowAxesText = DisplayAxesLabels : BordColor = TernColour1
         TChart1.Draw()
         DrawLine1.EnableDraw = False
 

@@ -110,7 +110,7 @@ Err:
     Public Sub AFM()
         ' The boundary curve is drawn only when TernDone is set. The legend rows below are filled
         ' in either way.
-        If TernDone = True Then
+        If DisplayFieldLines = True Then
             Me.DrawLine2.Pen.Color = BordColor
             Me.DrawLine2.Pen.Width = 1
             Me.DrawLine2.Active = True
@@ -289,7 +289,7 @@ Err:
 
         ' Label A. goes at (50, 70), above the curve, which is about 54 high at x = 50. Label B.
         ' goes at (50, 25), below it. The A./B. texts match the legend rows above.
-        If ClassEnabled = True Then
+        If DisplayLabels = True Then
             ClassNum1 = 2
             Dim xt, yt As Integer
             Dim Lab1 As String

@@ -9,19 +9,19 @@ Partial Public Class TernGraph1
     Dim DrawLineColor As Color
     Dim IsRectangular As Boolean
     Dim ShowDrawing2 As Boolean
-    Private Xptr2() As Single
-    Private Yptr2() As Single
+    Private Xptr2(40) As Single
+    Private Yptr2(40) As Single
     Private nPts1 As Integer
-    Private YVal1() As Single
+    Private YVal1(40) As Single
 
     ''' <summary>
     ''' Granitoid scheme: draws nine boundary segments in axis units when ShowDrawing2 is set,
     ''' writes fields A to E to the table, and places labels A to E only when IsRectangular is set.
     ''' </summary>
     Public Sub AnAbOr()
-        If ShowDrawing2 Then ' triangulo
+        If DisplayFieldLines Then ' triangulo
 
-            DrawLine2.Pen.Color = DrawLineColor
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -111,7 +111,7 @@ Partial Public Class TernGraph1
 
 
         ' si la tabla es rectangular agregar los puntos
-        If IsRectangular Then
+        If DisplayLabels Then
 
             ' Must equal the number of labels placed below; indices start at 1, so Xptr2, Yptr2,
             ' XVal1 and YVal1 need an upper bound of at least nPts1.
@@ -220,8 +220,8 @@ Partial Public Class TernGraph1
     Private Sub arq()
 
 
-        If ShowDrawing2 Then ' triangulo
-            DrawLine2.Pen.Color = DrawLineColor
+        If DisplayFieldLines Then ' triangulo
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -273,7 +273,7 @@ Partial Public Class TernGraph1
 
 
         ' si la tabla es rectangular agregar los puntos
-        If IsRectangular Then
+        If DisplayLabels Then
 
             ' Three labels follow, so the arrays need an upper bound of at least 3.
             nPts1 = 3

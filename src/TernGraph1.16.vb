@@ -38,8 +38,8 @@ Partial Public Class TernGraph1
         Dim LabelPosX As Single
         Dim LabelPosY As Single
 
-        If Panel2Visible = True Then
-            DrawLine2.Pen.Color = CheckColor1
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             ' The boundaries are fixed, so the user cannot select or drag them.
@@ -226,7 +226,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(15).Cells(1) : DataGridView2.CurrentCell.Value = "Foidolite"
 
 
-        If cbShowCheckedChanged = True Then
+        If DisplayLabels = True Then
             OnOffLabel = 10
 
             'SUB Title label

@@ -11,11 +11,11 @@ Partial Public Class TernGraph1
     Private nLine As Integer
     Private EnRep2 As Boolean
     Private TotClsk2 As Boolean
-    Private XPoint() As Single
-    Private NPoint() As Single
+    Private XPoint(40) As Single
+    Private NPoint(40) As Single
     Private StartIndex As Integer
-    Private CoorX() As Single
-    Private CoorY() As Single
+    Private CoorX(40) As Single
+    Private CoorY(40) As Single
     Private ClassLabel() As String
     Private nClass As Integer
     Private ToolCommand As String
@@ -27,8 +27,8 @@ Partial Public Class TernGraph1
         Dim PH As Single, PB As Single, B As Single
         Dim X0 As Single, X1 As Single
 
-        If TotClsk2 Then
-            DrawLine2.Pen.Color = LineColor
+        If DisplayFieldLines Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             ' The user cannot select or drag these fixed boundaries; each EnableDraw = False below
@@ -161,7 +161,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(13).Cells(1)
         DataGridView2.CurrentCell.Value = "Foidite"
 
-        If EnRep2 = True Then
+        If DisplayLabels = True Then
 
             ' Matches the eleven labels placed below at indices 1 to 11, so XPoint, NPoint, CoorX
             ' and CoorY must already hold at least 12 elements or these assignments throw.

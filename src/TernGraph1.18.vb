@@ -19,9 +19,9 @@ Partial Public Class TernGraph1
     ''' </summary>
     Public Sub Jensen()
 
-        If Jensen_Check Then
+        If DisplayFieldLines Then
             'Draw Jensen grid
-            DrawLine2.Pen.Color = JenseCol_C
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Pen.Style = Drawing2D.DashStyle.Dash
             ' A DrawLine tool that is not active paints none of its lines, so the grid would stay
@@ -286,7 +286,7 @@ Partial Public Class TernGraph1
 
         ' When this is skipped, RecNoTri1 and the four AvailPnt arrays keep whatever they held
         ' before.
-        If Jensen_E Then
+        If DisplayLabels Then
             ' Number of label slots used below, 1 to 12. The four AvailPnt arrays must already
             ' hold at least 13 elements, or the writes below fail.
             RecNoTri1 = 12

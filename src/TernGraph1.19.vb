@@ -14,8 +14,8 @@ Partial Public Class TernGraph1
     Dim X1() As Single
     Dim Y1() As Single
     Dim intLabelCount1 As Integer
-    Dim dblIxV1() As Single
-    Dim dblIyV1() As Single
+    Dim dblIxV1(40) As Single
+    Dim dblIyV1(40) As Single
 
     ''' <summary>
     ''' Draws the plutonic field boundaries when boolFlag8 is True and always fills the name grid.
@@ -29,8 +29,8 @@ Partial Public Class TernGraph1
         Dim X As Single
         Dim Y As Single
 
-        If boolFlag8 = True Then
-            DrawLine2.Pen.Color = AnimateColor1
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -123,7 +123,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "Melilite bearing Pyroxenite (Olivine < 40%)"
 
 
-        If FirstLine1 = True Then
+        If DisplayLabels = True Then
             ' Must equal the highest label index written below.
             intLabelCount1 = 6
             ' This L5 belongs to this If block and holds the label's vertical chart value. It is
@@ -222,8 +222,8 @@ Partial Public Class TernGraph1
         Dim X As Single
         Dim Y As Single
 
-        If boolFlag8 = True Then
-            DrawLine2.Pen.Color = AnimateColor1
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -276,7 +276,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "Melilite Bearing Peridotite (Olivine > 40%)"
 
 
-        If FirstLine1 = True Then
+        If DisplayLabels = True Then
             ' Must equal the highest label index written below.
             intLabelCount1 = 3
             Dim L5 As Single

@@ -43,11 +43,11 @@ Partial Public Class TernGraph1
     Private LineColor As System.Drawing.Color
     Private formLoad As Boolean
     Private radio4 As Boolean
-    Private ClassLabelXPix() As Single
-    Private ClassLabelYPix() As Single
+    Private ClassLabelXPix(40) As Single
+    Private ClassLabelYPix(40) As Single
     Private numClassLabel As Integer
-    Private ClassLabelXVal() As Single
-    Private ClassLabelYVal() As Single
+    Private ClassLabelXVal(40) As Single
+    Private ClassLabelYVal(40) As Single
     Private NumPointXPos() As Single
     Private NumPointYPos() As Single
     Private annotations() As Steema.TeeChart.Tools.RectangleTool
@@ -121,8 +121,8 @@ L0:
 
     Public Sub Wackes()
 
-        If radio4 = True Then ' -- Descriptive Parameters
-            DrawLine2.Pen.Color = LineColor
+        If DisplayFieldLines = True Then ' -- Descriptive Parameters
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -213,7 +213,7 @@ L0:
 
         ' Labels are placed only when formLoad is set. Entries 1 to 3 of the ClassLabel arrays are
         ' used, so each array needs at least 4 slots.
-        If (formLoad = True) Then
+        If (DisplayLabels = True) Then
             numClassLabel = 3
             Dim XR As Single
             Dim YR As Single

@@ -5,11 +5,11 @@ Partial Public Class TernGraph1
     Private RemSelected As Color
     Private LabelsChosen As Boolean
     Private MeschedeChosen As Boolean
-    Private CurXScreen() As Single
-    Private CurYScreen() As Single
+    Private CurXScreen(40) As Single
+    Private CurYScreen(40) As Single
     Private PtNum As Integer
-    Private CurXValue() As Single
-    Private CurYValue() As Single
+    Private CurXValue(40) As Single
+    Private CurYValue(40) As Single
     Private mAnnCall As Steema.TeeChart.Tools.Annotation
 
     ''' <summary>
@@ -20,8 +20,8 @@ Partial Public Class TernGraph1
 
         Dim TempOrig, TempX, TempY, TempMod As Single
 
-        If MeschedeChosen Then
-            Me.DrawLine2.Pen.Color = RemSelected
+        If DisplayFieldLines Then
+            Me.DrawLine2.Pen.Color = TernColour1
             Me.DrawLine2.Pen.Width = 1
             Me.DrawLine2.Active = True
             Me.DrawLine2.EnableSelect = False
@@ -197,7 +197,7 @@ Partial Public Class TernGraph1
         ' Moving CurrentCell here leaves the selection on the first row after the legend entries.
         DataGridView2.CurrentCell = DataGridView2.Rows(5).Cells(0)
 
-        If LabelsChosen Then
+        If DisplayLabels Then
 
             ' Label slots 1 to 5 are written below, so CurXScreen, CurYScreen, CurXValue and
             ' CurYValue must already be sized to index 5 or beyond.

@@ -7,11 +7,11 @@ Partial Public Class TernGraph1
     Dim DrawClassFieldLine As Boolean
     Dim showClassLine As Boolean
 
-    Dim ClassPosXscr() As Single
-    Dim ClassPosYscr() As Single
+    Dim ClassPosXscr(40) As Single
+    Dim ClassPosYscr(40) As Single
     Dim numPoints1 As Integer
-    Dim ClassPosXdata() As Single
-    Dim ClassPosYdata() As Single
+    Dim ClassPosXdata(40) As Single
+    Dim ClassPosYdata(40) As Single
 
     ''' <summary>
     ''' Draws the Mullen field boundaries when showClassLine is set, always fills the side table
@@ -25,8 +25,8 @@ Partial Public Class TernGraph1
 
         Dim PX1, PY1, PX2, PY2 As Single
 
-        If showClassLine Then
-            DrawLine2.Pen.Color = bsClassLine
+        If DisplayFieldLines Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True  'visibility of this tool activated 
             ' With selection off the user cannot pick up and drag the fixed boundaries.
@@ -172,7 +172,7 @@ Partial Public Class TernGraph1
 
         'Class Specifier Labels
 
-        If DrawClassFieldLine Then
+        If DisplayLabels Then
             ' Labels use array slots from 1 upward and slot 0 is never used. The arrays are not
             ' resized here, so they must already hold every index written below.
             numPoints1 = 6
@@ -274,9 +274,9 @@ Partial Public Class TernGraph1
 
         ' Pen.Style is not set in this routine, so the lines take whatever style DrawLine2 last
         ' had. After Mullen has run, that is Solid.
-        If showClassLine Then
+        If DisplayFieldLines Then
             'ternary classification boundaries are hard-coded
-            DrawLine2.Pen.Color = bsClassLine
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -428,7 +428,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(9).Cells(1)
         DataGridView2.CurrentCell.Value = "Clinopyroxenite"
 
-        If DrawClassFieldLine Then
+        If DisplayLabels Then
             ' Ten labels fill slots 1 to 10 of the position arrays.
             numPoints1 = 10
             Dim cBxFem As Single

@@ -14,11 +14,11 @@ Partial Public Class TernGraph1
     Dim ColorFlag As Boolean
     Dim DInstrucFlag As Boolean
 
-    Dim Xpix() As Single
-    Dim Ypix() As Single
+    Dim Xpix(40) As Single
+    Dim Ypix(40) As Single
     Dim NoClassLabels As Integer
-    Dim Xp() As Single
-    Dim Yp() As Single
+    Dim Xp(40) As Single
+    Dim Yp(40) As Single
 
 #End Region
 
@@ -31,8 +31,8 @@ Partial Public Class TernGraph1
     ''' </summary>
     Public Sub Harris1986()
 
-        If DInstrucFlag Then
-            DrawLine2.Pen.Color = ColorValue
+        If DisplayFieldLines Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -244,7 +244,7 @@ Partial Public Class TernGraph1
         ' Leaves the current cell on the first blank row below the legend.
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(0)
 
-        If ColorFlag = True Then
+        If DisplayLabels = True Then
             ' Label indices run from 1 to 3 and slot 0 is unused, so Xpix, Ypix, Xp and Yp must
             ' already hold at least four elements.
             NoClassLabels = 3

@@ -9,8 +9,8 @@ Partial Public Class TernGraph1
     Dim ClassColor As System.Drawing.Color
     Dim ShowLabel As Boolean
 
-    Dim XScreen() As Single
-    Dim YScreen() As Single
+    Dim XScreen(40) As Single
+    Dim YScreen(40) As Single
     Dim nLabel As Integer
 
     Public Sub OlPxHblUMafic()
@@ -18,8 +18,8 @@ Partial Public Class TernGraph1
         Dim X, Y, Ang1, Ang2 As Single
         Dim LineLengthC As Single
 
-        If ShowGrid = True Then
-            DrawLine2.Pen.Color = ClassColor
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -190,7 +190,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(11).Cells(1)
         DataGridView2.CurrentCell.Value = "Hornblendite"
 
-        If ShowLabel = True Then
+        If DisplayLabels = True Then
             ' The label arrays are indexed 1 to 12 and element 0 is not used. XScreen, YScreen,
             ' LabelX and LabelY must hold at least 13 elements before this runs. nLabel matches
             ' the highest index.

@@ -15,8 +15,8 @@ Partial Public Class TernGraph1
         Dim x1, y1, x2, y2 As Single
         Dim xenter As Single
         Dim yenter As Single
-        If tern = True Then
-            DrawLine2.Pen.Color = linecolor1
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -130,7 +130,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(8).Cells(1)
         DataGridView2.CurrentCell.Value = "Plagioclase Bearing UMafics"
 
-        If points = True Then
+        If DisplayLabels = True Then
 
             ' Matches the nine labels placed below, indices 1 to 9. All four label arrays must
             ' already hold index 9 before this runs.
@@ -261,8 +261,8 @@ Partial Public Class TernGraph1
         Dim x1, y1, x2, y2 As Single
         Dim xenter As Single
         Dim yenter As Single
-        If tern = True Then
-            DrawLine2.Pen.Color = linecolor1
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -378,7 +378,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(7).Cells(1)
         DataGridView2.CurrentCell.Value = "Arenites (Clay < 15%)"
 
-        If points = True Then
+        If DisplayLabels = True Then
             ' Six labels, indices 1 to 6; the label arrays must already hold index 6.
             num_data = 6
             pwidth = 3

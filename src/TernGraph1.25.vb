@@ -8,16 +8,16 @@ Partial Public Class TernGraph1
     Private Sandstones_SpecialColor As Color
     Private SandstonesLabels As Boolean
     Private SandstonesLines As Boolean
-    Private valueX() As Single
-    Private valueY() As Single
+    Private valueX(40) As Single
+    Private valueY(40) As Single
     Private NumOfClasses As Integer
-    Private XFstandard() As Single
-    Private YFstandard() As Single
+    Private XFstandard(40) As Single
+    Private YFstandard(40) As Single
 
     Public Sub Sandstones2()
 
-        If SandstonesLines = True Then
-            DrawLine2.Pen.Color = Sandstones_SpecialColor
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False ' make this line not moovable by mouse
@@ -171,7 +171,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(7).Cells(1)
         DataGridView2.CurrentCell.Value = "Feldspathic Litharenite"
 
-        If SandstonesLabels = True Then
+        If DisplayLabels = True Then
             Dim Xvalue, Yvalue As Single
             Dim sTitle3 As String
             ' Slots 1 to 8 of valueX, valueY, XFstandard and YFstandard are written here and slot

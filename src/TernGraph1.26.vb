@@ -148,8 +148,8 @@ handle:
         Dim x1, y1, x2, y2 As Single
 
         '*****  draws divider lines between the sample classes *********************
-        If drawCPIflag = True Then
-            DrawLine2.Pen.Color = A_B_linecolor
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -331,7 +331,7 @@ handle:
         DataGridView2.CurrentCell.Value = "Plagioclase Bearing Hornblendite"
 
         '***************    draw labels on the diagram ***********
-        If ClassFieldFlag = True Then
+        If DisplayLabels = True Then
             ' Each label's X is i * factor + offset, and every letter in a row shares the same Y.
             ' B, C and D at Y 87 land at X 13*0.04+43.5 = 44.02, 13*0.5+43.5 = 50 and 13*0.84+43.5
             ' = 54.42, between the 90 and 65 chords.

@@ -8,11 +8,11 @@ Partial Public Class TernGraph1
     Dim CAL As System.Drawing.Color
     Dim CustomDrawn As Boolean
     Dim CustomShow As Boolean
-    Dim Xpos() As Single
-    Dim Ypos() As Single
+    Dim Xpos(40) As Single
+    Dim Ypos(40) As Single
     Dim RecordsNum As Integer
-    Dim PstckXsng() As Single
-    Dim PstckYsng() As Single
+    Dim PstckXsng(40) As Single
+    Dim PstckYsng(40) As Single
 
     ''' <summary>
     ''' Draws the volcanic field boundaries when CustomShow is set, fills grid rows 0 to 10 with
@@ -26,8 +26,8 @@ Partial Public Class TernGraph1
 
         Dim a As Single
 
-        If CustomShow = True Then
-            DrawLine2.Pen.Color = CAL
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -184,7 +184,7 @@ Partial Public Class TernGraph1
 
         ' Labels use indices 1 to 10, matching RecordsNum. Xpos, Ypos, PstckXsng and PstckYsng
         ' must hold index 10, or the error ends the method with no message.
-        If CustomDrawn = True Then
+        If DisplayLabels = True Then
             RecordsNum = 10
             a = 41
             Dim k1 As Single

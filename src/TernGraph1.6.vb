@@ -16,16 +16,16 @@ Partial Public Class TernGraph1
     Private UseLabels As Boolean
     Private Use2ndTrendLine As Boolean
 
-    Private SetMinX() As Single
-    Private SetMinY() As Single
+    Private SetMinX(40) As Single
+    Private SetMinY(40) As Single
     Private TotalNumSets As Integer
-    Private XorigPos() As Single
-    Private YorigPos() As Single
+    Private XorigPos(40) As Single
+    Private YorigPos(40) As Single
 
     Public Sub Pearce1977()
         Dim X1, X2, Y1, Y2 As Single
-        If Use2ndTrendLine = True Then
-            DrawLine2.Pen.Color = TrendCol
+        If DisplayFieldLines = True Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -172,7 +172,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "5."
         DataGridView2.CurrentCell = DataGridView2.Rows.Item(4).Cells(1)
         DataGridView2.CurrentCell.Value = "Continental"
-        If UseLabels = True Then
+        If DisplayLabels = True Then
             ' Matches the five labels placed below.
             TotalNumSets = 5
             Dim X, Y As Single

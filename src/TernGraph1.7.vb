@@ -13,15 +13,15 @@ Partial Public Class TernGraph1
     ''' XA and YA hold each class label's screen position, indexed 1 to NumClassLabels; index 0 is
     ''' never written here.
     ''' </summary>
-    Private XA() As Single
-    Private YA() As Single
+    Private XA(40) As Single
+    Private YA(40) As Single
     Private NumClassLabels As Integer
     ''' <summary>
     ''' XIA and YIA hold the same positions converted back to chart values through Points1, so they
     ''' carry the rounding of the integer pixel step.
     ''' </summary>
-    Private XIA() As Single
-    Private YIA() As Single
+    Private XIA(40) As Single
+    Private YIA(40) As Single
     ''' <summary>
     ''' TeeClassLabel is indexed like XA; entries 1 to 17 must exist before QAPPlutonic runs with
     ''' class labels on.
@@ -37,9 +37,9 @@ Partial Public Class TernGraph1
         Dim PlagPerc As Single
 
         '    If GridLines-Checked = True, GridLine PenColor:
-        If GridLines_Checked = True Then
+        If DisplayFieldLines = True Then
 
-            DrawLine2.Pen.Color = GridLineColor
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
 
 
@@ -274,7 +274,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "Anorthosite (M < 10%)"
 
         'Class Labels are drawn here for the QAP-Plutonic Graph
-        If ClassLabels_Checked = True Then
+        If DisplayLabels = True Then
             ' Must match the 17 letters A to Q placed below and fit within the bounds of XA, YA,
             ' XIA, YIA and TeeClassLabel.
             NumClassLabels = 17

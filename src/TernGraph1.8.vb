@@ -40,11 +40,11 @@ Partial Public Class TernGraph1
     Private CircleOn As Boolean
     Private NumDrawLine As Integer
     Private NumToDraw As Integer
-    Private XLstRk() As Single
-    Private YLstRk() As Single
+    Private XLstRk(40) As Single
+    Private YLstRk(40) As Single
     Private nSymDepth As Integer
-    Private XLstRkDec() As Single
-    Private YLstRkDec() As Single
+    Private XLstRkDec(40) As Single
+    Private YLstRkDec(40) As Single
     Private UndoLevel() As String
     Private UndLv As Integer
     Private UndoDone As String
@@ -52,10 +52,10 @@ Partial Public Class TernGraph1
 
     'Draw Function ***********************************************************
     Private Sub ClassGrid()
-        If PlotGrid = True Then
+        If DisplayFieldLines = True Then
             ' The grid is built on DrawLine2, not DrawLine1. UnDoDraw1 and DeleteADraw only touch
             ' DrawLine1 and DrawLine6, so undo and delete-all never remove the grid.
-            DrawLine2.Pen.Color = PaintColor
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             ' Grid lines cannot be selected, and EnableDraw is cleared after each item, so mouse
@@ -136,7 +136,7 @@ Partial Public Class TernGraph1
         DataGridView2.Item(0, 5).Value = "E."
         DataGridView2.Item(1, 5).Value = "Litharenite "
 
-        If PlotLabel = True Then
+        If DisplayLabels = True Then
             ' Label slots 1 to 5 are used and slot 0 never is, so XLstRk, YLstRk and their Dec
             ' arrays need an upper bound of at least 5.
             nSymDepth = 5

@@ -369,7 +369,7 @@ Partial Public Class TernGraph1
                     VAM = i
 
                 Case "Ta+Yb vs Rb, Pearce et al, 1984"
-                    YCor(j) = Val(DataB(47, j)) + Val(DataB(83, j))
+                    YCor(j) = Val(DataB(47, j)) + Val(DataB(87, j))
                     YCor2(j) = Val(DataB(38, j))
                     ' The lower limit here is 0.1 rather than 1; the upper limit stays at 1000,
                     ' inclusive.
@@ -385,7 +385,7 @@ Partial Public Class TernGraph1
                     VAM = i
 
                 Case "Yb vs Ta, Pearce et al, 1984"
-                    YCor(j) = Val(DataB(83, j))
+                    YCor(j) = Val(DataB(87, j))
                     YCor2(j) = Val(DataB(47, j))
                     If YCor(j) >= 0.1 And YCor(j) <= 1000 And YCor2(j) >= 0.1 And YCor2(j) <= 1000 Then
                         YCor(i) = YCor(j)

@@ -21,11 +21,11 @@ Partial Public Class XYGraph1
     Dim MaxX As Single
     Dim MinY As Single
     Dim MaxY As Single
-    Dim XI() As Single
-    Dim YI() As Single
+    Dim XI(20) As Single
+    Dim YI(20) As Single
     Dim ClassN As Integer
-    Dim LabTextX() As Single
-    Dim LabTextY() As Single
+    Dim LabTextX(20) As Single
+    Dim LabTextY(20) As Single
     Dim UndoStep() As String
     Dim DrawCount As Integer
     Dim UndoS As String
@@ -568,7 +568,8 @@ ConvertColorsEnd:
 
         UnDoStatus()
 
-        LineS = True
+        ' TChart1_MouseDown records a line when Draw is set.
+        Draw = True
         LineSelect = True
 
         ' User lines go on DrawLine1 and the fixed boundaries on DrawLine2, so undo only deletes
@@ -588,6 +589,9 @@ ConvertColorsEnd:
         ' An error, such as UndoStep not reaching DrawCount, leaves the chart and the undo
         ' controls as they were.
         On Error GoTo UndrawLine1EndIf
+        ' TChart1_MouseDown keeps the steps in Mrc (last at pointer), the lines in NumLine and the
+        ' texts and symbols in Ilg (last at nSV).
+        UndoStep = Mrc : DrawCount = pointer : LineCount = NumLine : TextCount = nSV : TextTool = Ilg
         If UndoStep(DrawCount) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
             ' Clamped so the deleted index stays valid. For example, LineCount 5 with 3 lines
             ' deletes Lines(2) and leaves LineCount at 2.

@@ -30,13 +30,13 @@ Partial Public Class XYGraph1
         ElseIf Ans = System.Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
-        ' The label array is read from index 1, so avb is both the count and the last used slot.
+        ' The label array is read from index 1, so nSV is both the count and the last used slot.
         ' Resetting it to 0 below makes the next label start at 1 again.
-        For ci = 1 To avb ' Delete all text labels
-            ណᙂ(ci).EndEdit()
-            ណᙂ(ci).Active = False
-            ណᙂ(ci).Dispose()
-            ណᙂ(ci).Invalidate()
+        For ci = 1 To nSV ' Delete all text labels (placed by TChart1_MouseDown)
+            Ilg(ci).EndEdit()
+            Ilg(ci).Active = False
+            Ilg(ci).Dispose()
+            Ilg(ci).Invalidate()
         Next ci
         'delete magnifyer
         For ci = DrawLine1.Lines.Count - 1 To 0 Step -1
@@ -70,7 +70,7 @@ Partial Public Class XYGraph1
         ᝑᙂ = 0
         ᙂᙂ = 0
         ᢨ = 0
-        avb = 0
+        nSV = 0
         ᙰᙂ = 0
         ᢪ = 0
         ᥳ = 0
@@ -86,7 +86,8 @@ Partial Public Class XYGraph1
     End Sub
     Public Sub Ellipse1()
         Call UnDoStatus()
-        ᙲᙂ = True
+        ' TChart1_MouseDown records an ellipse when DEllipse is set.
+        DEllipse = True
         awz = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = avs
@@ -128,14 +129,15 @@ ExitFonts:
             Exit Sub
         Else
             Call UnDoStatus()
-            ᙃᙂ = True
+            ' The next click on the chart (TChart1_MouseDown, SetSymbol) places the symbol.
+            SetSymbol = True
             ᙄᙂ = True
-            ᤓ = NewSymbolFont.Name
-            ᤔ = NewSymbolFont.Size
-            ᤕ = NewSymbolFont.Bold
-            ᤖ = NewSymbolFont.Italic
-            ᤗ = NewSymbolFont.Underline
-            avt = NewSymbolColor
+            LineFont = NewSymbolFont.Name
+            LineSize = NewSymbolFont.Size
+            FontBold = NewSymbolFont.Bold
+            FontItalic = NewSymbolFont.Italic
+            FontUnderLine = NewSymbolFont.Underline
+            TextColor = NewSymbolColor
             ' An empty selection keeps the earlier SymbolType.
             If SelSymbol <> "" Then
                 SymbolType = SelSymbol

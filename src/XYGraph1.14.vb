@@ -81,12 +81,12 @@ Partial Public Class XYGraph1
             ' With no sample column chosen, row 0 is blanked so every sample number reads empty.
             If SampleCol = 0 Then DataB(0, i) = ""
             SampleNo(i) = DataB(SampleCol, i)
-            'set symbols
-            If Symbol(i) < 1 Or Symbol(i) > 14 Then Symbol(i) = 5
-            SymbolV(i) = Symbol(i)
+            'set symbols (ReadGrid's, in Module1: the form's own Symbol() holds ConvertSymbol's codes)
+            If Module1.Symbol(i) < 1 Or Module1.Symbol(i) > 14 Then Module1.Symbol(i) = 5
+            SymbolV(i) = Module1.Symbol(i)
             SampleName(i) = DataB(NameCol, i)
-            SymbolVal(i) = Symbol(i)
-            ColorV(i) = ColorTranslator.FromOle(ColorVal(i))
+            SymbolVal(i) = Module1.Symbol(i)
+            ColorV(i) = ColorTranslator.FromOle(Col(i))
             'now set dummy values on end
             'so that last point not connected
             'back to first
@@ -118,7 +118,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -139,7 +139,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -159,7 +159,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -189,7 +189,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -204,7 +204,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -219,14 +219,14 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
                     NumVal = NumV
                     Continue For
                 Case "Ta+Yb vs Rb, Pearce et al, 1984"
-                    RatioV(i) = Val(DataB(47, i)) + Val(DataB(83, i)) 'Ta+Yb
+                    RatioV(i) = Val(DataB(47, i)) + Val(DataB(87, i)) 'Ta+Yb
                     NumerV2(i) = Val(DataB(38, i)) 'Rb
                     If (RatioV(i) >= 0.1 And RatioV(i) <= 1000) And _
                     (NumerV2(i) >= 0.1 And NumerV2(i) <= 1000) Then
@@ -234,7 +234,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -249,7 +249,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -266,7 +266,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -282,7 +282,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -300,7 +300,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -316,12 +316,12 @@ Partial Public Class XYGraph1
                     MinX3 = MinX
                     'limit values to between axis limits
                     If (RatioV(i) >= MinX3 And RatioV(i) <= MaxX3) And _
-                    (NumerV2(i) >= MinX2 And NumerV2(i) <= MaxX2) Then
+                    (NumerV2(i) >= MinY And NumerV2(i) <= MaxY) Then
                         RatioV(NumV) = RatioV(i)
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -331,16 +331,16 @@ Partial Public Class XYGraph1
                     If ChangeAxis Then
                         Continue For
                     End If
-                    MaxX4 = MaxX2
-                    MinX4 = MinX2
+                    MaxX4 = MaxY
+                    MinX4 = MinY
                     'limit values to between axis limits
                     If (RatioV(i) >= MinX And RatioV(i) <= MaxX) And _
-                    (NumerV2(i) >= MinX2 And NumerV2(i) <= MaxX2) Then
+                    (NumerV2(i) >= MinY And NumerV2(i) <= MaxY) Then
                         RatioV(NumV) = RatioV(i)
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -350,8 +350,8 @@ Partial Public Class XYGraph1
                     If ChangeAxis Then
                         Continue For
                     End If
-                    MaxX4 = MaxX2
-                    MinX4 = MinX2
+                    MaxX4 = MaxY
+                    MinX4 = MinY
                     MaxX3 = MaxX
                     MinX3 = MinX
                     If (RatioV(i) >= MinX3 And RatioV(i) <= MaxX3) And _
@@ -360,7 +360,7 @@ Partial Public Class XYGraph1
                         NumerV2(NumV) = NumerV2(i)
                         SampleNo(NumV) = SampleNo(i)
                         SymbolV(NumV) = SymbolV(i)
-                        ColorV(NumV) = ColorTranslator.FromOle(ColorVal(i))
+                        ColorV(NumV) = ColorTranslator.FromOle(Col(i))
                         SampleName(NumV) = SampleName(i)
                         NumV = NumV + 1
                     End If
@@ -379,13 +379,15 @@ L28:
             CancelSelect = 0
             Exit Sub
         End If
-        CancelPointColor = ColorDialog1.Color
+        ' The pen TChart1_MouseDown gives the next box, line or ellipse.
+        Pen_Color = ColorDialog1.Color
 NextColor:
     End Sub
     Sub BoxDraw1()
         ' UnDoStatus runs before the draw tool is turned on, so the box can be undone later.
         UnDoStatus()
-        DrawBox = True
+        ' TChart1_MouseDown records a box when DRect is set.
+        DRect = True
         AddLine = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = FcCurrentColor
@@ -438,16 +440,17 @@ NextColor:
             Exit Sub
         End If
         UnDoStatus()
-        ' This only records the chosen style and arms the text flags. No text is placed here.
-        InsertNewText = True
+        ' This only records the chosen style and arms the text flags. No text is placed here:
+        ' the next click on the chart (TChart1_MouseDown, AddDraw) places it in this font.
+        AddDraw = True
         TextV = True
-        ' TextMessage holds the font name. The text itself is not set here.
-        TextMessage = FontDialog1.Font.Name
-        TextFcFont = FontDialog1.Font.Size
-        TextFcBold = FontDialog1.Font.Bold
-        TextFcItalic = FontDialog1.Font.Italic
-        TextFcStrikeOut = FontDialog1.Font.Underline
-        FcTextForeColor = FontDialog1.Color
+        ' LineFont holds the font name. The text itself is not set here.
+        LineFont = FontDialog1.Font.Name
+        LineSize = FontDialog1.Font.Size
+        FontBold = FontDialog1.Font.Bold
+        FontItalic = FontDialog1.Font.Italic
+        FontUnderLine = FontDialog1.Font.Underline
+        TextColor = FontDialog1.Color
 
 NextText2:
     End Sub

@@ -77,6 +77,9 @@ Partial Public Class XYGraph1
             fieldLabelRects(i) = New RectangleTool(TChart1.Chart)
             fieldLabelRects(i).Active = False
         Next i
+        ' InitClassLabel places the field labels in these tools and InitXY hides them.
+        ClassLabels2 = fieldLabelRects
+        តᙂ = fieldLabelRects
 
         calloutActive = False
 
@@ -128,10 +131,12 @@ Partial Public Class XYGraph1
         firstPlot = True
         labelFontColor = System.Drawing.ColorTranslator.FromOle(FontColor1)
 
-        lineColor = System.Drawing.Color.Black
+        ' The pen of the boxes, lines and ellipses drawn on the chart (TChart1_MouseDown).
+        Pen_Color = System.Drawing.Color.Black
         drawActive = False
 
         symbolSize = SymbSize1
+        PointerVis = True
         solidSymbols = SymbolSolid
         plotLines = LinePlot
         plotLineStyle = 1
@@ -161,7 +166,7 @@ Partial Public Class XYGraph1
 
         symbolFont = New Font("Minsymbol", 12, FontStyle.Regular, GraphicsUnit.Pixel)
 
-        lineWidth = 2
+        PenSize = 2
 
         ' Style flags are combined with Or, e.g. Bold (1) plus Italic (2) gives 3. Sizes are in
         ' pixels, not points, because of GraphicsUnit.Pixel.
@@ -207,13 +212,12 @@ Partial Public Class XYGraph1
         annotFontSize = 10
         annotBold = False
         annotItalic = False
-        ' Titles use indices 1 to 4 and index 0 is unused. axesTitles is not dimensioned here, so
-        ' it must already hold at least five elements, or the error handler ends the routine at
-        ' this point.
-        axesTitles(1) = AxesTitle(1)
-        axesTitles(2) = AxesTitle(2)
-        axesTitles(3) = AxesTitle(3)
-        axesTitles(4) = AxesTitle(4)
+        ' Titles use indices 1 to 4 and index 0 is unused. InitXY puts avr(1) and avr(2) on the
+        ' bottom and left axes.
+        avr(1) = AxesTitle(1)
+        avr(2) = AxesTitle(2)
+        avr(3) = AxesTitle(3)
+        avr(4) = AxesTitle(4)
 
         'Set up Undo Draw menu item
         UndoDrawToolStripMenuItem.Enabled = False

@@ -44,9 +44,11 @@ Partial Public Class XYGraph1
         ' Log-Log graphs
         Dim up As Boolean = True
 
-        Dim mnx As Single = xmn
+        ' The fixed range below puts mnx on the left and right axes and mny on the bottom and top,
+        ' so mnx holds the Y minimum and mny the X minimum.
+        Dim mnx As Single = ymn
         Dim mxx As Single = xmx
-        Dim mny As Single = ymn
+        Dim mny As Single = xmn
         Dim mxy As Single = ymx
         Dim x As Long
 

@@ -346,6 +346,22 @@ NoObjects:
         DataGridView2.RowCount = 20
 
         GetGraphCoords()
+        ' The plot routines read the diagram's name and the points GetGraphCoords left (count
+        ' NumVal, X RatioV, Y NumerV2, colour ColorV, symbol SymbolV, label SampleNo) under their
+        ' own names; ConvertSymbol turns MySymbol into the pointer codes in Symbol, read as ep.
+        g_Graph_Type = GraphType : ᢀ = GraphType : lnp = GraphType
+        g_NumberOfPoints = NumVal : MySeries = NumVal : nog = NumVal : ArraySize = NumVal : ᢳ = NumVal
+        g_X = RatioV : BigX = RatioV : mx = RatioV : Xval = RatioV : ᤇ = RatioV
+        g_Y = NumerV2 : BigY = NumerV2 : myv = NumerV2 : Yval = NumerV2 : ᤈ = NumerV2
+        g_Color = ColorV : MyColor = ColorV : ec = ColorV : GColor = ColorV : ᢔ = ColorV
+        ᢢ = SampleNo
+        MySymbol = SymbolV
+        ReDim Symbol(CInt(NumVal))
+        ep = Symbol
+        ' The generic plots' axis range: automatic, or the options dialog's (MinXT1..MaxYT1).
+        scaleset = autoScale : angr = autoScale
+        Xmin3 = MinX : Xmax3 = MaxX : Ymin3 = MinY : Ymax3 = MaxY
+        xmn = MinX : xmx = MaxX : ymn = MinY : ymx = MaxY
         ' Unmatched types keep GraphName = GraphType, which was set above. IUGS names lose their
         ' suffix. ACF and AKF both become "Ternary", so they get the generic ternary menus.
         If GraphType = "Carbonatites, IUGS" Then GraphName = "Carbonatites"

@@ -13,6 +13,8 @@ Partial Public Class XYGraph1
         'Delete any zoom boxes
 
         On Error GoTo InitError
+        ' The diagram colour (Edit > Diagram Color...) is kept as an OLE colour in DefaultColor.
+        avs = System.Drawing.ColorTranslator.FromOle(DefaultColor)
 
         ' This stops the user drawing new lines while the chart is reset.
         DrawLine1.EnableDraw = False
@@ -121,7 +123,7 @@ Partial Public Class XYGraph1
         Points1.Chart.Axes.Top.Title.AutoSize = True
 
         'Series1 Pointer
-        Dim QTDosePoint As Short = CShort(ᙆᙂ / 4.0!)
+        Dim QTDosePoint As Short = CShort(SymbSize1 / 4.0!)
         Points1.Pointer.HorizSize = QTDosePoint
         Points1.Pointer.VertSize = QTDosePoint
         ' A zero-size pointer is drawn flat rather than in 3D.
@@ -131,7 +133,7 @@ Partial Public Class XYGraph1
         Else
             Points1.Pointer.Visible = False
         End If
-        If axl = True Then
+        If SymbolSolid = True Then
             Points1.Pointer.Brush.Visible = True
         Else
             Points1.Pointer.Brush.Visible = False
@@ -179,10 +181,11 @@ Partial Public Class XYGraph1
                 Points1.Chart.Axes.Right.Ticks.Visible = True
                 Points1.Chart.Axes.Bottom.Ticks.Visible = True
                 Points1.Chart.Axes.Top.Ticks.Visible = True
-                Points1.Chart.Axes.Bottom.MinorTicks.Visible = ᝰᙂ
-                Points1.Chart.Axes.Left.MinorTicks.Visible = ᝰᙂ
-                Points1.Chart.Axes.Right.MinorTicks.Visible = ᝰᙂ
-                Points1.Chart.Axes.Top.MinorTicks.Visible = ᝰᙂ
+                ' Edit > Minor Ticks keeps its choice in AllTicks.
+                Points1.Chart.Axes.Bottom.MinorTicks.Visible = AllTicks
+                Points1.Chart.Axes.Left.MinorTicks.Visible = AllTicks
+                Points1.Chart.Axes.Right.MinorTicks.Visible = AllTicks
+                Points1.Chart.Axes.Top.MinorTicks.Visible = AllTicks
             Case False
                 Points1.Chart.Axes.Right.Labels.Visible = False
                 Points1.Chart.Axes.Bottom.Labels.Visible = False

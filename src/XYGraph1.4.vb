@@ -187,6 +187,14 @@ MyErrorHandler:
     ''' These strings must match the ones PlotTAS tests. An unknown type selects no outline.
     ''' </summary>
     Sub GetGraphType()
+        ' Each diagram routine reads Options > Fields (Fieldlines1), Options > Field Labels
+        ' (displayLabels) and the diagram colour (avs, set by InitXY) under its own names.
+        avx = Fieldlines1 : DiagramExists = avx : wff = avx : WinFloydOn = avx : FileOpen = avx
+        gTASPlut1994 = avx : Brack2 = avx : bFirstClassDiagram = avx
+        avu = displayLabels : DiagramOn = avu : cnn = avu : RegionOn = avu : myClassLabel = avu
+        gPointLocationsOn = avu : Labeling = avu : bPrintClassDiagram = avu
+        DiagramColor = avs : cnnpen = avs : FormerColor = avs : prColor3 = avs : CurveColour = avs
+        DColor = avs : lDiagramLineColor2 = avs : LabelColor = avs
         If g_Graph_Type = "TAS-Le Bas, 1986" Then TASVolcanic()
         If g_Graph_Type = "TAS-Middlemost, 1994" Then TASVolcanic2()
         If g_Graph_Type = "TAS-Plutonic, Middlemost, 1994" Then TASPlut1994()

@@ -26,15 +26,15 @@ Partial Public Class XYGraph1
     ''' <summary>
     ''' Label positions in screen pixels, indexed from 1.
     ''' </summary>
-    Dim aXat() As Single
-    Dim aYat() As Single
+    Dim aXat(20) As Single
+    Dim aYat(20) As Single
 
     Dim aCount As Integer
     ''' <summary>
     ''' Same label positions as aXat and aYat, in axis units.
     ''' </summary>
-    Dim aXatValue() As Single
-    Dim aYatValue() As Single
+    Dim aXatValue(20) As Single
+    Dim aYatValue(20) As Single
 
     '****************************************************************************************************
     Public Sub PearceCann()

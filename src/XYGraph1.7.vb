@@ -17,14 +17,14 @@ Partial Public Class XYGraph1
     ''' <summary>
     ''' Label positions in axis values, indexed by label slot from 1. Index 0 is not written here.
     ''' </summary>
-    Dim Class_label2() As Single
-    Dim circle_label2() As Single
+    Dim Class_label2(20) As Single
+    Dim circle_label2(20) As Single
     Dim num_class As Integer
     ''' <summary>
     ''' Label screen positions, using the same slot indexing as Class_label2.
     ''' </summary>
-    Dim Class_x() As Single
-    Dim Class_y() As Single
+    Dim Class_x(20) As Single
+    Dim Class_y(20) As Single
 
     ''' <summary>
     ''' Draws the field boundaries, fills the letter-to-rock-name legend and places the letter

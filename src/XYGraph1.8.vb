@@ -7,10 +7,10 @@ Partial Public Class XYGraph1
     Dim RegionOn As Boolean
     Dim WinFloydOn As Boolean
     Private tebo As Integer
-    Dim xp() As Single         'Text vectors
-    Dim yp() As Single
-    Dim xx() As Single
-    Dim yy() As Single
+    Dim xp(20) As Single         'Text vectors
+    Dim yp(20) As Single
+    Dim xx(20) As Single
+    Dim yy(20) As Single
 
     ''' <summary>
     ''' Draws the field boundaries when WinFloydOn is set, always fills the legend grid, and places

@@ -17,13 +17,13 @@ Partial Public Class XYGraph1
 
     Private CtlNumbers As Integer
 
-    Private myClassX() As Single
+    Private myClassX(20) As Single
 
-    Private myClassY() As Single
+    Private myClassY(20) As Single
 
-    Private myX() As Single
+    Private myX(20) As Single
 
-    Private myY() As Single
+    Private myY(20) As Single
     Public Sub Pearce1984Y()
         'Tectonic Discrimination of Granites (Pearce et al. 1984)
         On Error GoTo Fin

@@ -152,7 +152,7 @@ Partial Class XYOpt
         Me.CheckBox1.Location = New System.Drawing.Point(110, 106)
         Me.CheckBox1.Name = "CheckBox1"
         Me.CheckBox1.TabIndex = 10
-        Me.CheckBox1.Text = "Join the points with lines (line graph)"
+        Me.CheckBox1.Text = "Join the points with lines"
         Me.CheckBox1.UseVisualStyleBackColor = True
         '
         'GroupBox2

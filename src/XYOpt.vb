@@ -1,8 +1,9 @@
 ''' <summary>
 ''' Options of a generic XY plot (Plot > XY Plot): the X and Y columns, title, axes titles,
 ''' sample labels, lines between the points and the axis scale. Plot sets XCol, YCol, GraphType
-''' "XY Plot", Title11, AxesTitle(), NoLabels, LinePlot, AutoPlotScale and MinXT1..MaxYT1, reads
-''' the active sheet (ReadGrid) and opens an XYGraph1 window, as ClassOpt does for its diagrams.
+''' "XY Plot", Title11, AxesTitle(), NoLabels, LinePlot, AutoPlotScale and MinXT1..MaxYT1 (the
+''' data range when automatic), reads the active sheet (ReadGrid) and opens an XYGraph1 window,
+''' as ClassOpt does for its diagrams.
 ''' </summary>
 Public Class XYOpt
 
@@ -73,6 +74,14 @@ Public Class XYOpt
             MsgBox("Insufficient data points", MsgBoxStyle.Exclamation, "Plot Error")
             Cursor.Current = Cursors.Default
             Exit Sub
+        End If
+        ' An automatic scale spans the data: ReadGrid leaves the ranges of the X and Y columns in
+        ' GlobXMin..GlobYMax.
+        If AutoPlotScale Then
+            MinXT1 = GlobXMin
+            MaxXT1 = GlobXMax
+            MinYT1 = GlobYMin
+            MaxYT1 = GlobYMax
         End If
 
         ArrayCount3 = ArrayCount3 + 1

@@ -4,11 +4,11 @@ Partial Public Class TernGraph1
     Private NowColor As System.Drawing.Color
     Private red2 As Boolean
     Private enableans As Boolean
-    Private XCoord2() As Single
-    Private YCoord2() As Single
+    Private XCoord2(40) As Single
+    Private YCoord2(40) As Single
     Private howmanyclasses As Integer
-    Private XCoordVal() As Single
-    Private YCoordVal() As Single
+    Private XCoordVal(40) As Single
+    Private YCoordVal(40) As Single
 
     ''' <summary>
     ''' Draws the plagioclase–pyroxene diagram: boundary lines only when enableans is set, the
@@ -16,8 +16,8 @@ Partial Public Class TernGraph1
     ''' </summary>
     Public Sub PlagOpxCpx()
         Dim Percent As Single
-        If enableans Then
-            DrawLine2.Pen.Color = NowColor
+        If DisplayFieldLines Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -123,7 +123,7 @@ Partial Public Class TernGraph1
 
         ' Labels depend on red2 alone, so they can be placed even when the boundary lines were not
         ' drawn.
-        If red2 = True Then
+        If DisplayLabels = True Then
             ' Matches the number of labels placed below. XCoord2, YCoord2, XCoordVal and YCoordVal
             ' are indexed from 1 and must already hold index 6.
             howmanyclasses = 6
@@ -210,8 +210,8 @@ Partial Public Class TernGraph1
     ''' the legend is always filled, and red2 gates the labels.
     ''' </summary>
     Public Sub PearceCann2()
-        If enableans Then
-            DrawLine2.Pen.Color = NowColor
+        If DisplayFieldLines Then
+            DrawLine2.Pen.Color = TernColour1
             DrawLine2.Pen.Width = 1
             DrawLine2.Active = True
             DrawLine2.EnableSelect = False
@@ -440,7 +440,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(1)
         DataGridView2.CurrentCell.Value = "IAT, Island Arc Tholeiite"
 
-        If red2 = True Then
+        If DisplayLabels = True Then
             ' Four labels are placed, one inside each field. The coordinate arrays must hold index
             ' 4.
             howmanyclasses = 4
