@@ -109,7 +109,7 @@ Partial Class BarChartOpt
         Me.RadioButton2.Location = New System.Drawing.Point(10, 43)
         Me.RadioButton2.Name = "RadioButton2"
         Me.RadioButton2.TabIndex = 1
-        Me.RadioButton2.Text = "Three stacked series (bar 1, 2 and 3 columns)"
+        Me.RadioButton2.Text = "Three series (bar 1, 2 and 3 columns)"
         Me.RadioButton2.UseVisualStyleBackColor = True
         '
         'CheckBox1

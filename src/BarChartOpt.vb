@@ -1,9 +1,9 @@
 ''' <summary>
-''' Options of a bar chart (Plot > Bar Chart): title, bars or lines, one series or three stacked
-''' series and value labels; Define Columns opens Multiplebars for the bar columns. Plot sets
-''' GraphType "Bar Chart" (or "Line Chart"), Title11, MultiBar1, NoLabels and Series1Title to
-''' Series3Title (the headings of the bar columns), reads the active sheet (ReadGridbar) and opens
-''' a BarGraph window, or a LineGraph window for lines.
+''' Options of a bar chart (Plot > Bar Chart): title, bars or lines, one series or three series
+''' and value labels; Define Columns opens Multiplebars for the bar columns. Plot sets GraphType
+''' "Bar Chart" (or "Line Chart"), Title11, MultiBar1, NoLabels, AutoPlotScale, AxesTitle and
+''' Series1Title to Series3Title (the headings of the bar columns), reads the active sheet
+''' (ReadGridbar) and opens a BarGraph window, or a LineGraph window for lines.
 ''' </summary>
 Public Class BarChartOpt
 
@@ -31,6 +31,8 @@ Public Class BarChartOpt
         MultiBar1 = RadioButton2.Checked
         If CheckBox1.Checked = True Then NoLabels = False Else NoLabels = True
         LinePlot = RadioButton4.Checked
+        ' The value axis follows the data.
+        AutoPlotScale = True
         PlotFile1 = False
         Thisname = MDIForm1.ActiveMdiChild.Text
         ReadGridbar()
@@ -43,6 +45,9 @@ Public Class BarChartOpt
         Series1Title = ColTitle(XColBar)
         Series2Title = ColTitle(YColBar)
         Series3Title = ColTitle(ZColBar)
+        ' The samples run along the bottom axis; one series gives the value axis its heading.
+        AxesTitle(1) = ColTitle(SampleCol)
+        If MultiBar1 Then AxesTitle(2) = "" Else AxesTitle(2) = Series1Title
 
         If RadioButton4.Checked Then
             ArrayCount9 = ArrayCount9 + 1

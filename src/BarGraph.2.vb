@@ -217,7 +217,7 @@ skip:
         Dim DataTables As Boolean
         DataTables = ᡢ = "Ternary" Or ᡢ = "XY Plot" Or ᡢ = "Diamond" Or ᡢ = "LogLog" Or ᡢ = "LogLinear" Or ᡢ = "Log Linear"
         ' The sample text box and its label only appear when there are points.
-        If ᡣ = 0 Then
+        If PointCount = 0 Then
             ToolStripTextBox2.Visible = False
             ToolStripLabel3.Visible = False
         Else
@@ -227,7 +227,7 @@ skip:
         TChart1.Dock = DockStyle.Fill
         TChart1.Width = Me.Width
         If View = False Then
-            PointsToolStripLabel3.Text = CStr(ᡣ)
+            PointsToolStripLabel3.Text = CStr(PointCount)
         Else
             PointsToolStripLabel3.Text = CStr(0)
         End If

@@ -254,7 +254,6 @@ ErrHandler:
                 Bar3.Marks.Style = MarksStyles.Legend
             End If
         Else
-            Bar1.Active = False
             Bar1.Marks.Visible = False
             Bar2.Marks.Visible = False
             Bar3.Marks.Visible = False
@@ -386,6 +385,10 @@ ErrHandler:
         ' myStyle2 is applied only to SymbolFont here. The title font name and size are kept
         ' separately in TitleFontText and TitleFontSize.
         TitleFontColor = System.Drawing.ColorTranslator.FromOle(TitleFontColor1)
+        ' The menus (Set Title..., Diagram Color..., Borders..., Draw Color...) keep these; they
+        ' start from the settings above.
+        SetTitle1 = MyTitle : SetTitleFontColor1 = TitleFontColor : Borderstyle2 = Borderstyle1
+        DiagramColor = LineColor : SelectedColor = LineColor
         SymbolFont = New System.Drawing.Font("Symbol", 8, myStyle2, System.Drawing.GraphicsUnit.Pixel)
         Dim myStyle3 As System.Drawing.FontStyle
         myStyle3 = System.Drawing.FontStyle.Regular

@@ -79,6 +79,10 @@ Partial Public Class BarGraph
         Dim i As Long
         ' Any error skips the drawing and only restores the default cursor.
         On Error GoTo vberror
+        ' The bars are the samples GetGraphCoords copied (values of the bar 1 column from index 0,
+        ' labelled with the sample names) on the scale InitVariables took, as in PlotMultiBar.
+        NDCount = PointCount : NDLeft = XCoord : NDStyle = SampleNames : NDColors = SymbolColor
+        AutoScale = SavePlotScale : TopMin = MinYT : TopMax = MaxYT
         If GraphType = "BarLogLinear" Then
             Bar1.Chart.Axes.Bottom.Logarithmic = False
             Bar1.Chart.Axes.Right.Logarithmic = True

@@ -21,6 +21,13 @@ Partial Public Class BarGraph
         ' Any runtime error jumps to ErrHandle, which only resets the cursor. Settings made before
         ' the failing line stay, every later one is skipped, and the caller gets no message.
         On Error GoTo ErrHandle
+        ' The settings InitVariables and the menus keep, under the names read here and in InitBar2
+        ' and InitBar3 (the three series share one chart).
+        RectTool = ArrowTool1 : AxisTitles = PlotAxesTitle
+        Grid_Title = SetTitle1 : Grid_ColorX_ = SetTitleFontColor1
+        ndsFontColor = DiagramColor : ToRGB = DiagramColor : ᣝ = DiagramColor : Grid_MinorTicks_ = ᙫᙂ
+        Grid_Check_ = GridShow : Trans = GridShow : ᣭ = GridShow
+        ndsLegend = Borderstyle2 : CheckOut = Borderstyle2 : ᙱᙂ = Borderstyle2
         DrawLine1.EnableDraw = False
         Bar1.Chart.Panel.Color = System.Drawing.Color.White
         Bar1.Chart.Panel.Brush.Color = System.Drawing.Color.White

@@ -92,7 +92,7 @@ Partial Public Class LineGraph
         If GraphType = "Ternary" Or GraphType = "XY Plot" Or GraphType = "Diamond" Or GraphType = "LogLog" Or GraphType = "LogLinear" Or GraphType = "Log Linear" Then
         End If
         ' With no points, the text box and its label are hidden.
-        If NumberField = 0 Then
+        If NumSamps1 = 0 Then
             ToolStripTextBox2.Visible = 0
             ToolStripLabel3.Visible = 0
         Else
@@ -103,7 +103,7 @@ Partial Public Class LineGraph
         TChart1.Dock = 5 ' Fills the form
 
         If Module1.View = False Then
-            PointsToolStripLabel3.Text = NumberField
+            PointsToolStripLabel3.Text = NumSamps1
         Else
             PointsToolStripLabel3.Text = 0
         End If
@@ -312,6 +312,10 @@ Err_Handler:
 
         Dim j As Long
         On Error GoTo Err_Handler
+        ' The line joins the samples GetGraphCoords copied (values of the bar 1 column from index
+        ' 0, their labels and colours) on the scale InitVariables took.
+        NumberField = NumSamps1 : FlexArrayY = NewX : FlexArraySymbol = NewLabels : PointColor = NewColors
+        OverLaps = AutoPlotScale : XMin = mMinY : XMax = mMaxY : ZeroPoint = ry
         ' This tests Module1.GraphType rather than the mapped GraphType. Left and right become
         ' base-10 log axes with 8 minor ticks per decade, and menu item 21 is hidden. Every other
         ' type gets four linear axes.

@@ -289,6 +289,8 @@ Partial Public Class LineGraph
             tfs1 = tfs1 Or FontStyle.Strikeout
         End If
         LineTitleColor = System.Drawing.ColorTranslator.FromOle(TitleFontColor1)
+        ' Set Title... keeps the title colour in TitleFontColor; it starts from this one.
+        TitleFontColor = LineTitleColor
         ' Only the style comes from the title settings; name and size are fixed, while TitleFont1
         ' and TitleFontSize1 are kept apart in aFont1 and fsize.
         LineTitleFont = New Font("Symbol", 8, tfs1, GraphicsUnit.Pixel)
@@ -304,6 +306,8 @@ Partial Public Class LineGraph
         IsBold = False
         Italic = False
 
+        ' The window keeps its own copy of the axis titles the options set (Module1.AxesTitle).
+        ReDim AxisTitle(4) : AxesTitle = Module1.AxesTitle
         AxisTitle(1) = AxesTitle(1)
         AxisTitle(2) = AxesTitle(2)
         AxisTitle(3) = AxesTitle(3)

@@ -35,7 +35,7 @@ Partial Public Class MDIForm1
         ' The child window's Tag holds its FState slot number as text. Val turns a missing or
         ' non-numeric Tag into 0.
         FState(Val(ActiveMdiChild.Tag)).Edit1 = True
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "Alkali-Carb Norm wt%"
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "Alkali-Carb Norm mol%"
         ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
     End Sub
 
@@ -230,7 +230,7 @@ oniupuscw1click:
         End If
         PlaceNormIUGS()
         FState(Val(ActiveMdiChild.Tag)).Edit1 = True
-        FState(Val(ActiveMdiChild.Tag)).GraphType = "IUGS CIPW wt%"
+        FState(Val(ActiveMdiChild.Tag)).GraphType = "IUGS CIPW vol%"
         ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
         Exit Sub
 oncofreq:

@@ -386,9 +386,9 @@ Partial Public Class MDIForm1
             D1(11, i) = D1(11, i) / TotalChem(i)
             ' Every index below uses the rescaled values, not the raw entries.
             TotalKNa(i) = D1(9, i) + D1(10, i)
-            ' TotalFe weights slot 4 by the global FR before adding slot 5, so every index below
-            ' depends on FR's current value.
-            TotalFe(i) = D1(4, i) * FR + D1(5, i)
+            ' TotalFe converts slot 4 (Fe2O3) to FeO with FeFac (0.8998) before adding slot 5.
+            ' FR is the Fe ratio of the norms, not this factor.
+            TotalFe(i) = D1(4, i) * FeFac + D1(5, i)
             ' MGRatio and MaficIndex share a denominator, so they always add to 100. For example,
             ' slot 7 = 4 with TotalFe = 6 gives 40 and 60.
             MGRatio(i) = 100 * D1(7, i) / (D1(7, i) + TotalFe(i))

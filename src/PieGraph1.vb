@@ -688,7 +688,7 @@ ErrorHandler:
         ReDim Preserve XVal(PointCount)
 
         For i = 1 To PointCount
-            ReDim Preserve Min1(i)
+            ReDim Preserve Min1(PointCount)
             ReDim Preserve SampleID(i)
             ReDim Preserve SampName(i)
             ' Each value is copied down one slot, so Min1(0) to Min1(PointCount - 1) hold the data

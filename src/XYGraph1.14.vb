@@ -496,9 +496,9 @@ NextText2:
             CancelSelect = 0
             Exit Sub
         End If
-        ' The rotated axis annotation is switched off before the chart is rebuilt with the new
-        ' font.
-        AxesTextRotate.Active = False
+        ' The rotated axis annotation (Annotation1, as in Axes Label Font...) is switched off
+        ' before the chart is rebuilt with the new font.
+        Annotation1.Active = False
         CancelAxesFontColor = FcCurrentColor
         AxesTFont1 = FontDialog1.Font.Name
         AxesTFontSize1 = FontDialog1.Font.Size

@@ -296,6 +296,8 @@ TryAgainSaveAs:
         Dim i As Integer
         Dim LocX, LocY As Single
         On Error GoTo ResizeErr
+        ' The chart keeps the size Load or Options > Chart Size... gave it (Pwid, Phgt).
+        prevdockedbutsized = Phgt : prevdockedbutsizew = Pwid
         'Redraw horizontal and vertical scroll bars if needed
 
         Dim test1, test2 As Boolean

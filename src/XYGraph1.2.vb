@@ -469,6 +469,11 @@ NoObjects:
         NewLocation.X = CInt((Me.Width / 2) - (TChart1.Width / 2))
         NewLocation.Y = ToolStrip1.Height + MenuStrip1.Height
         TChart1.Location = NewLocation
+        ' Options > Chart Size..., Edit > Refresh and a change of the window's size start from
+        ' this size (Pwid, Phgt in pixels; Xplotsize, Yplotsize in cm).
+        GetPapsize5()
+        Pwid = TChart1.Width : Phgt = TChart1.Height
+        Xplotsize = Pwid / DpiX * 2.54 : Yplotsize = Phgt / DpiY * 2.54
 
         Grid1.Enabled = False
         DataGridView2.Enabled = False
@@ -569,6 +574,8 @@ NoObjects:
         saveflag = False
         saveflag2 = False
         baobKeepFlag2 = False
+        ' The shapes TChart1_MouseDown records for a press.
+        Draw = False : Dbox = False : DRect = False : DEllipse = False : Dcircle = False
         DrawLine1.EnableDraw = False
     End Sub
 End Class
