@@ -267,6 +267,8 @@ ErrHandler:
         Dim XPoint As Integer
         Dim YPoint As Integer
         Dim LineSample As ToolStripTextBox
+        ' The samples on the chart and the colours PlotBar gave their bars.
+        Points1 = PointCount : oldcolor1 = SymbolColor
         Test = e.KeyChar
         ' Only the Enter key acts. The box holds a 1-based sample number.
         If Test = ChrW(13) Then

@@ -55,6 +55,10 @@ Partial Public Class BarGraph
         On Error GoTo Label1
         FreehandX = e.X
         FreehandY = e.Y
+        ' The font and colour Add Text, Symbol... and Fonts... chose, and the Draw Color... pen.
+        AnnotationFontName = TextFontName : AnnotationFontSize = TextFontSize : AnnotationFontBold = TextFontBold
+        AnnotationFontItalics = TextFontItalic : AnnotationFontUnderline = TextFontUnderline
+        AnnotationFontColor = TextColor : LineColor1 = SelectedColor
         If CheckStart = True Then
             Call CheckObject1(e.X, e.Y)
         End If

@@ -63,6 +63,8 @@ Partial Public Class BarGraph
         ᡱ = False
         ᤕ = False
         ᤔ = False
+        ' The shapes TChart1_MouseDownHandler records for a press.
+        DrawingAnnotations = False : AddNewSymbol = False : DrawingObjects = False
         DrawLine1.EnableDraw = False
     End Sub
 

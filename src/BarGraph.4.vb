@@ -185,6 +185,7 @@ a:
         UnDoStatus()
         DrawLines = True ' this flag will allow the user to see current instructions
         LinePtr = True
+        DrawingObjects = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = DiagramColor
         DrawLine1.Pen.Width = 1
@@ -197,6 +198,10 @@ a:
     ''' </summary>
     Private Sub UndoDraw()
         On Error GoTo a
+        ' The drawings TChart1_MouseDownHandler recorded: the list of kinds, the lines and the
+        ' texts.
+        DrawingStatus = UndoXX : StatusIndex = UndoCount1 : LineCount = NumberOfLines
+        TextCount = NumberOfAnnotations : TextShapes = CAnnotation
         If DrawingStatus(StatusIndex) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
             ' Lines can be removed from DrawLine1 by other means, so LineCount is clamped to keep
             ' the index below in range.
@@ -244,6 +249,9 @@ a:
         End If
         ' With Yes/No buttons only No cancels, so every other path falls through to the deletion.
         If Ans = System.Windows.Forms.DialogResult.No Then Exit Sub
+        ' The texts TChart1_MouseDownHandler placed; its counts restart with the ones below.
+        TextCount = NumberOfAnnotations : TextShapes = CAnnotation
+        NumberOfAnnotations = 0 : NumberOfLines = 0 : UndoCount1 = 0
         'Delete All
         Dim l As Integer
         For l = 1 To TextCount
@@ -300,6 +308,7 @@ a:
         UnDoStatus()
         DrawEllipse = True ' this flag will allow the user to see current instructions
         EllipsePtr = True
+        DrawingObjects = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = DiagramColor
         DrawLine1.Pen.Width = 1
@@ -341,6 +350,7 @@ a:
         UnDoStatus()
         DrawSymbol = True ' this flag will allow the user to see current instructions
         EndDraw = True
+        AddNewSymbol = True
         TextFontName = NewSymbolFont.Name
         TextFontSize = NewSymbolFont.Size
         TextFontBold = NewSymbolFont.Bold
@@ -497,6 +507,7 @@ a:
         UnDoStatus()
         DrawBox = True
         BoxPtr = True
+        DrawingObjects = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = DiagramColor
         DrawLine1.Pen.Width = 1
@@ -515,6 +526,7 @@ a:
         UnDoStatus()
         DrawText = True
         TextPtr = True
+        DrawingAnnotations = True
         TextFontName = FontDialog1.Font.Name
         TextFontSize = FontDialog1.Font.Size
         TextFontBold = FontDialog1.Font.Bold

@@ -437,6 +437,9 @@ ErrHandler:
 
     Private Sub TopLab1(ByVal pointIndex As Integer, ByVal X As Integer, ByVal Y As Integer)
         On Error GoTo ErrHandler
+        ' Options > Data Information Display turns the callout on (ManualStrain); the samples are
+        ' named as on the bottom axis; clicking the chart (TChart1_Click) hides it as CurrentLabel.
+        ShowAnnotate = ManualStrain : ClassToSample = SampleNames : CurrentLabel = Annotation1
         If ShowAnnotate = True Then
 
             Dim PointX, PointY As String

@@ -480,6 +480,8 @@ Err1:   System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Defau
 
         ' Only the Enter key acts; other keys pass through to the text box.
         If e.KeyChar <> Chr(13) Then Exit Sub
+        ' The samples on the chart and the colours PlotXYLine gave their points.
+        CellCount = NumSamps1 : ColorArrayP = NewColors
 
         ' The previous highlight is restored before the input is parsed, so bad or out-of-range
         ' input still clears it.

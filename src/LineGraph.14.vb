@@ -48,6 +48,8 @@ Partial Public Class LineGraph
         ' Recorded before any mode check, so every press updates the last position.
         mMoveX = e.X
         mMoveY = e.Y
+        ' The pen Draw Color... chose.
+        LineColor = DrawColor
         If MoveObject Then
             CheckObject1(e.X, e.Y)
         End If

@@ -191,6 +191,8 @@ Err_Handler:
         UnEdit = False
         UnStatistics = False
         UnUndo = False
+        ' The shapes TChart1_MouseDown records for a press.
+        DrawObj = False : DrawObj2 = False : DrawLine11 = False
         DrawLine1.EnableDraw = False
     End Sub
 

@@ -148,6 +148,7 @@ Line1:
 
         blLineSingle = True
         blLine = True
+        DrawLine11 = True
 
         DrawLine1.Active = True
         DrawLine1.Pen.Color = bcolor
@@ -160,6 +161,8 @@ Line1:
     Private Sub UnDoDraw()
 
         On Error GoTo line1
+        ' The drawings TChart1_MouseDown recorded: the list of kinds, the lines and the texts.
+        undo = UndoList : undoi = UndoCount : UndoD = Line : UndoZaldeToText = Objects : ZaldeToText = RectSymbol
         ' Only one undo step is kept: the entry at undo(undoi) picks whether the last line or the
         ' last note is removed, and undoi drops to 0 afterwards with the undo controls turned off.
         If undo(undoi) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
@@ -214,6 +217,8 @@ line1:
 
             Exit Sub
         End If
+        ' The texts TChart1_MouseDown placed; its counts restart with the ones below.
+        UndoZaldeToText = Objects : ZaldeToText = RectSymbol : Objects = 0 : Line = 0 : UndoCount = 0
 
         ' Notes are stored from index 1, so the loop starts at 1, not 0.
         For i = 1 To UndoZaldeToText
@@ -292,6 +297,7 @@ line1:
 
         blEllipseSingle = True
         blEllipse = True
+        DrawLine11 = True
 
         DrawLine1.Active = True
         DrawLine1.Pen.Color = bcolor
@@ -352,6 +358,10 @@ line1:
         newsymbolUnderline = NewSymbolFont.Underline
 
         symbolColor = NewSymbolColor
+        ' The font and colour TChart1_MouseDown gives the symbol it places.
+        ObjFont1 = newsymbolName : ObjFontSize1 = newsymbolSize : ObjFontBold1 = newsymbolBold
+        ObjFontItalic1 = newsymbolItalic : ObjFontUnderline1 = newsymbolUnderline : ObjFontColor = symbolColor
+        DrawObj2 = True
 
         ' An empty selection still leaves the symbol flags and font set, but SymbolType keeps its
         ' previous value.

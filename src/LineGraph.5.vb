@@ -381,6 +381,7 @@ errorhandler:
         UnDoStatus()
         DrawBox = True
         DrawBoxStatus = True
+        DrawLine11 = True
         DrawLine1.Active = True
         ' Boxes are drawn in BoxColor, not in the DrawColor chosen through Color1.
         DrawLine1.Pen.Color = BoxColor
@@ -408,6 +409,9 @@ errorhandler:
             Button2 = FontDialog1.Font.Italic
             Button3 = FontDialog1.Font.Underline
             TextColor = FontDialog1.Color
+            ' The font and colour TChart1_MouseDown gives the text it places.
+            ObjFont1 = Font1 : ObjFontSize1 = Fontsize1 : ObjFontBold1 = Button1 : ObjFontItalic1 = Button2
+            ObjFontUnderline1 = Button3 : ObjFontColor = TextColor : DrawObj = True
         End If
         Exit Sub
 errorhandler:

@@ -480,6 +480,9 @@ Errhand:
     Sub ValLab(ByVal IPos As Integer, ByVal Xpos As Integer, ByVal Ypos As Integer)
         Dim Rstr As String, Lstr As String, tstr As String
         On Error GoTo Errhand
+        ' Clicking the chart (TChart1_Click) hides the callout as Annot1; the samples are named as
+        ' on the bottom axis.
+        Annot1 = Annotation1 : SampSymb = NewLabels
         If ᙩᙂ = True Then
             Rstr = Line1.XValues(IPos)
             Lstr = Line1.YValues(IPos)

@@ -193,6 +193,8 @@ Partial Public Class LineGraph
         ' SetChartFonts colours both the axis labels and the axis titles with this value, not with
         ' the stored axis font colours.
         FontBackColor = System.Drawing.ColorTranslator.FromOle(Module1.DefaultColor)
+        ' Draw Color... changes the pen of new lines, boxes and ellipses; it starts in this colour.
+        DrawColor = FontBackColor
         ' Tick marks are switched on every time this runs, whatever Tickmarks1 held before.
         Tickmarks1 = True
         TickMarks = Tickmarks1

@@ -563,6 +563,9 @@ ChartError:
 
     Private Sub AnnotateXY(ByVal PointIndex As Integer, ByVal Xp As Integer, ByVal Yp As Integer)
         On Error GoTo ChartError
+        ' Options > Data Information Display turns the callout on (DrawTextEnabled) and makes it
+        ' (AnnotCallout); the samples are named as in the slice marks.
+        AnnotateOn = DrawTextEnabled : Annotation1 = AnnotCallout : Sample_Source = SampName
 
 
         If AnnotateOn Then

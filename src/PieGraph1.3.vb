@@ -289,6 +289,8 @@ SizeChanged_Error:
 		HScrollBar1.Value = 50
 		VScrollBar1.Value = 50
 		fitToWindow = False
+		' ResizePlots1 and Options > Chart Size... keep the chart size under these names.
+		Plotwsize = chartWidth : Plothsize = chartHeight : Autosizemap = fitToWindow
 		fontColor = System.Drawing.ColorTranslator.FromOle(CInt(FontColor1))
 		PenColor = System.Drawing.Color.Black
 		drawFlag = False
@@ -322,6 +324,9 @@ SizeChanged_Error:
 		If TitleFontUnderline1 Then stylet = stylet Or Drawing.FontStyle.Underline
 		If TitleFontStrikeOut1 Then stylet = stylet Or Drawing.FontStyle.Strikeout
 		titleColor = System.Drawing.ColorTranslator.FromOle(CInt(TitleFontColor1))
+		' PlotTitle draws the title from these; Set Title... changes them.
+		TitleStr = plotTitleText : TitleFont = titleFontName : TitleFontColor = titleColor
+		TitleFontBold = TitleFontBold1 : TitleFontItalic = TitleFontItalic1 : TitleFontUnderline = TitleFontUnderline1
 		symbolFont = New System.Drawing.Font("Symbol", 8, stylet, Drawing.GraphicsUnit.Pixel)
 		Dim styletsymb As System.Drawing.FontStyle = Drawing.FontStyle.Regular
 		NewSymbolFont = New System.Drawing.Font("Arial", 12, styletsymb, Drawing.GraphicsUnit.Pixel)

@@ -16,6 +16,10 @@ Partial Public Class PieGraph1
         ' steps after the failing line do not run for this click.
         On Error GoTo L0
         Xpos = e.X : Ypos = e.Y
+        ' The font and colour Add Text, Symbol... and Fonts... chose (InsertText1, SymbolText,
+        ' ChangeFonts).
+        TextFontName = NewFont : TextFontSize = NewFontSize : TextBold = NewFontBold1
+        TextItalic = NewFontItalic1 : TextUnderline = NewFontUnderline1 : TextColor = TextColor1
         If ToolMoveCheck = True Then CheckObject1(e.X, e.Y)
         If txtclick = True Then
             ' Each text item grows UndoList and every Text array by one slot. Index nobj must stay

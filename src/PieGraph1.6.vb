@@ -153,6 +153,8 @@ err_:
         Dim Left, Top As Integer
         Dim LocXX, LocYY As Point
         On Error GoTo err_
+        ' A change of the window's size (PieGraph1_SizeChanged) keeps this size too.
+        chartWidth = Plotwsize : chartHeight = Plothsize : fitToWindow = Autosizemap
 
         ' Only Normal and Maximized windows are laid out. When the form is minimized, only
         ' PlotTitle runs.

@@ -174,6 +174,9 @@ ErrorHandler:
         InsertText12 = False
         Arrow4 = False
         Arrow3 = False
+        ' The shapes TChart1_MouseDown records for a press.
+        txtclick = False : WaterMark = False : DrawLineBollean = False : DrawBoxClick2 = False
+        EllipseDraw = False : ToolMoveCheck = False
 
         ' Stops mouse drawing on DrawLine1 until a mode turns it back on.
         DrawLine1.EnableDraw = False
@@ -448,6 +451,7 @@ ErrorHandler:
         ' These are set after UnDoStatus, which would otherwise clear them.
         EditS1 = True
         LineDraw = True
+        DrawLineBollean = True
 
         DrawLine1.Active = True
         DrawLine1.Pen.Color = TextColor1
@@ -464,6 +468,8 @@ ErrorHandler:
         Dim i As Integer
 
         Dim EditPoint1 As Steema.TeeChart.Tools.Annotation
+        ' The drawings TChart1_MouseDown recorded: the list of kinds, the lines and the texts.
+        RedoDraw = UndoList : Draw100 = UndoCount : LastLineDraw = nlines : LastTextDraw = nobj : AnnotationPoint = TextTools
 
         ' RedoDraw(Draw100) names the kind of the last drawing. After one step Draw100 is reset to
         ' 0 and the undo controls are disabled, so only the most recent drawing can be undone.
@@ -531,6 +537,8 @@ ErrorHandler:
         If MyResponse = DialogResult.No Then
             Exit Sub
         End If
+        ' The texts TChart1_MouseDown placed; its counts restart with the ones below.
+        LastTextDraw = nobj : AnnotationPoint = TextTools : nobj = 0 : nlines = 0 : UndoCount = 0
 
         ' Annotations are numbered from 1 to LastTextDraw; with no text drawn this loop does
         ' nothing.
@@ -598,6 +606,7 @@ ErrorHandler:
 
         Ellipse11 = True
         Ellipse13 = True
+        EllipseDraw = True
         ' View3D is switched off before drawing and is not restored afterwards.
         TChart1.Aspect.View3D = False
         DrawLine1.Active = True
@@ -651,6 +660,7 @@ ErrorHandler:
         UnDoStatus()
         SymbolText11 = True
         EditS1 = True
+        WaterMark = True
 
         NewFont = NewSymbolFont.Name
         NewFontSize = NewSymbolFont.Size
@@ -705,6 +715,9 @@ ErrorHandler:
             SampleID(i - 1) = Format(SampleID(i), "0.000")
             SampName(i - 1) = Format(DataB(NameCol, i), "0.000")
         Next i
+        ' The slice marks and the legend (Pie1__GetSeriesMark, TChart1_GetLegendText) show the
+        ' names, from index 0 as the slices.
+        PointLabels = SampName
 
         Convert1()
         Exit Sub
@@ -727,6 +740,8 @@ ErrorHandler:
             Exit Sub
         End If
         Line2Color11 = ColorDialog1.Color
+        ' The pen TChart1_MouseDown gives the next line, box or ellipse.
+        PenColor = Line2Color11
         Exit Sub
 ErrorHandler:
 
@@ -740,6 +755,7 @@ ErrorHandler:
         UnDoStatus()
         Draw1 = True
         Draw2 = True
+        DrawBoxClick2 = True
 
         TChart1.Aspect.View3D = False
         DrawLine1.Active = True
@@ -763,6 +779,7 @@ ErrorHandler:
             UnDoStatus()
             InsertText = True
             InsertText12 = True
+            txtclick = True
 
             NewFont = FontDialog1.Font.Name
             NewFontSize = FontDialog1.Font.Size

@@ -131,11 +131,12 @@ Partial Public Class XYGraph1
 
 
     Private Sub ToolStripMenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem21.Click
-        ' Refreshes DPI first so that converting Pwid/Phgt back to centimetres shows the dialog
-        ' the current size.
-        GetPapsize5()
+        ' Converts this chart's size (Pwid/Phgt, at the DPI read when the window loaded) to
+        ' centimetres for the dialog, then refreshes the DPI; GetPapsize5 gives the same Pwid/Phgt
+        ' back from these centimetres.
         Xplotsize = Pwid / DpiX * 2.54
         Yplotsize = Phgt / DpiY * 2.54
+        GetPapsize5()
         ResizePlot1.ShowDialog()
         ' Cancel1 = -1 means the dialog was cancelled. It is reset to 0 so the next opening does
         ' not look cancelled.

@@ -330,6 +330,10 @@ Namespace FlexCell
                 End Select
                 Return MyBase.IsInputKey(keyData)
             End Function
+            ' Typed characters start a cell edit; they are not menu mnemonics.
+            Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+                Return True
+            End Function
         End Class
 
         Public Sub New()

@@ -30,15 +30,18 @@ Namespace Steema.TeeChart.Drawing
     End Enum
 
     ' A pen setting. Colour, width, dash and end cap live in a real GDI+ pen, so changes made
-    ' through DrawingPen are kept too.
+    ' through DrawingPen are kept too. An empty colour (never set) draws in the default colour.
     Public Class ChartPen
         Private ReadOnly gdiPen As New GDI.Pen(GDI.Color.Black, 1)
+        Private ReadOnly fallback As GDI.Color = GDI.Color.Black
+        Private setColor As GDI.Color = GDI.Color.Black
 
-        Public Sub New()
+        Friend Sub New()
         End Sub
 
-        Public Sub New(color As GDI.Color)
-            gdiPen.Color = color
+        Friend Sub New(color As GDI.Color)
+            fallback = color
+            Me.Color = color
         End Sub
 
         Public Property Visible As Boolean = True
@@ -46,10 +49,11 @@ Namespace Steema.TeeChart.Drawing
 
         Public Property Color As GDI.Color
             Get
-                Return gdiPen.Color
+                Return setColor
             End Get
             Set(value As GDI.Color)
-                gdiPen.Color = value
+                setColor = value
+                gdiPen.Color = If(value.IsEmpty, fallback, value)
             End Set
         End Property
 
@@ -88,8 +92,8 @@ Namespace Steema.TeeChart.Drawing
 
         ' An independent pen with the same settings.
         Friend Function Copy() As ChartPen
-            Dim c As New ChartPen(Color)
-            c.Width = Width : c.Style = Style : c.EndCap = EndCap
+            Dim c As New ChartPen(fallback)
+            c.Color = Color : c.Width = Width : c.Style = Style : c.EndCap = EndCap
             c.Visible = Visible : c.Transparency = Transparency
             Return c
         End Function
@@ -110,16 +114,33 @@ Namespace Steema.TeeChart.Drawing
         Public Property Visible As Boolean
     End Class
 
+    ' A fill setting; an empty colour (never set) fills in the default colour.
     Public Class ChartBrush
-        Public Property Color As GDI.Color = GDI.Color.White
+        Private ReadOnly fallback As GDI.Color = GDI.Color.White
+
+        Friend Sub New()
+            Color = fallback
+        End Sub
+
+        Friend Sub New(color As GDI.Color)
+            fallback = color
+            Me.Color = color
+        End Sub
+
+        Public Property Color As GDI.Color
         Public Property ForegroundColor As GDI.Color
         Public Property Gradient As New Gradient
         Public Property Transparency As Integer
         Public Property Visible As Boolean = True
 
+        Friend ReadOnly Property Shown As GDI.Color
+            Get
+                Return If(Color.IsEmpty, fallback, Color)
+            End Get
+        End Property
+
         Friend Function MakeBrush(Optional color As GDI.Color = Nothing) As GDI.Brush
-            Dim c As GDI.Color = If(color.IsEmpty, Me.Color, color)
-            Return New GDI.SolidBrush(Gfx.Fade(c, Transparency))
+            Return New GDI.SolidBrush(Gfx.Fade(If(color.IsEmpty, Shown, color), Transparency))
         End Function
     End Class
 
@@ -133,7 +154,7 @@ Namespace Steema.TeeChart.Drawing
         Public Property Underline As Boolean
         Public Property Strikeout As Boolean
         Public Property Unit As GDI.GraphicsUnit = GDI.GraphicsUnit.Point
-        Public Property Brush As New ChartBrush With {.Color = GDI.Color.Black}
+        Public Property Brush As New ChartBrush(GDI.Color.Black)
 
         Public Property Color As GDI.Color
             Get
@@ -152,7 +173,7 @@ Namespace Steema.TeeChart.Drawing
                 If Italic Then style = style Or GDI.FontStyle.Italic
                 If Underline Then style = style Or GDI.FontStyle.Underline
                 If Strikeout Then style = style Or GDI.FontStyle.Strikeout
-                Dim s As Single = Math.Max(1, Size)
+                Dim s As Single = If(Size > 0, Size, 8)
                 If cached Is Nothing OrElse cached.OriginalFontName <> Name OrElse cached.Size <> s _
                     OrElse cached.Style <> style OrElse cached.Unit <> Unit Then
                     Try
@@ -173,7 +194,7 @@ Namespace Steema.TeeChart.Drawing
     End Class
 
     Public Class Shadow
-        Public Property Brush As New ChartBrush With {.Color = GDI.Color.DarkGray}
+        Public Property Brush As New ChartBrush(GDI.Color.DarkGray)
         Public Property Visible As Boolean
     End Class
 
@@ -210,7 +231,7 @@ Namespace Steema.TeeChart.Drawing
                 End Using
             End If
             If Not Transparent AndAlso Brush.Visible Then
-                Using b = New GDI.SolidBrush(Gfx.Fade(Brush.Color, Math.Max(Transparency, Brush.Transparency)))
+                Using b = New GDI.SolidBrush(Gfx.Fade(Brush.Shown, Math.Max(Transparency, Brush.Transparency)))
                     g.FillRectangle(b, r)
                 End Using
             End If

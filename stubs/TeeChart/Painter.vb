@@ -249,7 +249,7 @@ Namespace Steema.TeeChart
             g.SmoothingMode = SmoothingMode.AntiAlias
             DoLayout(g, bounds, True)
             If Not Panel.Transparent Then
-                Using b = New GDI.SolidBrush(Gfx.Fade(Panel.Brush.Color, Math.Max(Panel.Transparency, Panel.Brush.Transparency)))
+                Using b = New GDI.SolidBrush(Gfx.Fade(Panel.Brush.Shown, Math.Max(Panel.Transparency, Panel.Brush.Transparency)))
                     g.FillRectangle(b, bounds)
                 End Using
             End If

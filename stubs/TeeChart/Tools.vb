@@ -270,7 +270,7 @@ Namespace Steema.TeeChart.Tools
                     End If
                 End Using
             End If
-            Callout.DrawPointer(g, tx, ty, Callout.Style, Callout.Brush.Color, Callout.HorizSize, Callout.VertSize)
+            Callout.DrawPointer(g, tx, ty, Callout.Style, Callout.Brush.Shown, Callout.HorizSize, Callout.VertSize)
         End Sub
 
         Friend Overrides Function MouseDown(e As MouseEventArgs) As Boolean
@@ -583,7 +583,7 @@ Namespace Steema.TeeChart.Tools
         Public Property Horizontal As Boolean
         Public Property Pen As New ChartPen(GDI.Color.Gray)
         Public Property Size As Integer = 18
-        Public Property ThumbBrush As New ChartBrush With {.Color = GDI.Color.Silver}
+        Public Property ThumbBrush As New ChartBrush(GDI.Color.Silver)
 
         Public Property Position As Integer
             Get
