@@ -371,6 +371,8 @@ L0:
         Dim tx1 As Integer
         Dim ty1 As Integer
         Dim counter3 As Integer
+        ' A change of the window's size (BarGraph_SizeChanged) keeps this size too.
+        SaveZoom = AutoSizePlot : SaveWidth = Xplotsize1 : SaveHeight = Yplotsize1
         If (Me.WindowState = System.Windows.Forms.FormWindowState.Normal) Then
             ' Docking would override the Width, Height and Location set below.
             TChart1.Dock = System.Windows.Forms.DockStyle.None

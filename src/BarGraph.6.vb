@@ -320,6 +320,11 @@ ErrHandler:
         VScrollBar1.Value = 50
         ' Makes the first resize fit the chart to the window.
         SaveZoom = True
+        ' ResizePlots1 and Options > Chart Size... keep the chart size under these names (pixels,
+        ' and Xplotsize, Yplotsize in cm).
+        GetPapsize5()
+        AutoSizePlot = SaveZoom : Xplotsize1 = SaveWidth : Yplotsize1 = SaveHeight
+        Xplotsize = Xplotsize1 / pDpiVax * 2.54 : Yplotsize = Yplotsize1 / pDpiVay * 2.54
         MinXT = MinXT1
         MaxXT = MaxXT1
         MinYT = MinYT1

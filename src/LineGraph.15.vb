@@ -245,6 +245,8 @@ erridentifier:
 
     Sub ResizePlots1()
         On Error GoTo LineGraph_ResizeError
+        ' The size Options > Chart Size... chose (GetPapsize5, AutosizeGraph).
+        ᙰᙂ = AutosizeGraph : ᙯᙂ = Rrx
         ' Only Normal and Maximized windows are laid out; a minimized window is left as it is.
         If Me.WindowState = FormWindowState.Normal Then
             ' Window state resizing code goes here.        'what to do if the window isn't a max size

@@ -211,6 +211,11 @@ Partial Public Class LineGraph
         ' Width is the outer form width, but height is the client area less the toolbar and menu,
         ' e.g. 600 - 25 - 24 = 551 pixels of drawing height.
         ResizeHeight = Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
+        ' Options > Chart Size... and ResizePlots1 keep the chart size under these names (pixels,
+        ' and Xplotsize, Yplotsize in cm).
+        GetPapsize5()
+        rx = ResizeWidth : Rrx = ResizeHeight
+        Xplotsize = rx / pix2cmx * 2.54 : Yplotsize = Rrx / pix2cmy * 2.54
         ' Setting Value outside the bar's Minimum..Maximum throws, which here would end
         ' InitVariables through Trap.
         HScrollBar1.Value = 50

@@ -289,8 +289,11 @@ SizeChanged_Error:
 		HScrollBar1.Value = 50
 		VScrollBar1.Value = 50
 		fitToWindow = False
-		' ResizePlots1 and Options > Chart Size... keep the chart size under these names.
+		' ResizePlots1 and Options > Chart Size... keep the chart size under these names (pixels,
+		' and Xplotsize, Yplotsize in cm).
+		GetPapsize5()
 		Plotwsize = chartWidth : Plothsize = chartHeight : Autosizemap = fitToWindow
+		Xplotsize = Plotwsize / Plotdpix * 2.54 : Yplotsize = Plothsize / Plotdpiy * 2.54
 		fontColor = System.Drawing.ColorTranslator.FromOle(CInt(FontColor1))
 		PenColor = System.Drawing.Color.Black
 		drawFlag = False

@@ -12,7 +12,6 @@ Partial Public Class Spider
     Dim XYZLabel1() As String
     Dim Lab_Color As Color
     Dim GridCheck1 As Boolean
-    Dim SymbSize1 As Single
     Dim SymbFill1 As Boolean
     Private MinorTicks1 As Boolean
     Private TitleStyle1 As Short
@@ -27,6 +26,8 @@ Partial Public Class Spider
         Dim X As Integer
         'Disable line functions
         On Error GoTo ErrHandler
+        ' The window keeps the diagram colour, the symbol fill and the minor ticks under these names.
+        Lab_Color = LabelColor : SymbFill1 = SolidSymbol : MinorTicks1 = DrawAxieMins
         DrawLine1.EnableDraw = False
         Points1.Chart.Panel.Color = System.Drawing.Color.White
         Points1.Chart.Panel.Brush.Color = System.Drawing.Color.White

@@ -398,8 +398,8 @@ err_Renamed:
 
 
     Private Sub DChartToolStripMenuItem_Click(ByVal ByValsender As System.Object, ByVal e As System.EventArgs) Handles DChartToolStripMenuItem.Click
-        ' The annotation is deactivated on every toggle, before the chart is re-initialised.
-        Fitcurve1.Active = False
+        ' The point callout is deactivated on every toggle, before the chart is re-initialised.
+        ᝏᙂ.Active = False
         ' Only unchecking changes the pointer's Draw3D here; checking just sets the mark.
         If DChartToolStripMenuItem.Checked = True Then
             Points1.Pointer.Draw3D = False

@@ -95,7 +95,7 @@ Partial Public Class Spider
             ElseIf SpiderX1(i) = "Rb2O" Then
                 SpiderCol(i) = 27
             ElseIf SpiderX1(i) = "Total" Then
-                SpiderCol(i) = 25
+                SpiderCol(i) = 31
             ElseIf SpiderX1(i) = "K2O+Na2O" Then
                 SpiderCol(i) = 32
             ElseIf SpiderX1(i) = "FeOt" Then

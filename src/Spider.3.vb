@@ -29,6 +29,8 @@ Partial Public Class Spider
 
         Call GetColumns()
         Call GetGraphCoords()
+        ' Normalised once, as the data is read; the redraws (GetPlotType) replot these values.
+        Call NormSpider()
 
         Title = Title11
 
@@ -81,7 +83,7 @@ Partial Public Class Spider
         Call GetPlotType()
         TChart1.Dock = DockStyle.Fill
 
-        PointsToolStripLabel3.Text = ArrayCount5
+        PointsToolStripLabel3.Text = NumRecords
 
         ' Drops everything up to and including the first "-" found in the first nine characters,
         ' for example "12-Basalt" becomes "Basalt". Without a dash there, the name stays as it is.

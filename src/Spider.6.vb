@@ -405,6 +405,8 @@ DoNothing:
             LabelClass(i) = New TeeChart.Tools.RectangleTool(Me.TChart1.Chart)
             LabelClass(i).Active = False
         Next i
+        ' InitXY hides these labels under the name RectTool.
+        RectTool = LabelClass
         MarkProg = False
 
         InitAnnotCallout()
@@ -461,6 +463,7 @@ DoNothing:
         FormPrinting = False
 
         SymbSize = SymbSize1
+        PointerVis = True
 
         'AllArrays
         SolidSymbol = SymbolSolid
@@ -643,7 +646,6 @@ DoNothing:
 
         InitXY()
 
-        NormSpider()
         LogPlot()
         PlotTitle()
 

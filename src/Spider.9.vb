@@ -19,10 +19,10 @@ Partial Public Class Spider
 	End Sub
 	
 	Public Sub Points1_GetPointerStyle(ByVal series As Object, ByVal e As Steema.TeeChart.Styles.GetPointerStyleEventArgs)
-		' Each run of MinX consecutive points shares one symbol code, and groups count from 1. For
-		' example, with MinX 3, points 0 to 2 read tempArray(1) and point 7 reads tempArray(3),
-		' since 7 / 3 + 1 = 3.33. MinX must be nonzero.
-		Dim X As Single = e.ValueIndex / MinX + 1 'set X representing value index
+		' Each sample's run of NumSymbols consecutive points shares one symbol code, and groups
+		' count from 1. For example, with NumSymbols 3, points 0 to 2 read tempArray(1) and point 7
+		' reads tempArray(3), since 7 / 3 + 1 = 3.33.
+		Dim X As Single = e.ValueIndex / NumSymbols + 1 'set X representing value index
         ' Truncating first makes the index the floor; otherwise the implicit Single-to-index
         ' conversion would round, so 3.67 would pick element 4.
         X = Truncate(X) 'set X to integer

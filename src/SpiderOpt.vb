@@ -1,9 +1,9 @@
 ''' <summary>
 ''' Options of a spider (multi-element) diagram (Plot > Spider Plot): the normalization, the
 ''' elements in plot order, or a file that lists the elements and their normalizing values, and
-''' the title. Plot sets SpiderNorm1, SpiderX1(1..100), NumElements, PlotFile1, FilenamePlot,
-''' GraphType "Spider Plot" and Title11, reads the active sheet (ReadGrid) and opens a Spider
-''' window.
+''' the title and the range of the log Y axis. Plot sets SpiderNorm1, SpiderX1(1..100),
+''' NumElements, PlotFile1, FilenamePlot, GraphType "Spider Plot", Title11, AutoPlotScale and
+''' MinYT1/MaxYT1, reads the active sheet (ReadGrid) and opens a Spider window.
 ''' </summary>
 Public Class SpiderOpt
 
@@ -79,6 +79,11 @@ Public Class SpiderOpt
             MsgBox("Select the elements", MsgBoxStyle.Critical, "No Elements Selected")
             Exit Sub
         End If
+        ' The window's Y axis is logarithmic and fixed at MinYT1..MaxYT1 (LogPlot).
+        If Val(TextBox3.Text) <= 0 Or Val(TextBox4.Text) <= Val(TextBox3.Text) Then
+            MsgBox("The minimum of a log axis must be above 0 and below the maximum", MsgBoxStyle.Exclamation, "Axis Scale")
+            Exit Sub
+        End If
         If Main Is Nothing OrElse MDIForm1.ActiveMdiChild Is Nothing Then
             MsgBox("Open a sheet first", MsgBoxStyle.Critical, "No Data")
             Exit Sub
@@ -110,6 +115,9 @@ Public Class SpiderOpt
         GraphType = "Spider Plot"
         Title11 = Trim(TextBox1.Text)
         LinePlot = False
+        AutoPlotScale = False
+        MinYT1 = Val(TextBox3.Text)
+        MaxYT1 = Val(TextBox4.Text)
         Thisname = MDIForm1.ActiveMdiChild.Text
         ReadGrid()
         If Num <= 0 Then
