@@ -713,7 +713,7 @@ ErrorHandler:
             SampleID(i) = Format(DataB(SampleCol, i), "0.000")
             SampName(i) = DataB(NameCol, i)
             SampleID(i - 1) = Format(SampleID(i), "0.000")
-            SampName(i - 1) = Format(DataB(NameCol, i), "0.000")
+            SampName(i - 1) = SampName(i)
         Next i
         ' The slice marks and the legend (Pie1__GetSeriesMark, TChart1_GetLegendText) show the
         ' names, from index 0 as the slices.

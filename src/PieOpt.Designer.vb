@@ -23,6 +23,7 @@ Partial Class PieOpt
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.ComboBox1 = New System.Windows.Forms.ComboBox()
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox()
         Me.OK_Button = New System.Windows.Forms.Button()
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -58,6 +59,15 @@ Partial Class PieOpt
         Me.ComboBox1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox1.TabIndex = 3
         '
+        'CheckBox1
+        '
+        Me.CheckBox1.AutoSize = True
+        Me.CheckBox1.Location = New System.Drawing.Point(12, 70)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.TabIndex = 6
+        Me.CheckBox1.Text = "Show the sample names as labels"
+        Me.CheckBox1.UseVisualStyleBackColor = True
+        '
         'OK_Button
         '
         Me.OK_Button.Location = New System.Drawing.Point(192, 95)
@@ -86,6 +96,7 @@ Partial Class PieOpt
         Me.ClientSize = New System.Drawing.Size(360, 130)
         Me.Controls.Add(Me.Cancel_Button)
         Me.Controls.Add(Me.OK_Button)
+        Me.Controls.Add(Me.CheckBox1)
         Me.Controls.Add(Me.ComboBox1)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TextBox1)
@@ -105,6 +116,7 @@ Partial Class PieOpt
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
     Friend WithEvents OK_Button As System.Windows.Forms.Button
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
 End Class

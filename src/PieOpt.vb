@@ -1,7 +1,7 @@
 ''' <summary>
-''' Options of a pie chart (Plot > Pie Chart): title and the column of the values. Plot sets
-''' GraphType "Pie Chart", Title11 and XCol, reads the active sheet (ReadGridPie) and opens a
-''' PieGraph1 window.
+''' Options of a pie chart (Plot > Pie Chart): title, the column of the values and name labels.
+''' Plot sets GraphType "Pie Chart", Title11, XCol and NoLabels, reads the active sheet
+''' (ReadGridPie) and opens a PieGraph1 window.
 ''' </summary>
 Public Class PieOpt
 
@@ -26,6 +26,7 @@ Public Class PieOpt
         XCol = ComboBox1.SelectedIndex
         GraphType = "Pie Chart"
         Title11 = Trim(TextBox1.Text)
+        If CheckBox1.Checked = True Then NoLabels = False Else NoLabels = True
         LinePlot = False
         PlotFile1 = False
         Thisname = MDIForm1.ActiveMdiChild.Text

@@ -64,6 +64,9 @@ Partial Public Class Spider
         On Error GoTo err_Renamed
         CurrentX = e.X
         CurrentY = e.Y
+        ' Add Text, Symbol... and Fonts... keep the font under these names, Draw Color... the pen.
+        TextFont = FontName : TextFontSize = FontSize : TextFontBold = FontBold : TextFontItalic = FontItalic
+        TextFontUnderline = FontUndl : TextFontColor = FontColor : Temp25 = PenColor
         If DrawingText Then
             CheckObject1(e.X, e.Y) ' Makes sure we are not inside a previously drawn object
         End If

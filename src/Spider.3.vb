@@ -155,6 +155,7 @@ Show:
         XSym1 = False
         DrawLine1.EnableDraw = False
         CreateLine1 = False
+        LINEsDrawn = False : OBJECTsDrawn = False : DrawingSymbol = False : DrawingTextBox = False
     End Sub
 
     Public Sub GetColors()

@@ -99,6 +99,7 @@ Partial Public Class Spider
         Call UnDoStatus()
         AddLine = True
         LineDrawn = True
+        LINEsDrawn = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = BoxColor
         DrawLine1.Pen.Width = 1
@@ -111,6 +112,8 @@ Partial Public Class Spider
     Private Sub UndoDraw1()
 
         On Error GoTo cancelundo1
+        ' TChart1_MouseDown records the drawings as UndoType/CountUndo, NLINE and UndoColors/SymX.
+        UndoList = UndoType : UndoIndex = CountUndo : Lnnum = NLINE : Rectang = UndoColors : AnnoNum = SymX
 
         ' DrawLine1.Lines holds every shape drawn with DrawLine1, so boxes and ellipses are undone
         ' here as well as lines, newest first through Lnnum. Any error, including an UndoList that
@@ -147,6 +150,7 @@ Partial Public Class Spider
             UndoDrawToolStripMenuItem.Enabled = False
         End If
 cancelundo1:
+        NLINE = Lnnum : SymX = AnnoNum
     End Sub
     Private Sub DeleteAllDrawing()
         Dim Answer1 As Object
@@ -161,6 +165,8 @@ cancelundo1:
 
             Exit Sub
         End If
+        ' The texts and symbols TChart1_MouseDown placed; its counts restart with the ones below.
+        Rectang = UndoColors : AnnoNum = SymX : SymX = 0 : NLINE = 0 : CountUndo = 0
         ' Rectang is used 1-based, so the loop starts at 1 and does nothing when AnnoNum is 0.
         For y = 1 To AnnoNum
             Rectang(y).EndEdit()
@@ -207,6 +213,7 @@ cancelundo1:
         Call UnDoStatus()
         AddEllipse = True
         EllipseSet = True
+        OBJECTsDrawn = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = BoxColor
         DrawLine1.Pen.Width = 1
@@ -256,6 +263,7 @@ cancelfont:
         ' its previous value.
         If SelSymbol = "" Then Exit Sub
         SymbolType = SelSymbol
+        DrawingTextBox = True
         Exit Sub
 cancelfont:
         Cursor.Current = Cursors.Default
@@ -440,6 +448,7 @@ cancelcolor:
         Call UnDoStatus()
         NewDrawn = True
         DrawingPattern = True
+        OBJECTsDrawn = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = BoxColor
         DrawLine1.Pen.Width = 1
@@ -461,6 +470,7 @@ cancelcolor:
         Call UnDoStatus()
         RemoveText = True
         TextSet = True
+        DrawingSymbol = True
         FontName = FontDialog1.Font.Name
         FontSize = FontDialog1.Font.Size
         FontBold = FontDialog1.Font.Bold

@@ -176,6 +176,8 @@ DoNothing:
         ' Any error in the layout jumps to the cursor reset, so the remaining steps and PlotTitle
         ' are skipped for that resize.
         On Error GoTo DoNothing
+        ' Options > Chart Size... keeps the chart's size as CustomPaper and gintPSXpix/gintPSYpix.
+        SetWindow = CustomPaper : SetCorner1 = gintPSXpix : SetCorner2 = gintPSYpix
 
         ' The chart is compared with the space left below the menu and tool strips. Example: a
         ' client height of 600 with a 25-pixel tool strip and a 24-pixel menu leaves 551, so a
@@ -483,6 +485,8 @@ DoNothing:
         Me.HScrollBar1.Value = 50
         Me.VScrollBar1.Value = 50
         SetWindow = True
+        ' ResizePlots1 (Edit > Refresh, Options > Chart Size...) sizes the chart by CustomPaper.
+        CustomPaper = SetWindow
         XInterval = 10
 
         MinX = 0

@@ -119,6 +119,7 @@ Namespace Steema.TeeChart
         Private minSet, maxSet As Double
         Private cacheKey As String
         Private cacheLo, cacheHi As Double
+        Private logStart As Double = 1
         ' Pixel geometry from the last layout: the ends along the axis and the axis line position.
         Friend StartPx As Integer, EndPx As Integer = 100, PosPx As Integer
         ' Width (vertical axis) or height (horizontal axis) of the widest label.
@@ -136,6 +137,7 @@ Namespace Steema.TeeChart
             Labels.Transparent = True
             Title.Transparent = True
             Title.Font.Size = 9
+            Title.Owner = owner
         End Sub
 
         Public Property AutomaticMaximum As Boolean = True
@@ -283,6 +285,9 @@ Namespace Steema.TeeChart
                     s.AddExtent(Horizontal, dlo, dhi)
                 Next
                 If dlo > dhi Then dlo = 0 : dhi = 0
+                ' Where a log axis whose minimum is 0 or less starts: at 1, or at the power of the
+                ' base below the smallest (positive) value when that is below 1.
+                logStart = If(dlo > 0 AndAlso dlo < 1, Math.Pow(LogarithmicBase, Math.Floor(Math.Log(dlo) / Math.Log(LogarithmicBase) + 0.000000001)), 1)
                 If Logarithmic AndAlso dlo <= 0 Then dlo = If(dhi > 1, 1, dhi / LogarithmicBase)
                 If Logarithmic AndAlso dhi <= 0 Then dlo = 1 : dhi = LogarithmicBase
                 cacheLo = If(AutomaticMinimum, dlo, minSet)
@@ -303,6 +308,12 @@ Namespace Steema.TeeChart
             End If
             lo = cacheLo
             hi = cacheHi
+        End Sub
+
+        ' The range as drawn: a log axis with a minimum of 0 or less starts at a positive value.
+        Private Sub DrawnRange(ByRef lo As Double, ByRef hi As Double)
+            GetRange(lo, hi)
+            If Logarithmic AndAlso lo <= 0 Then lo = logStart
         End Sub
 
         ' Pixels of the minimum and maximum ends (after the offsets).
@@ -327,7 +338,7 @@ Namespace Steema.TeeChart
         Friend Function ToPixelD(value As Double) As Double
             Owner.EnsureLayout()
             Dim lo, hi, a, b As Double
-            GetRange(lo, hi)
+            DrawnRange(lo, hi)
             Ends(a, b)
             Dim p As Double = a + Fraction(value, lo, hi) * (b - a)
             If Double.IsNaN(p) Then Return a
@@ -342,7 +353,7 @@ Namespace Steema.TeeChart
         Friend Function ToValue(pixel As Double) As Double
             Owner.EnsureLayout()
             Dim lo, hi, a, b As Double
-            GetRange(lo, hi)
+            DrawnRange(lo, hi)
             Ends(a, b)
             If a = b Then Return lo
             Dim f As Double = (pixel - a) / (b - a)
@@ -393,7 +404,7 @@ Namespace Steema.TeeChart
         Friend Function LabelList(g As GDI.Graphics, raiseEvents As Boolean) As List(Of AxisLabelItem)
             Dim list As New List(Of AxisLabelItem)
             Dim lo, hi As Double
-            GetRange(lo, hi)
+            DrawnRange(lo, hi)
             If Not (hi >= lo) Then Return list
             Dim textSource As Styles.Series = Nothing
             If Labels.Style <> AxisLabelStyle.Value Then
@@ -672,6 +683,9 @@ Namespace Steema.TeeChart
             SeriesItems = New SeriesCollection(Me)
             Printer = New Printer(Me)
             Header.Text = ""
+            For Each t As TextShape In {Header, SubHeader, Footer, SubFooter, Legend.Title}
+                t.Owner = Me
+            Next
             Walls.Back.Pen.Color = GDI.Color.Gray
         End Sub
 

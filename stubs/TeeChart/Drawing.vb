@@ -249,7 +249,20 @@ Namespace Steema.TeeChart.Drawing
 
         Public Property AutoSize As Boolean = True
         Public Property Font As New ChartFont
-        Public Property Text As String = ""
+        Private textValue As String = ""
+        ' The chart showing this text (header, footer, titles): a new text repaints it.
+        Friend Owner As Chart
+
+        Public Property Text As String
+            Get
+                Return textValue
+            End Get
+            Set(value As String)
+                textValue = value
+                If Owner IsNot Nothing Then Owner.Invalidate()
+            End Set
+        End Property
+
         Public Property TextAlign As GDI.StringAlignment = GDI.StringAlignment.Center
         Public Property TextFormat As TextFormat
 

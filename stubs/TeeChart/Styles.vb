@@ -499,7 +499,10 @@ Namespace Steema.TeeChart.Styles
         End Function
 
         Friend Function IsNull(i As Integer) As Boolean
-            Return Double.IsNaN(XValues.Data(i)) OrElse Double.IsNaN(YValues.Data(i))
+            If Double.IsNaN(XValues.Data(i)) OrElse Double.IsNaN(YValues.Data(i)) Then Return True
+            ' A value of 0 or less has no place on a logarithmic axis: the point is not drawn.
+            Return owner IsNot Nothing AndAlso Not TypeOf Me Is Pie AndAlso ((XValues.Data(i) <= 0 AndAlso GetHorizAxis.Logarithmic) _
+                OrElse (YValues.Data(i) <= 0 AndAlso GetVertAxis.Logarithmic))
         End Function
 
         Friend Function HasLabels() As Boolean

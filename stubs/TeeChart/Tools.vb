@@ -333,13 +333,16 @@ Namespace Steema.TeeChart.Tools
 
     Public Class DrawLineItem
         Private ReadOnly parent As DrawLine
-        Private ownPen As ChartPen
         Private startValue, endValue As PointDouble
+        ' The tool's style when the item was made: a line, box or ellipse stays what it was drawn as.
+        Friend ReadOnly Style As DrawLineStyle
 
-        ' Making an item puts it on its tool's list.
+        ' Making an item puts it on its tool's list, with a copy of the tool's pen and style.
         Public Sub New(parent As DrawLine)
             Me.parent = parent
+            Pen = If(parent Is Nothing, New ChartPen(), parent.Pen.Copy())
             If parent IsNot Nothing Then
+                Style = parent.Style
                 parent.Lines.List.Add(Me)
                 parent.Invalidate()
             End If
@@ -365,20 +368,8 @@ Namespace Steema.TeeChart.Tools
             End Set
         End Property
 
-        ' The line's own pen, starting as a copy of the tool's pen; until asked for, the
-        ' line is drawn with the tool's pen.
+        ' The item's own pen, a copy of the tool's pen when the item was made.
         Public ReadOnly Property Pen As ChartPen
-            Get
-                If ownPen Is Nothing Then ownPen = If(parent Is Nothing, New ChartPen(), parent.Pen.Copy())
-                Return ownPen
-            End Get
-        End Property
-
-        Friend ReadOnly Property DrawPen As ChartPen
-            Get
-                Return If(ownPen, If(parent Is Nothing, Pen, parent.Pen))
-            End Get
-        End Property
     End Class
 
     Public Class DrawLineItemCollection
@@ -464,10 +455,10 @@ Namespace Steema.TeeChart.Tools
 
         Friend Overrides Sub Draw(g As GDI.Graphics)
             For Each item In Lines.List
-                If Not item.DrawPen.Visible Then Continue For
+                If Not item.Pen.Visible Then Continue For
                 Dim a As GDI.PointF = ToPixels(item.StartPos), b As GDI.PointF = ToPixels(item.EndPos)
-                Using p = item.DrawPen.MakePen()
-                    Select Case Style
+                Using p = item.Pen.MakePen()
+                    Select Case item.Style
                         Case DrawLineStyle.Line : g.DrawLine(p, a, b)
                         Case DrawLineStyle.Rectangle
                             Dim r As GDI.RectangleF = Box(a, b)
@@ -488,7 +479,7 @@ Namespace Steema.TeeChart.Tools
                 Dim item As DrawLineItem = Lines.List(i)
                 Dim a As GDI.PointF = ToPixels(item.StartPos), b As GDI.PointF = ToPixels(item.EndPos)
                 Dim d As Double
-                If Style = DrawLineStyle.Line Then
+                If item.Style = DrawLineStyle.Line Then
                     d = Geometry.SegmentDistance(x, y, a, b)
                 Else
                     Dim r As GDI.RectangleF = Box(a, b)
