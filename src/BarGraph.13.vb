@@ -56,7 +56,8 @@ Partial Public Class BarGraph
         FreehandX = e.X
         FreehandY = e.Y
         ' The font and colour Add Text, Symbol... and Fonts... chose, and the Draw Color... pen.
-        AnnotationFontName = TextFontName : AnnotationFontSize = TextFontSize : AnnotationFontBold = TextFontBold
+        AnnotationFontName = TextFontName : AnnotationFontSize = TextFontSize
+        AnnotationFontBold = TextFontBold
         AnnotationFontItalics = TextFontItalic : AnnotationFontUnderline = TextFontUnderline
         AnnotationFontColor = TextColor : LineColor1 = SelectedColor
         If CheckStart = True Then

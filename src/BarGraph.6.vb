@@ -336,6 +336,8 @@ ErrHandler:
         SavTitle1 = Series1Title
         SavTitle2 = Series2Title
         SavTitle3 = Series3Title
+        ' The chart legend of three series names them so (SampleToolStripMenuItem_Click).
+        LegendEntry1 = SavTitle1 : LegendEntry2 = SavTitle2 : LegendEntry3 = SavTitle3
         MySymbolFont = New System.Drawing.Font("Minsymbol", 12, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel)
         Dim myStyle As System.Drawing.FontStyle
         myStyle = System.Drawing.FontStyle.Regular

@@ -45,10 +45,9 @@ Partial Public Class LineGraph
         ' The settings InitVariables and the menus keep, under the names read here and in InitLine2
         ' and InitLine3 (the three lines share one chart).
         AxesTitle = AxisTitle : TitleString = TextTitle : TitleColor = TitleFontColor
-        AxesPenColor = DefaultColor : LblColor = DefaultColor : ColorAxes1 = DefaultColor : ShowMinor = MinorTickMarks1
-        PointerSizeS = SymbSize : ShowPointer = SymbFill : NodeHt = SymbSize : Pnt = SymbFill
-        PointsBackColorTransparency = SymbFill
-        OpenForm = VisibleGrid : ShowGridsInCharts = VisibleGrid : IMark = BoarderStyle : LogAxes = BoarderStyle
+        AxesPenColor = DefaultColor : LblColor = DefaultColor : ColorAxes1 = DefaultColor
+        ShowMinor = MinorTickMarks1 : OpenForm = VisibleGrid : ShowGridsInCharts = VisibleGrid
+        IMark = BoarderStyle : LogAxes = BoarderStyle
         DrawLine1.EnableDraw = False
 
         Line1.Chart.Panel.Color = System.Drawing.Color.White

@@ -316,7 +316,8 @@ Err_Handler:
         On Error GoTo Err_Handler
         ' The line joins the samples GetGraphCoords copied (values of the bar 1 column from index
         ' 0, their labels and colours) on the scale InitVariables took.
-        NumberField = NumSamps1 : FlexArrayY = NewX : FlexArraySymbol = NewLabels : PointColor = NewColors
+        NumberField = NumSamps1 : FlexArrayY = NewX : FlexArraySymbol = NewLabels
+        PointColor = NewColors
         OverLaps = AutoPlotScale : XMin = mMinY : XMax = mMaxY : ZeroPoint = ry
         ' This tests Module1.GraphType rather than the mapped GraphType. Left and right become
         ' base-10 log axes with 8 minor ticks per decade, and menu item 21 is hidden. Every other

@@ -162,7 +162,8 @@ Line1:
 
         On Error GoTo line1
         ' The drawings TChart1_MouseDown recorded: the list of kinds, the lines and the texts.
-        undo = UndoList : undoi = UndoCount : UndoD = Line : UndoZaldeToText = Objects : ZaldeToText = RectSymbol
+        undo = UndoList : undoi = UndoCount : UndoD = Line
+        UndoZaldeToText = Objects : ZaldeToText = RectSymbol
         ' Only one undo step is kept: the entry at undo(undoi) picks whether the last line or the
         ' last note is removed, and undoi drops to 0 afterwards with the undo controls turned off.
         If undo(undoi) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
@@ -218,7 +219,8 @@ line1:
             Exit Sub
         End If
         ' The texts TChart1_MouseDown placed; its counts restart with the ones below.
-        UndoZaldeToText = Objects : ZaldeToText = RectSymbol : Objects = 0 : Line = 0 : UndoCount = 0
+        UndoZaldeToText = Objects : ZaldeToText = RectSymbol
+        Objects = 0 : Line = 0 : UndoCount = 0
 
         ' Notes are stored from index 1, so the loop starts at 1, not 0.
         For i = 1 To UndoZaldeToText

@@ -24,7 +24,8 @@ Partial Public Class LineGraph
         Dim i As Long
         ' The three lines join the samples GetGraphCoords copied (the bar 1, 2 and 3 columns from
         ' index 0, with their labels) on the scale InitVariables took.
-        ActNumberofRows = NumSamps1 : maxlines = NewX : minlines = NewS : M_lines = NewZ : mmtxt = NewLabels
+        ActNumberofRows = NumSamps1 : maxlines = NewX : minlines = NewS : M_lines = NewZ
+        mmtxt = NewLabels
         LogicalRange = AutoPlotScale : ActYminRange = mMinY : ActMaxyYrange = mMaxY : pointers = ry
 
         ' In BarLogLinear mode only the vertical axes (left and right) are base-10 logarithmic.

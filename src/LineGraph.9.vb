@@ -203,6 +203,9 @@ Partial Public Class LineGraph
         NotPopulated = False
         SymbSize = SymbSize1
         SymbFill = SymbolSolid
+        ' The symbol size and fill InitLine1 to InitLine3 read (Symbol Descriptions... changes them).
+        PointerSizeS = SymbSize : ShowPointer = SymbFill : NodeHt = SymbSize : Pnt = SymbFill
+        PointsBackColorTransparency = SymbFill
         LinePlot = Module1.LinePlot
         LineSize = 1
         AutoPlotScale = Module1.AutoPlotScale

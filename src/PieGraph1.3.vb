@@ -329,7 +329,8 @@ SizeChanged_Error:
 		titleColor = System.Drawing.ColorTranslator.FromOle(CInt(TitleFontColor1))
 		' PlotTitle draws the title from these; Set Title... changes them.
 		TitleStr = plotTitleText : TitleFont = titleFontName : TitleFontColor = titleColor
-		TitleFontBold = TitleFontBold1 : TitleFontItalic = TitleFontItalic1 : TitleFontUnderline = TitleFontUnderline1
+		TitleFontBold = TitleFontBold1 : TitleFontItalic = TitleFontItalic1
+		TitleFontUnderline = TitleFontUnderline1
 		symbolFont = New System.Drawing.Font("Symbol", 8, stylet, Drawing.GraphicsUnit.Pixel)
 		Dim styletsymb As System.Drawing.FontStyle = Drawing.FontStyle.Regular
 		NewSymbolFont = New System.Drawing.Font("Arial", 12, styletsymb, Drawing.GraphicsUnit.Pixel)

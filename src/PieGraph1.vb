@@ -469,7 +469,8 @@ ErrorHandler:
 
         Dim EditPoint1 As Steema.TeeChart.Tools.Annotation
         ' The drawings TChart1_MouseDown recorded: the list of kinds, the lines and the texts.
-        RedoDraw = UndoList : Draw100 = UndoCount : LastLineDraw = nlines : LastTextDraw = nobj : AnnotationPoint = TextTools
+        RedoDraw = UndoList : Draw100 = UndoCount : LastLineDraw = nlines
+        LastTextDraw = nobj : AnnotationPoint = TextTools
 
         ' RedoDraw(Draw100) names the kind of the last drawing. After one step Draw100 is reset to
         ' 0 and the undo controls are disabled, so only the most recent drawing can be undone.

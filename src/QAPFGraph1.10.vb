@@ -310,6 +310,8 @@ theerror:
             m_ClassLabel(I) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             m_ClassLabel(I).Active = False
         Next I
+        ' InitXY hides the class labels (DrawRect) before the diagram draws them again.
+        DrawRect = m_ClassLabel
 
         'Annotation Tools for the XY Diagram
         For I = 1 To 4
@@ -366,6 +368,8 @@ theerror:
         DoingDraw = False
         SymbolSize = SymbSize1
         SymbolSolid11 = SymbolSolid
+        ' Points start visible, as in the other graph windows (Options > Points Visible).
+        PointerVis = True
         LotsOfLines = LinePlot
         SymbNum = 1
         DataFont = New System.Drawing.Font("Minsymbol", 12, FontStyle.Regular, GraphicsUnit.Pixel)

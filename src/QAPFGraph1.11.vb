@@ -108,10 +108,14 @@ OuterError1:
         Dim i As Integer
         Dim Size1 As Short
         On Error GoTo OuterError1
+        ' The window's settings (Diagram Color, symbol options, Show Grid, title colour) under the
+        ' names InitXY, PlotQAPF, the field routines and InitClassLabel read.
+        TickColorQAPFGraph11 = ColorTranslator.FromOle(DefaultColor) : scolor = TickColorQAPFGraph11
+        ftheme = TickColorQAPFGraph11 : lcolor = TickColorQAPFGraph11 : TitleFontColorQAPFGraph1 = GraphTitleColor
+        PointSizeQAPFGraph1 = SymbolSize : mShowPointsQAPFGraph1 = SymbolSolid11 : ShowGridQAPFGraph11 = ShowGrid
 
         DrawLine1.EnableDraw = False
-        ' Rectangle tools 1 to 30 are switched off, so DrawRect must have at least 31 elements, or
-        ' the error exits InitXY early.
+        ' Rectangle tools 1 to 30 (the class labels) are switched off.
         For i = 1 To 30
             CType(DrawRect(i), Steema.TeeChart.Tools.Tool).Active = False
         Next i

@@ -464,12 +464,12 @@ Err_Handler:
     Private Sub ToolStripMenuItem17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem17.Click
         If ToolStripMenuItem17.Checked = True Then
             ToolStripMenuItem17.Checked = False
-            DisplayAxes1 = False
+            DisplayAxesLabels = False
             ' Axes and their labels are always switched together.
             DisplayAxesLabels1 = False
         Else
             ToolStripMenuItem17.Checked = True
-            DisplayAxes1 = True
+            DisplayAxesLabels = True
             DisplayAxesLabels1 = True
         End If
 

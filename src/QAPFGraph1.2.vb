@@ -196,6 +196,9 @@ ErrHandler:
         Next
         ' PlotQAPF loops over exactly this many entries.
         TotSamp1 = SPoints
+        ' Symbol styles (Symbol, set by ConvertSymbol) and sample labels for the pointer and mark
+        ' handlers; Convert1 keeps every sample at its index.
+        mMaxItemsQAPFGraph1 = TotSamp1 : mColors = Symbol : mLabels = SampleLabel
         Exit Sub
 
 

@@ -394,7 +394,8 @@ Show:
 
 
     Public Sub GetGraphType()
-
+        ' The redraw after InitXY: InitXY clears the chart header, which holds this window's title.
+        Call PlotTitle()
     End Sub
 
     Public Sub ConvertSymbol(ByRef i As Integer)

@@ -311,6 +311,8 @@ Quit:
 
         CallingOutPar = False
         Call InitAnnotCallout()
+        ' The data information callout (arrowmouse) is the label that 3D Chart and a click hide.
+        classnamelabel = mAnnCall
 
         ' NoLabels = 0 turns point marks on. BadVariable2 below mirrors this as -1 (True) or 0.
         If NoLabels = 0 Then
@@ -345,6 +347,8 @@ Quit:
         DisplayFieldLines = Fieldlines1
         ' OLE colour integers are converted to .NET colours.
         TernColour1 = System.Drawing.ColorTranslator.FromOle(DefaultColor)
+        ' Line and ellipse drawing start in the diagram colour, as box drawing does.
+        PaintColor = TernColour1
         ' -1 is True in VB, so tick marks always start on and their menu item starts checked.
         Tickmarks1 = -1
         TickmarksOn = Tickmarks1

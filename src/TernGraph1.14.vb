@@ -69,6 +69,8 @@ Partial Public Class TernGraph1
         ' was added with, so point i-1 stays paired with sample i-1 and its colour.
         Points1.XValues.Order = Steema.TeeChart.Styles.ValueListOrder.None
         Points1.YValues.Order = Steema.TeeChart.Styles.ValueListOrder.None
+        ' Points1_GetPointerStyle reads the symbol codes ConvertSymbol puts in ShapeArray.
+        ppType = ShapeArray : LPt = VAM - 1
         For i = 1 To VAM
             ConvertSymbol(i - 1)
             '''Find center

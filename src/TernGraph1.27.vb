@@ -104,7 +104,7 @@ Partial Public Class TernGraph1
             UndoDrawToolStripMenuItem.Enabled = True
             UndoDrawToolStripMenuItem.Enabled = True
         End If
-        If SymbolDrawn = True Then
+        If SelectSymbol = True Then
             LastUndoText = LastUndoText + 1
             ReDim Preserve UndoText(LastUndoText)
             UndoText(LastUndoText) = "UndoText"
@@ -177,7 +177,7 @@ Partial Public Class TernGraph1
             UndoDrawToolStripMenuItem.Enabled = True
         End If
         ' Both one-shot modes end after this click, whether or not either was set.
-        SymbolDrawn = False
+        SelectSymbol = False
         drawLineTool = False
         If DrawingObject = True Then
             LastUndoText = LastUndoText + 1

@@ -84,6 +84,7 @@ Partial Public Class TernGraph1
             YCor(j - 1) = YCor(j)
             YCor2(j - 1) = YCor2(j)
             Min3D(j - 1) = Min3D(j)
+            Min4D(j - 1) = Min4D(j)
             StrColor(j - 1) = StrColor(j)
             NaOK(j - 1) = NaOK(j)
             XValD(j - 1) = XValD(j)

@@ -262,7 +262,7 @@ Pearce1984YNbEndIf:
             End With
 
 
-            ' The dash style is set on DrawLine2's shared pen, not on the item below.
+            ' Dash is set only for the next segment; Solid is restored right after it.
             DrawLine2.Pen.Style = System.Drawing.Drawing2D.DashStyle.Dash
             StartX = 3
             EndX = 100
@@ -273,6 +273,7 @@ Pearce1984YNbEndIf:
                 .EndPos = New Steema.TeeChart.Drawing.PointDouble(EndX, EndY)
                 DrawLine2.EnableDraw = False
             End With
+            DrawLine2.Pen.Style = System.Drawing.Drawing2D.DashStyle.Solid
 
         End If
 

@@ -761,6 +761,19 @@ Namespace Steema.TeeChart.Styles
             Return sum
         End Function
 
+        ' Stacked bars of different stack groups stand side by side: this series' slot and the slot count.
+        Private Sub GroupSlot(ByRef slot As Integer, ByRef slots As Integer)
+            Dim groups As New List(Of Integer)
+            If multi = MultiBars.Stacked AndAlso Chart IsNot Nothing Then
+                For Each s In Chart.SeriesList
+                    Dim b As CustomBar = TryCast(s, CustomBar)
+                    If b IsNot Nothing AndAlso b.Active AndAlso b.multi = MultiBars.Stacked AndAlso Not groups.Contains(b.StackGroup) Then groups.Add(b.StackGroup)
+                Next
+            End If
+            slots = Math.Max(1, groups.Count)
+            slot = Math.Max(0, groups.IndexOf(StackGroup))
+        End Sub
+
         ' Smallest gap between neighbouring X values (1 when there is none).
         Private Function XSpacing() As Double
             Dim xs As New List(Of Double)(XValues.Data)
@@ -802,10 +815,14 @@ Namespace Steema.TeeChart.Styles
             Dim h As Axis = GetHorizAxis, v As Axis = GetVertAxis
             Dim w As Double = Math.Abs(h.ToPixelD(XSpacing()) - h.ToPixelD(0)) * BarWidthPercent / 100
             w = Math.Max(1, w)
+            Dim slot, slots As Integer
+            GroupSlot(slot, slots)
+            Dim shift As Double = -w / 2 + (slot + 0.5) * w / slots
+            w = Math.Max(1, w / slots)
             For i As Integer = 0 To Count - 1
                 If IsNull(i) Then barRects.Add(GDI.RectangleF.Empty) : Continue For
                 Dim baseValue As Double = StackBase(i)
-                Dim x As Double = h.ToPixelD(XValues(i))
+                Dim x As Double = h.ToPixelD(XValues(i)) + shift
                 Dim y0 As Double = v.ToPixelD(baseValue), y1 As Double = v.ToPixelD(baseValue + YValues(i))
                 Dim r As New GDI.RectangleF(CSng(x - w / 2), CSng(Math.Min(y0, y1)), CSng(w), CSng(Math.Abs(y1 - y0)))
                 barRects.Add(r)
@@ -836,7 +853,9 @@ Namespace Steema.TeeChart.Styles
         End Function
 
         Friend Overrides Sub MarkAnchor(i As Integer, ByRef p As GDI.PointF, ByRef angle As Double)
-            p = New GDI.PointF(CSng(GetHorizAxis.ToPixelD(XValues(i))), CSng(GetVertAxis.ToPixelD(StackBase(i) + YValues(i))))
+            Dim r As GDI.RectangleF = If(i < barRects.Count, barRects(i), GDI.RectangleF.Empty)
+            Dim x As Double = If(r.IsEmpty, GetHorizAxis.ToPixelD(XValues(i)), r.X + r.Width / 2)
+            p = New GDI.PointF(CSng(x), CSng(GetVertAxis.ToPixelD(StackBase(i) + YValues(i))))
             angle = If(YValues(i) < 0, Math.PI / 2, -Math.PI / 2)
         End Sub
     End Class
