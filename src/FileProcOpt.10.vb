@@ -184,8 +184,8 @@ MinerError:
 #End Region
 
 	Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
-		' Hide does not raise Closing, so the batch reset here repeats the one in
-		' FileProcOpt_Closing.
+		' The batch reset here is the same as the one in FileProcOpt_Closing, which Close
+		' raises as well.
 		UsefromForm = False
 		UsefromForm = False
 		NormCalc1 = False
@@ -195,7 +195,7 @@ MinerError:
 		Cancel1 = 0
 		NumProcFiles = 0
 		CalcFromFile1 = False
-		Me.Hide()
+		Me.Close()
 	End Sub
 
 	Private Sub RadioButton6_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton6.CheckedChanged

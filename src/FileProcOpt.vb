@@ -389,13 +389,13 @@ MsgErr:
     End Sub
 
     ''' <summary>
-    ''' Clears the shared flags so the next use of the options starts fresh. Hide keeps this
-    ''' instance and its text boxes for reuse.
+    ''' Clears the shared flags so the next use of the options starts fresh. Closing the dialog keeps
+    ''' this instance and its text boxes for reuse.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         UsefromForm = False : NormCalc1 = False : UseFeR = False : CalcFr = 0 : IgnoreMafics = False
         Cancel1 = 0 : NumProcFiles = 0 : Calcfromfile1 = False
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Dialog that picks a classification scheme for file processing. It hides instead of closing, and
-''' the caller reads the results from shared variables.
+''' Dialog that picks a classification scheme for file processing. It closes (the instance stays for
+''' the next ShowDialog, which loads it again), and the caller reads the results from shared variables.
 ''' </summary>
 Public Class ModalFileProc
 
@@ -25,6 +25,7 @@ Public Class ModalFileProc
         Cancel1 = 0
 
         'populate combo
+        ComboBox1.Items.Clear()
         ComboBox1.Items.Add("**Plutonic**")
         ' Entries starting with "**" are group headings, not schemes. OK rejects them, and index 0
         ' is a heading, so the user must pick a scheme.
@@ -46,7 +47,7 @@ Public Class ModalFileProc
 
         'filename
         If Usebatchfiles = False Then
-            TextBox1.Text = Filename1
+            TextBox1.Text = CalcFilename1
         Else  'for batch files, point to the EntireInputFolder
             TextBox1.Text = CalcFolder1
         End If
@@ -66,14 +67,14 @@ Public Class ModalFileProc
         ' Set only after a valid scheme is chosen.
         Calcfromfile1 = True
 
-        Me.Hide()
+        Me.Close()
 
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         Cancel1 = -1
-        Me.Hide()
+        Me.Close()
 
     End Sub
 

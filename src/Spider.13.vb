@@ -238,10 +238,10 @@ EndCheckList:
 
         GetPapsize5()
 
-        ' Turns the current pixel size back into centimetres so the dialog opens with the size now
-        ' in use. GetPapsize5 runs first so the DPI values are fresh.
-        Xplotsize = gintPSXpix / ScreenXDPI * 2.54
-        Yplotsize = gintPSYpix / ScreenYDPI * 2.54
+        ' Turns the chart's pixel size into centimetres so the dialog opens with the size now in
+        ' use. GetPapsize5 runs first so the DPI values are fresh.
+        Xplotsize = TChart1.Width / ScreenXDPI * 2.54
+        Yplotsize = TChart1.Height / ScreenYDPI * 2.54
 
         ResizePlot1.ShowDialog()
         ' The flag is cleared on cancel so the next dialog does not start out cancelled. On

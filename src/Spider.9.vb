@@ -49,6 +49,8 @@ Partial Public Class Spider
 	''' never differ after this runs.
 	''' </summary>
 	Public Sub SetChartFonts()
+        ' The window's label colour (Edit > Diagram Color...).
+        clr2 = LabelColor
         Points1.Chart.Axes.Bottom.Labels.Font.Name = AxesFont1
         Points1.Chart.Axes.Right.Labels.Font.Name = AxesFont1
         Points1.Chart.Axes.Left.Labels.Font.Name = AxesFont1

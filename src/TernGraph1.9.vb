@@ -237,7 +237,7 @@ Partial Public Class TernGraph1
 
                 Case "AFM"
                     YCor(j) = Val(DataB(9, j))              'FeO
-                    Min3D(j) = Val(DataB(6, j))
+                    YCor2(j) = Val(DataB(14, j)) + Val(DataB(13, j)) : Min3D(j) = Val(DataB(11, j))   'A and M, as plotted below
                     Min4D(j) = Val(DataB(8, j))             'Fe2O3
                     YCor(j) = Min4D(j) + YCor(j)            'FeOt
                     If YCor(j) > 0 And YCor2(j) > 0 And Min3D(j) > 0 Then
