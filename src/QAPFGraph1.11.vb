@@ -109,9 +109,10 @@ OuterError1:
         Dim Size1 As Short
         On Error GoTo OuterError1
         ' The window's settings (Diagram Color, symbol options, Show Grid, title colour) under the
-        ' names InitXY, PlotQAPF, the field routines and InitClassLabel read.
+        ' names InitXY, PlotQAPF, the field routines, InitClassLabel and PlotTemplate read.
         TickColorQAPFGraph11 = ColorTranslator.FromOle(DefaultColor) : scolor = TickColorQAPFGraph11
         ftheme = TickColorQAPFGraph11 : lcolor = TickColorQAPFGraph11 : TitleFontColorQAPFGraph1 = GraphTitleColor
+        ChartLabelColor1 = TickColorQAPFGraph11
         PointSizeQAPFGraph1 = SymbolSize : mShowPointsQAPFGraph1 = SymbolSolid11 : ShowGridQAPFGraph11 = ShowGrid
 
         DrawLine1.EnableDraw = False

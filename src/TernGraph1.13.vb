@@ -48,6 +48,7 @@ Partial Public Class TernGraph1
         ' The window's settings (menus, symbol options) under the names InitXY and PlotTicks read.
         AxesTextColor = TernColour1 : PointerSize = SymbSize : ShowLegendPoints = SymbolS
         ShowScales = TickmarksOn : ShowAxesText = DisplayAxesLabels : BordColor = TernColour1
+        TemplateColor = TernColour1
         TChart1.Draw()
         DrawLine1.EnableDraw = False
 

@@ -617,7 +617,7 @@ Namespace Steema.TeeChart.Styles
         End Function
 
         Friend Overrides Sub DrawSeries(g As GDI.Graphics)
-            If LinePen.Visible AndAlso Count > 1 Then
+            If LinePen.Visible AndAlso Count > 1 AndAlso Not TypeOf Me Is Points Then ' a Points series joins no points
                 Dim run As New List(Of GDI.PointF)
                 For i As Integer = 0 To Count
                     If i < Count AndAlso Not IsNull(i) Then
@@ -666,7 +666,7 @@ Namespace Steema.TeeChart.Styles
                 Next
             End If
             Dim cl As Custom = TryCast(Me, Custom)
-            If LinePen.Visible AndAlso (cl Is Nothing OrElse cl.ClickableLine) Then
+            If LinePen.Visible AndAlso Not TypeOf Me Is Points AndAlso (cl Is Nothing OrElse cl.ClickableLine) Then
                 For i As Integer = 1 To Count - 1
                     If IsNull(i) OrElse IsNull(i - 1) Then Continue For
                     Dim a As GDI.PointF = PointAt(i - 1), b As GDI.PointF = PointAt(i)
