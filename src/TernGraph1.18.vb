@@ -6,13 +6,13 @@ Partial Public Class TernGraph1
     ''' <summary>
     ''' Chart-value positions of the labels, indexed 1 to RecNoTri1; slot 0 is never written here.
     ''' </summary>
-    Private AvailPntYTri(), AvailPntXTri() As Single
+    Private AvailPntYTri(40), AvailPntXTri(40) As Single
     Private RecNoTri1 As Integer
     ''' <summary>
     ''' Screen-pixel positions of the same labels, using the same indexes as AvailPntXTri and
     ''' AvailPntYTri.
     ''' </summary>
-    Private AvailPntXTri1(), AvailPntYTri1() As Single
+    Private AvailPntXTri1(40), AvailPntYTri1(40) As Single
     ''' <summary>
     ''' Draws the boundary lines only when Jensen_Check is set, always fills the 12-row legend, and
     ''' places the letter labels only when Jensen_E is set.

@@ -5,9 +5,9 @@ Partial Public Class TernGraph1
 
     Dim linecolor1 As Color
     Dim points, tern As Boolean
-    Dim LblXPix1(), LblYPix1() As Single
+    Dim LblXPix1(40), LblYPix1(40) As Single
     Dim num_data As Integer
-    Dim LblXBase1(), LblYBase1() As Single
+    Dim LblXBase1(40), LblYBase1(40) As Single
 
     Sub PlagPxOlGabbroic()
         Dim pwidth As Single

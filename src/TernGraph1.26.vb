@@ -37,8 +37,8 @@ Partial Public Class TernGraph1
     ''' These arrays are read at indices 1 to 12 by the class labels, so they must hold at least 13
     ''' elements.
     ''' </summary>
-    Private x_pix(), y_pix() As Single
-    Private x_val(), y_val() As Single
+    Private x_pix(40), y_pix(40) As Single
+    Private x_val(40), y_val(40) As Single
     Private countclass As Integer
 
     Dim mouseclickflag As Boolean
