@@ -36,4 +36,29 @@ Public Module TestSupport
     Public Function ActiveGrid() As FlexCell.Grid
         Return CType(MainWindow.ActiveMdiChild, Main1).Grid1
     End Function
+
+    ' A sheet with the headings of columns 1-93 and one row per sample: a name, then pairs of
+    ' column and value (other columns blank). Rb is column 38, Sr 40, Ba 41, K2O 14, La 71, Th 74.
+    Public Sub RockSheet(ParamArray samples()() As Object)
+        Dim lines As New List(Of String)
+        Dim heads As New List(Of String) From {"Sample #", "Rockname", "Symbol", "Color"}
+        For c As Integer = 5 To 93
+            heads.Add("C" & c)
+        Next
+        lines.Add(String.Join(vbTab, heads))
+        For Each s In samples
+            Dim cells(92) As String
+            cells(0) = CStr(s(0)) : cells(1) = "rock " & CStr(s(0)) : cells(2) = "1" : cells(3) = "3"
+            For k As Integer = 1 To s.Length - 1 Step 2
+                cells(CInt(s(k)) - 1) = CStr(s(k + 1))
+            Next
+            lines.Add(String.Join(vbTab, cells))
+        Next
+        SheetWith(lines.ToArray())
+    End Sub
+
+    ' One sample for RockSheet: its name, then column, value, column, value, ...
+    Public Function Sample(ParamArray values() As Object) As Object()
+        Return values
+    End Function
 End Module

@@ -13,30 +13,6 @@ Public Class XYPlotTests
         Fieldlines1 = -1 : DefaultColor = 0
     End Sub
 
-    ' A sheet with the headings of columns 1-93 and one row per sample: a name, then pairs of
-    ' column and value (other columns blank).
-    Private Shared Sub RockSheet(ParamArray samples()() As Object)
-        Dim lines As New List(Of String)
-        Dim heads As New List(Of String) From {"Sample #", "Rockname", "Symbol", "Color"}
-        For c As Integer = 5 To 93
-            heads.Add("C" & c)
-        Next
-        lines.Add(String.Join(vbTab, heads))
-        For Each s In samples
-            Dim cells(92) As String
-            cells(0) = CStr(s(0)) : cells(1) = "rock " & CStr(s(0)) : cells(2) = "1" : cells(3) = "3"
-            For k As Integer = 1 To s.Length - 1 Step 2
-                cells(CInt(s(k)) - 1) = CStr(s(k + 1))
-            Next
-            lines.Add(String.Join(vbTab, cells))
-        Next
-        SheetWith(lines.ToArray())
-    End Sub
-
-    Private Shared Function Sample(ParamArray values() As Object) As Object()
-        Return values
-    End Function
-
     ' Picks the diagram in the dialog the menu item opens and presses Plot; returns the new window.
     Private Shared Function Plot(item As ToolStripMenuItem, diagram As String) As XYGraph1
         Dim before As Integer = ArrayCount3
