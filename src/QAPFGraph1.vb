@@ -168,6 +168,9 @@ Partial Public Class QAPFGraph1
 #End Region
 
 #Region "SharedFields"
+    ' This window's number among the QAPF windows (the sheet counter Module1.ArrayCount stays apart).
+    Private ArrayCount As Integer
+    
     Private ftheme As Color
     Private LabelsOn As Boolean
     Private PSSFormat1 As Boolean

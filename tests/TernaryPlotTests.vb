@@ -126,6 +126,19 @@ Public Class TernaryPlotTests
         w.Hide()
     End Sub
 
+    ' A QAPF window keeps its own number: the sheets' counter and their states are left alone, so
+    ' the next new sheet gets a number of its own and every sheet can still be closed.
+    <Fact>
+    Public Sub AQAPFWindowLeavesTheSheetCounterAlone()
+        NewSheet() : NewSheet()
+        Dim sheets As Integer = ArrayCount
+        Dim w = Diamond("QAPF-Plutonic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"))
+        w.Hide()
+        NewSheet()
+        Assert.Equal(sheets + 2, ArrayCount)
+        Assert.Equal(sheets + 2, UBound(FState))
+    End Sub
+
     <Fact>
     Public Sub TernaryOptPlotsATernaryOrADiamondFromTheChosenColumns()
         SheetWith(Qapf, Row("S1", "30", "35", "35", "0"), Row("S2", "0", "60", "20", "20"))
