@@ -75,25 +75,9 @@ Public Class BarPieLinePlotTests
         Return PieChart(Arraycount6)
     End Function
 
-    Private Shared Function Values(s As Steema.TeeChart.Styles.Series) As Double()
-        Dim list As New List(Of Double)
-        For i As Integer = 0 To s.Count - 1
-            list.Add(Math.Round(s.YValues(i), 3))
-        Next
-        Return list.ToArray()
-    End Function
-
     Private Shared Function SheetTitle() As String
         Return MainWindow.ActiveMdiChild.Text
     End Function
-
-    ' A press, two moves and a release on the chart, as the mouse gives them.
-    Private Shared Sub Drag(chart As Steema.TeeChart.TChart, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        For Each stepArgs In {("Down", x1, y1), ("Move", (x1 + x2) \ 2, (y1 + y2) \ 2), ("Move", x2, y2), ("Up", x2, y2)}
-            GetType(Control).GetMethod("OnMouse" & stepArgs.Item1, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, stepArgs.Item2, stepArgs.Item3, 0)})
-        Next
-    End Sub
 
     ' The toolbar's find box: a sample number and Enter.
     Private Shared Sub Find(box As ToolStripTextBox, sample As String)
@@ -101,17 +85,6 @@ Public Class BarPieLinePlotTests
         GetType(ToolStripControlHost).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
             Invoke(box, {New KeyPressEventArgs(ChrW(13))})
     End Sub
-
-    Private Shared Function Tools(chart As Steema.TeeChart.TChart) As List(Of Steema.TeeChart.Tools.Tool)
-        Dim list As New List(Of Steema.TeeChart.Tools.Tool)
-        Try
-            Do
-                list.Add(chart.Tools(list.Count))
-            Loop
-        Catch ex As ArgumentOutOfRangeException
-        End Try
-        Return list
-    End Function
 
     ' A window's private handler, run as the chart would run it.
     Private Shared Sub Raise(w As Form, handler As String, ParamArray args() As Object)

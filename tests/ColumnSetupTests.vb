@@ -41,14 +41,6 @@ Public Class ColumnSetupTests
         Return list.ToArray()
     End Function
 
-    Private Shared Function Values(s As Steema.TeeChart.Styles.Series, Optional y As Boolean = True) As Double()
-        Dim list As New List(Of Double)
-        For i As Integer = 0 To s.Count - 1
-            list.Add(Math.Round(If(y, s.YValues(i), s.XValues(i)), 3))
-        Next
-        Return list.ToArray()
-    End Function
-
     Private Shared Function XYPlotOfDefinedColumns() As XYGraph1
         MainWindow.XYPlotToolStripMenuItem.PerformClick()
         Dim dialog = ZaldeTo.My.MyProject.Forms.XYOpt

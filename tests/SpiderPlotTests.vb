@@ -40,18 +40,6 @@ Public Class SpiderPlotTests
         Return list
     End Function
 
-    Private Shared Sub Mouse(w As Spider, what As String, x As Integer, y As Integer)
-        Dim m = GetType(Control).GetMethod("OnMouse" & what, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        m.Invoke(w.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-    End Sub
-
-    Private Shared Sub Drag(w As Spider, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        Mouse(w, "Down", x1, y1)
-        Mouse(w, "Move", (x1 + x2) \ 2, (y1 + y2) \ 2)
-        Mouse(w, "Move", x2, y2)
-        Mouse(w, "Up", x2, y2)
-    End Sub
-
     <Fact>
     Public Sub SpiderPlotDividesEachSampleByMorbOnALogAxis()
         ' Sr 240 / 120 = 2; K = K2O 1.0 * 0.83016 * 10000 = 8301.6 ppm / 1245 = 6.668; Rb 10 / 2 = 5.
@@ -128,11 +116,11 @@ Public Class SpiderPlotTests
         Dim w = Plot(0, "Sr", "Rb")
         ' Edit > Box Draw, a drag draws a box; Edit > Ellipse Draw another; Undo Draw removes the last.
         w.BoxDraToolStripMenuItem.PerformClick()
-        Drag(w, 100, 100, 160, 150)
+        Drag(w.TChart1, 100, 100, 160, 150)
         Assert.Equal(1, w.DrawLine1.Lines.Count)
         Assert.Equal(Steema.TeeChart.Tools.DrawLineStyle.Rectangle, w.DrawLine1.Style)
         w.ToolStripMenuItem3.PerformClick()
-        Drag(w, 200, 120, 260, 170)
+        Drag(w.TChart1, 200, 120, 260, 170)
         Assert.Equal(2, w.DrawLine1.Lines.Count)
         Assert.True(w.UndoDrawToolStripMenuItem.Enabled)
         w.UndoDrawToolStripMenuItem.PerformClick()
@@ -140,7 +128,7 @@ Public Class SpiderPlotTests
         Assert.False(w.UndoDrawToolStripMenuItem.Enabled)
         ' Edit > Line Draw, then Undo Draw removes that line.
         w.LineDrawToolStripMenuItem.PerformClick()
-        Drag(w, 120, 200, 220, 240)
+        Drag(w.TChart1, 120, 200, 220, 240)
         Assert.Equal(2, w.DrawLine1.Lines.Count)
         w.UndoDrawToolStripMenuItem.PerformClick()
         Assert.Equal(1, w.DrawLine1.Lines.Count)
@@ -224,8 +212,8 @@ Public Class SpiderPlotTests
         w.ToolStripMenuItem10.PerformClick()         ' Options > Data Information Display
         Assert.True(w.ToolStripMenuItem10.Checked)
         ' Point 3 (index 2) is TR-2's Sr.
-        Mouse(w, "Down", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
-        Mouse(w, "Up", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
+        Mouse(w.TChart1, "Down", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
+        Mouse(w.TChart1, "Up", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
         Dim texts As New List(Of String)
         Try
             Do

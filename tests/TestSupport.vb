@@ -61,4 +61,39 @@ Public Module TestSupport
     Public Function Sample(ParamArray values() As Object) As Object()
         Return values
     End Function
+
+    ' A series' values, rounded to 3 places: Y, or X when y is False.
+    Public Function Values(s As Steema.TeeChart.Styles.Series, Optional y As Boolean = True) As Double()
+        Dim list As New List(Of Double)
+        For i As Integer = 0 To s.Count - 1
+            list.Add(Math.Round(If(y, s.YValues(i), s.XValues(i)), 3))
+        Next
+        Return list.ToArray()
+    End Function
+
+    ' The chart's tools, in order.
+    Public Function Tools(chart As Steema.TeeChart.TChart) As List(Of Steema.TeeChart.Tools.Tool)
+        Dim list As New List(Of Steema.TeeChart.Tools.Tool)
+        Try
+            Do
+                list.Add(chart.Tools(list.Count))
+            Loop
+        Catch ex As ArgumentOutOfRangeException
+        End Try
+        Return list
+    End Function
+
+    ' One mouse event on the chart ("Down", "Move" or "Up"), as the mouse gives it.
+    Public Sub Mouse(chart As Steema.TeeChart.TChart, what As String, x As Integer, y As Integer)
+        GetType(Control).GetMethod("OnMouse" & what, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
+            Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    End Sub
+
+    ' A press, two moves and a release on the chart.
+    Public Sub Drag(chart As Steema.TeeChart.TChart, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
+        Mouse(chart, "Down", x1, y1)
+        Mouse(chart, "Move", (x1 + x2) \ 2, (y1 + y2) \ 2)
+        Mouse(chart, "Move", x2, y2)
+        Mouse(chart, "Up", x2, y2)
+    End Sub
 End Module

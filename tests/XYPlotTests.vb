@@ -36,20 +36,9 @@ Public Class XYPlotTests
         Return list
     End Function
 
-    Private Shared Function Tools(w As XYGraph1) As List(Of Steema.TeeChart.Tools.Tool)
-        Dim list As New List(Of Steema.TeeChart.Tools.Tool)
-        Try
-            Do
-                list.Add(w.TChart1.Tools(list.Count))
-            Loop
-        Catch ex As ArgumentOutOfRangeException
-        End Try
-        Return list
-    End Function
-
     ' Texts of the labels (rectangle tools) showing on the chart.
     Private Shared Function Labels(w As XYGraph1) As List(Of String)
-        Return Tools(w).OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToList()
+        Return Tools(w.TChart1).OfType(Of Steema.TeeChart.Tools.RectangleTool)().Where(Function(t) t.Active).Select(Function(t) t.Text).ToList()
     End Function
 
     Private Shared Function HasSegment(w As XYGraph1, x1 As Double, y1 As Double, x2 As Double, y2 As Double) As Boolean
@@ -60,18 +49,6 @@ Public Class XYPlotTests
         Next
         Return False
     End Function
-
-    Private Shared Sub Mouse(w As XYGraph1, what As String, x As Integer, y As Integer)
-        Dim m = GetType(Control).GetMethod("OnMouse" & what, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        m.Invoke(w.TChart1, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
-    End Sub
-
-    Private Shared Sub Drag(w As XYGraph1, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
-        Mouse(w, "Down", x1, y1)
-        Mouse(w, "Move", (x1 + x2) \ 2, (y1 + y2) \ 2)
-        Mouse(w, "Move", x2, y2)
-        Mouse(w, "Up", x2, y2)
-    End Sub
 
     Private Shared Function LineSheetPlot() As XYGraph1
         SheetWith("Sample #" & vbTab & "Rockname" & vbTab & "Symbol" & vbTab & "Color" & vbTab & "X" & vbTab & "Y",
@@ -223,7 +200,7 @@ Public Class XYPlotTests
         w.Show()
         ' Edit > Box Draw, then a drag on the chart draws a box; Edit > Undo Draw removes it.
         w.BoxDraToolStripMenuItem.PerformClick()
-        Drag(w, 100, 100, 160, 150)
+        Drag(w.TChart1, 100, 100, 160, 150)
         Assert.Equal(1, w.DrawLine1.Lines.Count)
         Assert.Equal(Steema.TeeChart.Tools.DrawLineStyle.Rectangle, w.DrawLine1.Style)
         Assert.True(w.UndoDrawToolStripMenuItem.Enabled)
@@ -231,7 +208,7 @@ Public Class XYPlotTests
         Assert.Equal(0, w.DrawLine1.Lines.Count)
         ' Edit > Line Draw in the colour the drawing pen holds (black).
         w.LineDrawToolStripMenuItem.PerformClick()
-        Drag(w, 120, 200, 220, 240)
+        Drag(w.TChart1, 120, 200, 220, 240)
         Assert.Equal(1, w.DrawLine1.Lines.Count)
         Assert.Equal(System.Drawing.Color.Black.ToArgb(), w.DrawLine1.Pen.Color.ToArgb())
         ' The symbol chooser (Edit > Symbol...) hands on its glyph and font.
@@ -354,8 +331,8 @@ Public Class XYPlotTests
         Assert.Equal(System.Drawing.Color.Red.ToArgb(), w.Points1.Item(1).Color.ToArgb())
         ' Options > Data Information Display, then a click on point 3 shows its sample.
         w.ToolStripMenuItem13.PerformClick()
-        Mouse(w, "Down", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
-        Dim callout = Tools(w).OfType(Of Steema.TeeChart.Tools.Annotation)().Where(Function(a) a.Active).Select(Function(a) a.Text).ToList()
+        Mouse(w.TChart1, "Down", w.Points1.CalcXPos(2), w.Points1.CalcYPos(2))
+        Dim callout = Tools(w.TChart1).OfType(Of Steema.TeeChart.Tools.Annotation)().Where(Function(a) a.Active).Select(Function(a) a.Text).ToList()
         Assert.Contains(callout, Function(t) t.Contains("Sample #: S3") And t.Contains("Point: 3"))
         ' Options > LMS Curve Fit: degree 1 through y = 2x + 1.
         Assert.True(w.ToolStripMenuItem12.Enabled)
