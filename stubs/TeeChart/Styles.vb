@@ -616,8 +616,15 @@ Namespace Steema.TeeChart.Styles
             Return New GDI.PointF(CSng(GetHorizAxis.ToPixelD(XValues(i))), CSng(GetVertAxis.ToPixelD(YValues(i))))
         End Function
 
+        ' Whether the line pen joins the points in order (a Points series never does).
+        Protected Overridable ReadOnly Property JoinsPoints As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
         Friend Overrides Sub DrawSeries(g As GDI.Graphics)
-            If LinePen.Visible AndAlso Count > 1 AndAlso Not TypeOf Me Is Points Then ' a Points series joins no points
+            If LinePen.Visible AndAlso Count > 1 AndAlso JoinsPoints Then
                 Dim run As New List(Of GDI.PointF)
                 For i As Integer = 0 To Count
                     If i < Count AndAlso Not IsNull(i) Then
@@ -666,7 +673,7 @@ Namespace Steema.TeeChart.Styles
                 Next
             End If
             Dim cl As Custom = TryCast(Me, Custom)
-            If LinePen.Visible AndAlso Not TypeOf Me Is Points AndAlso (cl Is Nothing OrElse cl.ClickableLine) Then
+            If LinePen.Visible AndAlso JoinsPoints AndAlso (cl Is Nothing OrElse cl.ClickableLine) Then
                 For i As Integer = 1 To Count - 1
                     If IsNull(i) OrElse IsNull(i - 1) Then Continue For
                     Dim a As GDI.PointF = PointAt(i - 1), b As GDI.PointF = PointAt(i)
@@ -718,6 +725,12 @@ Namespace Steema.TeeChart.Styles
         Public Sub New()
             LinePen.Visible = False
         End Sub
+
+        Protected Overrides ReadOnly Property JoinsPoints As Boolean
+            Get
+                Return False
+            End Get
+        End Property
     End Class
 
     Public Class CustomBar
