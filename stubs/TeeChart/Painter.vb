@@ -24,8 +24,8 @@ Namespace Steema.TeeChart
             Return CType(ToolList.Find(Function(t) t.Active AndAlso TypeOf t Is Tools.LegendScrollBar), Tools.LegendScrollBar)
         End Function
 
-        Private Function PieMode() As Boolean
-            Return SeriesList.Exists(Function(s) s.Active AndAlso TypeOf s Is Styles.Pie)
+        Friend Function PieMode() As Boolean
+            Return SeriesList.Exists(Function(s) s.Active AndAlso Not s.UsesAxes)
         End Function
 
         ' What the layout depends on; the layout is made again when this changes.

@@ -214,7 +214,7 @@ Namespace Steema.TeeChart.Styles
             End Select
             If pts IsNot Nothing Then
                 If Brush.Visible Then
-                    Using b As New GDI.SolidBrush(Gfx.Fade(color, Brush.Transparency))
+                    Using b = Brush.MakeBrush(color)
                         g.FillPolygon(b, pts)
                     End Using
                 End If
@@ -488,8 +488,15 @@ Namespace Steema.TeeChart.Styles
             Repaint()
         End Sub
 
+        ' Whether the series stands on the axes (a circular series does not).
+        Friend Overridable ReadOnly Property UsesAxes As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
         Friend Function UsesAxis(a As Axis) As Boolean
-            If TypeOf Me Is Pie Then Return False
+            If Not UsesAxes Then Return False
             Select Case a.Kind
                 Case AxisKind.Bottom, AxisKind.Left : Return True
                 Case AxisKind.Top : Return HorizAxis = HorizontalAxis.Both
@@ -501,7 +508,7 @@ Namespace Steema.TeeChart.Styles
         Friend Function IsNull(i As Integer) As Boolean
             If Double.IsNaN(XValues.Data(i)) OrElse Double.IsNaN(YValues.Data(i)) Then Return True
             ' A value of 0 or less has no place on a logarithmic axis: the point is not drawn.
-            Return owner IsNot Nothing AndAlso Not TypeOf Me Is Pie AndAlso ((XValues.Data(i) <= 0 AndAlso GetHorizAxis.Logarithmic) _
+            Return owner IsNot Nothing AndAlso UsesAxes AndAlso ((XValues.Data(i) <= 0 AndAlso GetHorizAxis.Logarithmic) _
                 OrElse (YValues.Data(i) <= 0 AndAlso GetVertAxis.Logarithmic))
         End Function
 
@@ -623,6 +630,13 @@ Namespace Steema.TeeChart.Styles
             End Get
         End Property
 
+        ' Whether a click on the joining line counts as a click on the series.
+        Protected Overridable ReadOnly Property HitsLine As Boolean
+            Get
+                Return JoinsPoints
+            End Get
+        End Property
+
         Friend Overrides Sub DrawSeries(g As GDI.Graphics)
             If LinePen.Visible AndAlso Count > 1 AndAlso JoinsPoints Then
                 Dim run As New List(Of GDI.PointF)
@@ -672,8 +686,7 @@ Namespace Steema.TeeChart.Styles
                     End If
                 Next
             End If
-            Dim cl As Custom = TryCast(Me, Custom)
-            If LinePen.Visible AndAlso JoinsPoints AndAlso (cl Is Nothing OrElse cl.ClickableLine) Then
+            If LinePen.Visible AndAlso HitsLine Then
                 For i As Integer = 1 To Count - 1
                     If IsNull(i) OrElse IsNull(i - 1) Then Continue For
                     Dim a As GDI.PointF = PointAt(i - 1), b As GDI.PointF = PointAt(i)
@@ -702,6 +715,12 @@ Namespace Steema.TeeChart.Styles
         Public Property Brush As New ChartBrush
         Public Property ClickableLine As Boolean = True
         Public Property Smoothed As Boolean
+
+        Protected Overrides ReadOnly Property HitsLine As Boolean
+            Get
+                Return ClickableLine AndAlso MyBase.HitsLine
+            End Get
+        End Property
 
         Friend Overrides ReadOnly Property Smooth As Boolean
             Get
@@ -846,7 +865,7 @@ Namespace Steema.TeeChart.Styles
                 Dim c As GDI.Color = PointColor(i)
                 If c.A = 0 Then Continue For
                 If Brush.Visible Then
-                    Using b As New GDI.SolidBrush(Gfx.Fade(c, Brush.Transparency))
+                    Using b = Brush.MakeBrush(c)
                         g.FillRectangle(b, r)
                     End Using
                 End If
@@ -879,6 +898,12 @@ Namespace Steema.TeeChart.Styles
 
     Public Class Circular
         Inherits Series
+
+        Friend Overrides ReadOnly Property UsesAxes As Boolean
+            Get
+                Return False
+            End Get
+        End Property
 
         Public Property Brush As New ChartBrush
         Public Property Circled As Boolean
@@ -922,7 +947,7 @@ Namespace Steema.TeeChart.Styles
                 sweeps.Add(sweep)
                 If sweep > 0 Then
                     Dim c As GDI.PointF = SliceCenter(i, If(i = biggest, ExplodeBiggest, 0))
-                    Using b As New GDI.SolidBrush(Gfx.Fade(PointColor(i), Brush.Transparency)), p As New GDI.Pen(GDI.Color.Black)
+                    Using b = Brush.MakeBrush(PointColor(i)), p As New GDI.Pen(GDI.Color.Black)
                         g.FillPie(b, c.X - radius, c.Y - radius, radius * 2, radius * 2, angle, sweep)
                         g.DrawPie(p, c.X - radius, c.Y - radius, radius * 2, radius * 2, angle, sweep)
                     End Using

@@ -211,7 +211,7 @@ Namespace Steema.TeeChart
                 End If
             Next
             If Chart.Zoom.Direction <> ZoomDirections.None AndAlso e.Button = Chart.Zoom.MouseButton _
-                AndAlso Chart.ChartRect.Contains(e.Location) AndAlso Not Chart.SeriesList.Exists(Function(s) s.Active AndAlso TypeOf s Is Styles.Pie) Then
+                AndAlso Chart.ChartRect.Contains(e.Location) AndAlso Not Chart.PieMode() Then
                 zooming = True
                 zoomStart = e.Location
                 zoomEnd = e.Location
