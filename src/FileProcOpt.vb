@@ -108,6 +108,7 @@ Partial Public Class FileProcOpt
                 For Each foundFile As String In CSVfiles
                     Filename1 = foundFile
                     CalcFilename1 = Filename1
+                    Delimiter1 = vbTab  ' Writetofile leaves a comma in Delimiter1; .ROK files are tab-delimited
 
                     Select Case ModalCalcType
                         Case "QAPF-Plutonic, IUGS"
@@ -232,6 +233,7 @@ Partial Public Class FileProcOpt
                 For Each foundfile As String In CSVfiles
                     Filename1 = foundfile
                     CalcFilename1 = Filename1
+                    Delimiter1 = vbTab  ' Writetofile leaves a comma in Delimiter1; .ROK files are tab-delimited
 
                     Readfromfile()
                     If Num <= 0 Then
@@ -340,6 +342,7 @@ MsgErr:
                 For Each foundFile As String In CSVfiles
                     Filename1 = foundFile
                     CalcFilename1 = Filename1
+                    Delimiter1 = vbTab  ' Writetofile leaves a comma in Delimiter1; .ROK files are tab-delimited
 
                     Readfromfile()
                     If Num <= 0 Then

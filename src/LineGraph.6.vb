@@ -475,7 +475,7 @@ Errhand:
 
     ''' <summary>
     ''' Shows a callout with the point number and sample at pixel position Xpos, Ypos when
-    ''' ᙩᙂ is on. Otherwise it hides the callout and moves it to 0, 0.
+    ''' Options > Data Information Display is on. Otherwise it hides the callout and moves it to 0, 0.
     ''' </summary>
     Sub ValLab(ByVal IPos As Integer, ByVal Xpos As Integer, ByVal Ypos As Integer)
         Dim Rstr As String, Lstr As String, tstr As String

@@ -70,8 +70,7 @@ EndSub:
 EndHere:
     End Sub
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
-        ' Closing the main window ends the program; under Mono, Application.Exit left the process
-        ' running once a sheet's save prompt had been answered.
+        ' Closing the main window ends the program.
         Me.Close()
     End Sub
 

@@ -387,7 +387,6 @@ Partial Public Class MDIForm1
             ' Every index below uses the rescaled values, not the raw entries.
             TotalKNa(i) = D1(9, i) + D1(10, i)
             ' TotalFe converts slot 4 (Fe2O3) to FeO with FeFac (0.8998) before adding slot 5.
-            ' FR is the Fe ratio of the norms, not this factor.
             TotalFe(i) = D1(4, i) * FeFac + D1(5, i)
             ' MGRatio and MaficIndex share a denominator, so they always add to 100. For example,
             ' slot 7 = 4 with TotalFe = 6 gives 40 and 60.

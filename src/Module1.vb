@@ -2320,8 +2320,7 @@ Err1:
             Select Case Filter1
                 Case 1
                 Case 2, 3
-                    ' Joins with its own commas: Delimiter1 stays as the batch set it for reading
-                    ' the next file (tab for .ROK).
+                    Delimiter1 = ","
                     Dim fs As New System.IO.FileStream(Filename1, FileMode.Create)
                     Dim objWriter As New System.IO.StreamWriter(fs)
                     Dim num1 As Long

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Column to normalize (Edit > Normalize): OK sets NormalizeCol, Cancel sets Cancel1 = -1. The
-''' caller has read the sheet (ReadGrid) before showing it, so ColTitle holds the headings.
+''' list shows the active sheet's headings.
 ''' </summary>
 Public Class Normalize1
 

@@ -517,7 +517,7 @@ ConvertColorsEnd:
 
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
 
-        ReZoom()
+        GetPlotType() ' plotting the diagram again undoes any zoom: it restores its own axis ranges
 
     End Sub
 
@@ -627,10 +627,4 @@ UndrawLine1EndIf:
 
     End Sub
 
-    ''' <summary>
-    ''' Undoes any zoom by plotting the diagram again, which restores its own axis ranges.
-    ''' </summary>
-    Public Sub ReZoom()
-        GetPlotType()
-    End Sub
 End Class

@@ -144,6 +144,7 @@ Public Class ModalClassificationTests
             For Each found As String In Directory.GetFiles(CalcFolder1, "*." & FileType1, SearchOption.TopDirectoryOnly)
                 Filename1 = found
                 CalcFilename1 = Filename1
+                If FileType1 = "ROK" Then Delimiter1 = vbTab
                 ZaldeTo.My.MyProject.Forms.FileProcOpt.QAPFPlutonic()
             Next
             Assert.Equal(files.Length, CInt(NumProcFiles))
