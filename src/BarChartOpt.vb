@@ -14,7 +14,10 @@ Public Class BarChartOpt
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Multiplebars.Show()
+        ' The columns dialog also chooses single or multiple bars: the choice here follows it.
+        Multiplebars.ShowDialog()
+        RadioButton2.Checked = MultiBar1
+        RadioButton1.Checked = Not MultiBar1
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
