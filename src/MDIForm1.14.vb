@@ -384,17 +384,17 @@ Partial Public Class MDIForm1
         End If
         Call ConvertXYZ()
         Dim I As Long
+        Dim RF As Double
         For I = 1 To Num
 
-            ' Overwrites Min3(I) in place with its share of Min2 + Min3, as a percentage. For
-            ' example Min2 = 20 and Min3 = 60 give 60 / 80 * 100 = 75. Anything reading Min3
-            ' afterwards sees this ratio, not the converted value.
-            Min3(I) = Min3(I) / (Min2(I) + Min3(I)) * 100
+            ' The share of Min3 in Min2 + Min3, as a percentage. For example Min2 = 20 and
+            ' Min3 = 60 give 60 / 80 * 100 = 75. Min3 keeps the converted value for the sheet.
+            RF = Min3(I) / (Min2(I) + Min3(I)) * 100
 
             ' That ratio decides: rock fragments at most half of Felds + RF is Feldspathic, more is
             ' Lithic. Quartz Wacke then overrides both when Min1 exceeds 95.
-            If Min1(I) <= 95 And Min3(I) <= 50 Then DataB(NameCol, I) = "Feldspathic Wacke"
-            If Min1(I) <= 95 And Min3(I) > 50 Then DataB(NameCol, I) = "Lithic Wacke"
+            If Min1(I) <= 95 And RF <= 50 Then DataB(NameCol, I) = "Feldspathic Wacke"
+            If Min1(I) <= 95 And RF > 50 Then DataB(NameCol, I) = "Lithic Wacke"
             If Min1(I) <= 100 And Min1(I) > 95 Then DataB(NameCol, I) = "Quartz Wacke"
 
         Next I

@@ -12,9 +12,7 @@ Partial Public Class MDIForm1
         Dim m As Boolean = True
 
         ' Any failure below jumps to the handler, which skips every remaining setting, the
-        ' recent-file menu setup and GenNew. A stored value that can't convert to a numeric or
-        ' Boolean target lands there too, because Option Strict Off converts the string from
-        ' GetSetting implicitly.
+        ' recent-file menu setup and GenNew.
         On Error GoTo MDIForm1_Load_Error
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -42,7 +40,7 @@ Partial Public Class MDIForm1
         "c:\program files\geolbases\XRDdb.exe")
         Prec1 = GetSetting("ZaldeTodotNet", "Options", "Precision", 3)
         GraphSize1 = GetSetting("ZaldeTodotNet", "Options", "Size", "Medium")
-        DisplayLabels1 = GetSetting("ZaldeTodotNet", "Options", "DisplayLabels", False)
+        DisplayLabels1 = GetSetting("ZaldeTodotNet", "Options", "DisplayLabels", 0)
         SampleCol = GetSetting("ZaldeTodotNet", "Options", "SampleCol", 1)
         NameCol = GetSetting("ZaldeTodotNet", "Options", "NameCol", 2)
         SymbolCol = GetSetting("ZaldeTodotNet", "Options", "SymbolCol", 3)
@@ -72,13 +70,13 @@ Partial Public Class MDIForm1
         ColHead1 = GetSetting(
          "ZaldeTodotNet", "Options", "Headers", "LETTERS")
         DTables = GetSetting(
-         "ZaldeTodotNet", "Options", "Tables", True)
+         "ZaldeTodotNet", "Options", "Tables", -1)
         SymbolSolid = GetSetting(
          "ZaldeTodotNet", "Options", "SymbolSolid", True)
         Tickmarks1 = GetSetting(
-         "ZaldeTodotNet", "Options", "Tickmarks", True)
+         "ZaldeTodotNet", "Options", "Tickmarks", -1)
         Fieldlines1 = GetSetting(
-         "ZaldeTodotNet", "Options", "FieldLines", True)
+         "ZaldeTodotNet", "Options", "FieldLines", -1)
         AxesTFont1 = GetSetting(
          "ZaldeTodotNet", "Fonts", "AxesTFont1", "Arial")
         AxesTFontBold1 = GetSetting(

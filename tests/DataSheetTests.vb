@@ -118,30 +118,53 @@ Public Class DataSheetTests
 
     <Fact>
     Public Sub ExitKeepsThePreferencesForTheNextStart()
-        ' Closing the main window writes every setting; they are put back as they were afterwards.
+        Dim oldSolid As Boolean = SymbolSolid, oldPrec As Integer = Prec1
+        KeepingSettings(
+            Sub()
+                Dim rok As String = TempFile(".rok", "Sample #" & vbTab & "SiO2", "B1" & vbTab & "49.2")
+                Open1(rok, vbTab, 0, 2)
+                MainWindow.MoveRightToolStripMenuItem.PerformClick()
+                SymbolSolid = Not oldSolid
+                Prec1 = 5
+                MarkAllSaved()
+                MainWindow.ExitToolStripMenuItem.PerformClick()      ' File > Exit: FormClosing saves them
+                MRight = False : SymbolSolid = oldSolid : Prec1 = 3
+                Dim main As MDIForm1 = MainWindow                    ' the next start: Load reads them
+                Assert.True(main.MoveRightToolStripMenuItem.Checked)
+                Assert.False(main.MoveDownToolStripMenuItem.Checked)
+                Assert.True(MRight)
+                Assert.Equal(Not oldSolid, SymbolSolid)
+                Assert.Equal(5, Prec1)
+                Assert.Equal(rok, main.ToolStripMenuItem7.Text)
+                Assert.NotNull(main.ActiveMdiChild)
+            End Sub)
+        MainWindow.MoveDownToolStripMenuItem.PerformClick()
+        SymbolSolid = oldSolid : Prec1 = oldPrec
+    End Sub
+
+    <Fact>
+    Public Sub TheFirstStartWithNoSavedSettingsLoadsTheDefaultsAndOpensSheet1()
+        KeepingSettings(
+            Sub()
+                MarkAllSaved()
+                MainWindow.ExitToolStripMenuItem.PerformClick()
+                DeleteSetting("ZaldeTodotNet")
+                Dim main As MDIForm1 = MainWindow
+                Assert.NotNull(main.ActiveMdiChild)
+                Assert.StartsWith("Not Defined", main.ToolStripStatusLabel1.Text)
+                Assert.True(main.MoveDownToolStripMenuItem.Checked)
+                Assert.Equal(0.8998F, CIPW.FR)
+                Assert.Equal(16, CInt(SymbSize1))
+            End Sub)
+    End Sub
+
+    ' Runs the steps and then puts every stored setting back as it was.
+    Private Shared Sub KeepingSettings(steps As Action)
         Dim sections = {"Files", "Options", "Paths", "Fonts", "Colors"}
         Dim stored = sections.Select(Function(sec) GetAllSettings("ZaldeTodotNet", sec)).ToArray()
-        Dim oldSolid As Boolean = SymbolSolid, oldPrec As Integer = Prec1
         Try
-            Dim rok As String = TempFile(".rok", "Sample #" & vbTab & "SiO2", "B1" & vbTab & "49.2")
-            Open1(rok, vbTab, 0, 2)
-            MainWindow.MoveRightToolStripMenuItem.PerformClick()
-            SymbolSolid = Not oldSolid
-            Prec1 = 5
-            MarkAllSaved()
-            MainWindow.ExitToolStripMenuItem.PerformClick()      ' File > Exit: FormClosing saves them
-            MRight = False : SymbolSolid = oldSolid : Prec1 = 3
-            Dim main As MDIForm1 = MainWindow                    ' the next start: Load reads them
-            Assert.True(main.MoveRightToolStripMenuItem.Checked)
-            Assert.False(main.MoveDownToolStripMenuItem.Checked)
-            Assert.True(MRight)
-            Assert.Equal(Not oldSolid, SymbolSolid)
-            Assert.Equal(5, Prec1)
-            Assert.Equal(rok, main.ToolStripMenuItem7.Text)
-            Assert.NotNull(main.ActiveMdiChild)
+            steps()
         Finally
-            MainWindow.MoveDownToolStripMenuItem.PerformClick()
-            SymbolSolid = oldSolid : Prec1 = oldPrec
             For i As Integer = 0 To sections.Length - 1
                 If GetAllSettings("ZaldeTodotNet", sections(i)) IsNot Nothing Then DeleteSetting("ZaldeTodotNet", sections(i))
                 If stored(i) IsNot Nothing Then

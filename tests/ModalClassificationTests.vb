@@ -103,6 +103,8 @@ Public Class ModalClassificationTests
         g = Classify(MainWindow.WackesToolStripMenuItem1, "Qtz" & vbTab & "Felds" & vbTab & "RF", Row(50, 40, 10), Row(50, 10, 40))
         Assert.Equal("Feldspathic Wacke", g.Cell(2, 2).Text)
         Assert.Equal("Lithic Wacke", g.Cell(3, 2).Text)
+        ' The RF column keeps the sample's own share, not the ratio that named it (80).
+        Assert.Equal(40, Val(g.Cell(3, 7).Text))
         Assert.Equal("Wackes", MainWindow.ToolStripStatusLabel1.Text)
     End Sub
 
