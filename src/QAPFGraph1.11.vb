@@ -385,9 +385,11 @@ OuterError1:
     ''' <summary>
     ''' Shows the callout annot1 pointing at point ValueIndex (pixel position X, Y) with the point
     ''' number, its diagram values and its sample label. Any error leaves the callout as it was.
+    ''' It shows nothing while Options > Data Information Display is off.
     ''' </summary>
     Public Sub PointSel1(ByVal ValueIndex As Integer, ByVal X As Integer, ByVal Y As Integer)
         On Error GoTo PointSelError
+        If DisplayA1 = False Then Exit Sub
         Dim PointX, PointY As String
         PointX = Format(Points1.XValues(ValueIndex), "##0.000")
         PointY = Format(Points1.YValues(ValueIndex), "##0.000")

@@ -379,10 +379,11 @@ Err_Handler:
     End Sub
     Private Sub ToolStripMenuItem16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem16.Click
 
+        ' This converts this chart's size (PointWidth/PointSize, at the DPI read when the window
+        ' loaded) to centimetres. For example, 960 px at 96 dpi gives 25.4 cm.
+        Xplotsize = PointWidth / DPIX1 * 2.54
+        Yplotsize = PointSize / DPIY1 * 2.54
         GetPapsize5()
-        ' This converts pixels to centimetres. For example, 960 px at 96 dpi gives 25.4 cm.
-        Xplotsize = PPsX1 / DPIX1 * 2.54
-        Yplotsize = PPsY1 / DPIY1 * 2.54
 
         ResizePlot1.ShowDialog()
 
@@ -392,7 +393,7 @@ Err_Handler:
             Cancel1 = 0
             Exit Sub
         End If
-        ResizeMap1 = Autosizemap1
+        PlotIt = Autosizemap1
 
         ' This is called again so the newly chosen centimetre sizes are turned into pixels before
         ' ResizePlots1 uses them.
@@ -436,8 +437,8 @@ Err_Handler:
 
         ' This converts centimetres to pixels at the screen DPI. For example, 25.4 cm at 96 dpi
         ' gives 960 px.
-        PPsX1 = Xplotsize / 2.54 * DPIX1
-        PPsY1 = Yplotsize / 2.54 * DPIY1
+        PointWidth = Xplotsize / 2.54 * DPIX1
+        PointSize = Yplotsize / 2.54 * DPIY1
     End Sub
     Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
 

@@ -197,8 +197,9 @@ ErrHandler:
         ' PlotQAPF loops over exactly this many entries.
         TotSamp1 = SPoints
         ' Symbol styles (Symbol, set by ConvertSymbol) and sample labels for the pointer and mark
-        ' handlers; Convert1 keeps every sample at its index.
-        mMaxItemsQAPFGraph1 = TotSamp1 : mColors = Symbol : mLabels = SampleLabel
+        ' handlers, and the points' own colours for the find box and the table; Convert1 keeps
+        ' every sample at its index.
+        mMaxItemsQAPFGraph1 = TotSamp1 : mColors = Symbol : mLabels = SampleLabel : mDrawColor = DColor
         Exit Sub
 
 

@@ -290,6 +290,9 @@ Partial Public Class QAPFGraph1
         p.X = XCord
         p.Y = YCord
         TChart1.Location = p
+        ' Options > Chart Size..., Edit > Refresh and a change of the window's size keep this size.
+        GetPapsize5()
+        PointWidth = TChart1.Width : PointSize = TChart1.Height
         Grid1.Enabled = False
         DataGridView2.Enabled = False
         If View = False Then

@@ -54,6 +54,7 @@ err_color:
         Call UnDoStatus()
         AddBox1 = True
         MenuBoxD = True
+        DrawingObject = True
 
         DrawLine1.Active = True
         DrawLine1.Pen.Color = TernColour1

@@ -185,7 +185,7 @@ Partial Public Class TernGraph1
             UndoText(LastUndoText) = "UndoLine"
             LinesCount = LinesCount + 1
             UndoDrawToolStripMenuItem.Enabled = True
-            DrawLine1.Pen.Color = LineColor
+            DrawLine1.Pen.Color = PaintColor
             DrawLine1.EnableSelect = False
         End If
 

@@ -226,6 +226,7 @@ Err_Handler:
         UndoTexArrow = False
         UndoFoldIt = False
         UnDrawArrow = False
+        DrawingObject = False
         DrawLine1.EnableDraw = False
         UnZoomViewed1 = False
     End Sub

@@ -269,6 +269,7 @@ Partial Public Class TernGraph1
         UnDoStatus()
         LineDrawOn = True
         Draw1 = True
+        DrawingObject = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = PaintColor
         DrawLine1.Pen.Width = 1
@@ -277,44 +278,44 @@ Partial Public Class TernGraph1
     End Sub
 
     Private Sub UnDoDraw1()
-        ' Any runtime error, such as an empty UndoLevel array, jumps to L0 and leaves without a
+        ' Any runtime error, such as an empty UndoText array, jumps to L0 and leaves without a
         ' message.
         On Error GoTo L0
-        ' Only one undo step is kept. A successful undo resets UndLv to 0 and disables both undo
-        ' controls, so a second press does nothing until UnDoStatus runs again.
-        If UndoLevel(UndLv) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
-            If NumDraw > DrawLine1.Lines.Count Then NumDraw = DrawLine1.Lines.Count
-            ' Lines are 0-based, so the newest is at NumDraw - 1. NumDraw is first clamped to
+        ' Only one undo step is kept. A successful undo resets LastUndoText to 0 and disables both
+        ' undo controls, so a second press does nothing until UnDoStatus runs again.
+        If UndoText(LastUndoText) = "UndoLine" And DrawLine1.Lines.Count > 0 Then
+            If LinesCount > DrawLine1.Lines.Count Then LinesCount = DrawLine1.Lines.Count
+            ' Lines are 0-based, so the newest is at LinesCount - 1. LinesCount is first clamped to
             ' Lines.Count because lines can leave the tool without this counter changing, and an
             ' index past the end would raise and end the undo silently.
-            DrawLine1.Selected = DrawLine1.Lines(NumDraw - 1)
+            DrawLine1.Selected = DrawLine1.Lines(LinesCount - 1)
             DrawLine1.DeleteSelected()
-            NumDraw = NumDraw - 1
+            LinesCount = LinesCount - 1
             UndoDone = "UndoLine"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
 
-            UndLv = 0
+            LastUndoText = 0
             TChart1.Refresh()
             Exit Sub
         End If
-        If UndoLevel(UndLv) = "UndoText" And NumDraw2 > 0 Then
-            ' TextBox1 is 1-based: NumDraw2 is both the text count and the index of the newest
+        If UndoText(LastUndoText) = "UndoText" And ExtLines > 0 Then
+            ' LinesID is 1-based: ExtLines is both the text count and the index of the newest
             ' box, and index 0 is never used.
-            TextBox1(NumDraw2).EndEdit()
-            TextBox1(NumDraw2).Active = False
-            TextBox1(NumDraw2).Dispose()
-            NumDraw2 = NumDraw2 - 1
+            LinesID(ExtLines).EndEdit()
+            LinesID(ExtLines).Active = False
+            LinesID(ExtLines).Dispose()
+            ExtLines = ExtLines - 1
             UndoDone = "UndoText"
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
 
-            UndLv = 0
+            LastUndoText = 0
             TChart1.Refresh()
             Exit Sub
         End If
         ' With no lines or texts drawn, the undo controls are switched off.
-        If NumDraw2 = 0 And NumDraw = 0 Then
+        If ExtLines = 0 And LinesCount = 0 Then
             'DO NOTHING (BLOCKED MODE
             ToolStripButton2.Enabled = False
             UndoDrawToolStripMenuItem.Enabled = False
@@ -336,11 +337,11 @@ L0:
             Exit Sub
         End If
         Dim j As Integer
-        For j = 1 To NumDraw2
-            TextBox1(j).EndEdit()
-            TextBox1(j).Active = False
-            TextBox1(j).Dispose()
-            TextBox1(j).Invalidate()
+        For j = 1 To ExtLines
+            LinesID(j).EndEdit()
+            LinesID(j).Active = False
+            LinesID(j).Dispose()
+            LinesID(j).Invalidate()
         Next
         ' Lines are deleted from the end backwards, so each deletion leaves the indices still to
         ' be visited unchanged.
@@ -364,6 +365,7 @@ L0:
         SetTernNumber = False
         GetPtrOwnPlot1 = False
         Draw1 = False
+        DrawingObject = False
         JustLine = False
         PointDrawOn = False
         SelectSymbol = False
@@ -373,9 +375,9 @@ L0:
         NumToDraw = 0
         LineNumber = 0
         CurveNumber = 0
-        NumDraw2 = 0
+        ExtLines = 0
         SymLineWidth = 0
-        NumDraw = 0
+        LinesCount = 0
         NumDraw4 = 0
         XPointer = 0
         YPointer = 0
@@ -391,6 +393,7 @@ L0:
         UnDoStatus()
         DrawCir1 = True
         CircleOn = True
+        DrawingObject = True
         DrawLine1.Active = True
         DrawLine1.Pen.Color = PaintColor
         DrawLine1.Pen.Width = 1

@@ -349,7 +349,7 @@ NoObjects:
         ' The plot routines read the diagram's name and the points GetGraphCoords left (count
         ' NumVal, X RatioV, Y NumerV2, colour ColorV, symbol SymbolV, label SampleNo) under their
         ' own names; ConvertSymbol turns MySymbol into the pointer codes in Symbol, read as ep.
-        g_Graph_Type = GraphType : ᢀ = GraphType : lnp = GraphType
+        g_Graph_Type = GraphType : ᢀ = GraphType : lnp = GraphType : patt = GraphType
         g_NumberOfPoints = NumVal : MySeries = NumVal : nog = NumVal : ArraySize = NumVal : ᢳ = NumVal
         g_X = RatioV : BigX = RatioV : mx = RatioV : Xval = RatioV : ᤇ = RatioV
         g_Y = NumerV2 : BigY = NumerV2 : myv = NumerV2 : Yval = NumerV2 : ᤈ = NumerV2

@@ -133,6 +133,18 @@ ErrHand:
 		readStream.Close()
 		progStream.Close()
 
+		' Each title names one line of the template: PlotTemplate draws a segment between each two
+		' successive points that share a title.
+		LineCount = 0
+		For Index = 2 To TemplateMaxIndex6
+			If TemplateTitle6(Index) = TemplateTitle6(Index - 1) Then
+				LineCount = LineCount + 1
+				ReDim Preserve gx1(LineCount), gy1(LineCount), gx2(LineCount), gy2(LineCount)
+				gx1(LineCount) = TemplateX6(Index - 1) : gy1(LineCount) = TemplateY6(Index - 1)
+				gx2(LineCount) = TemplateX6(Index) : gy2(LineCount) = TemplateY6(Index)
+			End If
+		Next
+
 		' Template1 is set only after plotting succeeds, so a failed load still allows another
 		' attempt.
 		PlotTemplate()

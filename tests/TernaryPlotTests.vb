@@ -201,6 +201,76 @@ Public Class TernaryPlotTests
         q.Hide()
     End Sub
 
+    ' The drawn texts and symbols: active rectangle tools.
+    Private Shared Function Placed(chart As Steema.TeeChart.TChart) As Integer
+        Return Tools(chart).OfType(Of Steema.TeeChart.Tools.RectangleTool)().Count(Function(t) t.Active)
+    End Function
+
+    <Fact>
+    Public Sub DrawingsInTheTernaryWindowAreUndoneAndAllDeleted()
+        Dim w = Ternary("QAP-Plutonic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"))
+        Dim labels As Integer = Placed(w.TChart1)
+        ' Edit > Box Draw and a drag: Undo Draw is enabled and takes the box away.
+        w.BoxDraToolStripMenuItem.PerformClick()
+        Drag(w.TChart1, 100, 100, 160, 150)
+        Assert.True(w.UndoDrawToolStripMenuItem.Enabled)
+        w.UndoDrawToolStripMenuItem.PerformClick()
+        Assert.Equal(0, w.DrawLine1.Lines.Count)
+        ' Edit > Add Text (its font dialog confirmed) and a click: a text, which Undo Draw removes.
+        Answering("OK", Sub() w.InsertTextToolStripMenuItem.PerformClick())
+        Mouse(w.TChart1, "Down", 200, 200)
+        Assert.Equal(labels + 1, Placed(w.TChart1))
+        w.UndoDrawToolStripMenuItem.PerformClick()
+        Assert.Equal(labels, Placed(w.TChart1))
+        ' A line and a text, then Delete All (answered Yes) removes both.
+        w.LineDrawToolStripMenuItem.PerformClick()
+        Drag(w.TChart1, 120, 200, 220, 240)
+        Answering("OK", Sub() w.InsertTextToolStripMenuItem.PerformClick())
+        Mouse(w.TChart1, "Down", 200, 260)
+        Answering("Yes", Sub() w.DeleteAllToolStripMenuItem.PerformClick())
+        Assert.Equal(0, w.DrawLine1.Lines.Count)
+        Assert.Equal(labels, Placed(w.TChart1))
+        w.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub TheQAPFChartKeepsItsSizeThroughRefreshAndChartSize()
+        Dim w = Diamond("QAPF-Plutonic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"))
+        Dim opened As Size = w.TChart1.Size
+        Assert.True(opened.Width > 0)
+        w.ToolStripMenuItem15.PerformClick()        ' Edit > Refresh
+        Assert.Equal(opened, w.TChart1.Size)
+        ' Options > Chart Size... 10 x 5 cm, then Refresh again.
+        Answering("OK", Sub() w.ToolStripMenuItem16.PerformClick(),
+                  Sub(d)
+                      DirectCast(d, ResizePlot1).TextBox1.Text = "10"
+                      DirectCast(d, ResizePlot1).TextBox2.Text = "5"
+                      DirectCast(d, ResizePlot1).CheckBox1.Checked = False
+                  End Sub)
+        w.ToolStripMenuItem15.PerformClick()
+        Dim dpi As Single = w.CreateGraphics().DpiX
+        Assert.Equal(CInt(10 / 2.54 * dpi), w.TChart1.Width)
+        Assert.Equal(CInt(5 / 2.54 * dpi), w.TChart1.Height)
+        w.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub TheQAPFFindBoxMarksThePointAndShowsItsCalloutWithDataInformationDisplay()
+        Dim w = Diamond("QAPF-Plutonic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"), Row("S2", "25", "15", "60", "0"))
+        Dim kp = GetType(QAPFGraph1).GetMethod("ToolStripTextBox2_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        w.ToolStripTextBox2.Text = "2"
+        kp.Invoke(w, {w.ToolStripTextBox2, New KeyPressEventArgs(ChrW(13))})
+        Assert.Equal(System.Drawing.Color.Red.ToArgb(), w.Points1(1).Color.ToArgb())
+        Assert.DoesNotContain(ShownTexts(w.TChart1), Function(t) t.StartsWith("Point: 2"))
+        ' With Options > Data Information Display on, the callout names the sample.
+        w.ToolStripMenuItem10.PerformClick()
+        w.ToolStripTextBox2.Text = "1"
+        kp.Invoke(w, {w.ToolStripTextBox2, New KeyPressEventArgs(ChrW(13))})
+        Assert.NotEqual(System.Drawing.Color.Red.ToArgb(), w.Points1(1).Color.ToArgb())
+        Assert.Contains(ShownTexts(w.TChart1), Function(t) t.StartsWith("Point: 1") AndAlso t.Contains("S1"))
+        w.Hide()
+    End Sub
+
     <Fact>
     Public Sub LegendsAndTheFindBoxInTheTernaryWindow()
         Dim w = Ternary("QAP-Plutonic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"), Row("S2", "25", "15", "60", "0"))

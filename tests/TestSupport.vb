@@ -89,6 +89,27 @@ Public Module TestSupport
             Invoke(chart, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
     End Sub
 
+    ' Runs a step that opens a modal dialog, which a timer answers as the user would: fill sets its
+    ' fields (when given), then the button with that text is pressed.
+    Public Sub Answering(button As String, openingStep As Action, Optional fill As Action(Of Form) = Nothing)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If dialog Is Nothing Then Return
+                timer.Stop()
+                If fill IsNot Nothing Then fill(dialog)
+                AllControls(dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+            End Sub
+        timer.Start()
+        openingStep()
+        timer.Dispose()
+    End Sub
+
+    Public Function AllControls(root As Control) As IEnumerable(Of Control)
+        Return root.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
     ' A press, two moves and a release on the chart.
     Public Sub Drag(chart As Steema.TeeChart.TChart, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)
         Mouse(chart, "Down", x1, y1)

@@ -164,6 +164,23 @@ Public Class XYPlotTests
     End Sub
 
     <Fact>
+    Public Sub AnXYTemplateDrawsALineThroughThePointsOfEachTitle()
+        Dim template = Path.Combine(Path.GetTempPath(), "xy-" & Guid.NewGuid().ToString("N") & ".wrt")
+        File.WriteAllLines(template, {"1,Boundary,3,0", "5,Boundary,11,0", "1,Second,9,0", "3,Second,8,0", "5,Second,4,0"})
+        Dim w = LineSheetPlot()
+        ' File > Open Template...: the file's name typed into the open dialog's name box.
+        Answering("Open", Sub() w.OpenTemplateToolStripMenuItem.PerformClick(),
+                  Sub(d) AllControls(d).OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).
+                      OrderBy(Function(c) d.PointToClient(c.PointToScreen(Point.Empty)).Y).Reverse().ElementAt(1).Text = template)
+        File.Delete(template)
+        ' Boundary is one segment, Second two joined at (3, 8).
+        Dim segments = Enumerable.Range(0, w.DrawLine5.Lines.Count).Select(Function(i) w.DrawLine5.Lines(i)).
+            Select(Function(l) {l.StartPos.X, l.StartPos.Y, l.EndPos.X, l.EndPos.Y}).ToArray()
+        Assert.Equal({New Double() {1, 3, 5, 11}, New Double() {1, 9, 3, 8}, New Double() {3, 8, 5, 4}}, segments)
+        w.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub LogPlotsLeaveOutValuesAtOrBelowZero()
         SheetWith("Sample #" & vbTab & "Rockname" & vbTab & "Symbol" & vbTab & "Color" & vbTab & "X" & vbTab & "Y",
                   "S1" & vbTab & "a" & vbTab & "1" & vbTab & "1" & vbTab & "1" & vbTab & "10",
