@@ -131,7 +131,7 @@ Partial Public Class BarGraph
                         CType(.Bottom.Grid, Steema.TeeChart.Drawing.ChartPen).Visible = True
                         CType(.Left.Grid, Steema.TeeChart.Drawing.ChartPen).Visible = True
                         CType(.Top.Grid, Steema.TeeChart.Drawing.ChartPen).Visible = True
-                        CType(.Top.Grid, Steema.TeeChart.Drawing.ChartPen).Visible = True
+                        CType(.Right.Grid, Steema.TeeChart.Drawing.ChartPen).Visible = True
                     End With
                 End With
         End Select
@@ -143,8 +143,8 @@ ErrHandler:
     End Sub
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
         Dim Width1 As Single
-        Width1 = TChart1.Height
-        ' Example: XminGraf 30, XmaxGraf 90 and a height of 600 give (60 - 30) * (600 / 90) = 200
+        Width1 = TChart1.Width
+        ' Example: XminGraf 30, XmaxGraf 90 and a width of 600 give (60 - 30) * (600 / 90) = 200
         ' for XUser1 = 60. An XmaxGraf of 0 gives Infinity or NaN rather than an error.
         XPix1 = (XUser1 - XminGraf) * (Width1 / (XmaxGraf))
         Exit Sub
