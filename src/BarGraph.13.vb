@@ -121,7 +121,7 @@ Partial Public Class BarGraph
             ' XAxisPixels and YAxisPixels store chart values, not pixels. CompactObjects turns
             ' them back into pixel positions with CalcXPosValue and CalcYPosValue.
             XAxisPixels(NumberOfAnnotations) = Bar1.XScreenToValue(AnnotationXaxisPixels(NumberOfAnnotations))
-            YAxisPixels(NumberOfAnnotations) = Bar1.YScreenToValue(e.Y)
+            YAxisPixels(NumberOfAnnotations) = Bar1.YScreenToValue(AnnotationYaxisPixels(NumberOfAnnotations))
             CAnnotation(NumberOfAnnotations).Active = True
             CAnnotation(NumberOfAnnotations).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -198,7 +198,7 @@ Partial Public Class BarGraph
             AnnotationXaxisPixels(NumberOfAnnotations) = CAnnotation(NumberOfAnnotations).Left
             AnnotationYaxisPixels(NumberOfAnnotations) = CAnnotation(NumberOfAnnotations).Top
             XAxisPixels(NumberOfAnnotations) = Bar1.XScreenToValue(AnnotationXaxisPixels(NumberOfAnnotations))
-            YAxisPixels(NumberOfAnnotations) = Bar1.YScreenToValue(e.Y)
+            YAxisPixels(NumberOfAnnotations) = Bar1.YScreenToValue(AnnotationYaxisPixels(NumberOfAnnotations))
             CAnnotation(NumberOfAnnotations).Active = True
             CAnnotation(NumberOfAnnotations).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -414,6 +414,8 @@ Label1:
 Label1:
         Cursor.Current = Cursors.Default
         ErrorString = Err.Description
+        If tbOpen IsNot Nothing Then tbOpen.Close()
+        If ftOpen IsNot Nothing Then ftOpen.Close()
         MsgBox(ErrorString, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
