@@ -50,7 +50,7 @@ Partial Public Class BarGraph
         Dim switch As Boolean
         Dim counter As Integer
         Dim counter2 As Integer
-        Dim rsort As Single
+        Dim rsort As Double
         For counter = 1 To (EL - 1)
             ' Walks from the end down to counter, so each pass carries the smallest remaining key
             ' to position counter-1.
@@ -130,10 +130,11 @@ Partial Public Class BarGraph
             objwidth1 = RectTool1(counter).Width
             objheight1 = RectTool1(counter).Height
             If ((DoEdit(counter)) = True) Then
-                ' A box covers its pen width and height from the pixel position of (ManualPrinc,
-                ' ManualPrinc2) as its top-left corner. Only boxes with DoEdit set can be hit.
+                ' A box covers its pen width from the pixel position of (ManualPrinc,
+                ' ManualPrinc2) as its left edge, and its height centred vertically on that position.
+                ' Only boxes with DoEdit set can be hit.
                 If (XPix >= Bar1.CalcXPosValue(ManualPrinc(counter)) And XPix <= Bar1.CalcXPosValue(ManualPrinc(counter)) + objwidth1 _
-                And YPix >= Bar1.CalcYPosValue(ManualPrinc2(counter)) And YPix <= Bar1.CalcYPosValue(ManualPrinc2(counter)) + objheight1) Then
+                And YPix >= Bar1.CalcYPosValue(ManualPrinc2(counter)) - objheight1 / 2 And YPix <= Bar1.CalcYPosValue(ManualPrinc2(counter)) + objheight1 / 2) Then
                     ' Only the first match counts: Exit For keeps WhichEdit and DoingEdit2 for
                     ' that box.
                     WhichEdit = counter
@@ -180,12 +181,15 @@ L0:
         Bar1.Chart.Axes.Left.Labels.ValueFormat = "0"
         Bar1.Chart.Axes.Right.Labels.ValueFormat = "0"
         Bar1.Chart.Axes.Bottom.Labels.ValueFormat = "0"
+        Bar1.Chart.Axes.Top.Labels.ValueFormat = "0"
         Bar2.Chart.Axes.Left.Labels.ValueFormat = "0"
         Bar2.Chart.Axes.Right.Labels.ValueFormat = "0"
         Bar2.Chart.Axes.Bottom.Labels.ValueFormat = "0"
+        Bar2.Chart.Axes.Top.Labels.ValueFormat = "0"
         Bar3.Chart.Axes.Left.Labels.ValueFormat = "0"
         Bar3.Chart.Axes.Right.Labels.ValueFormat = "0"
         Bar3.Chart.Axes.Bottom.Labels.ValueFormat = "0"
+        Bar3.Chart.Axes.Top.Labels.ValueFormat = "0"
     End Sub
 
     ''' <summary>
