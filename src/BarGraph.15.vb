@@ -83,26 +83,26 @@ Partial Public Class BarGraph
     Private Sub ToolStripMenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem30.Click
         ' Depth is given as a percent of the chart size.
         Bar1.Chart.Aspect.Chart3DPercent = 10
-        Bar2.Chart.Graphics3D.Pen.Width = 10
-        Bar3.Chart.Graphics3D.Pen.Width = 10
+        Bar2.Chart.Aspect.Chart3DPercent = 10
+        Bar3.Chart.Aspect.Chart3DPercent = 10
     End Sub
 
     Private Sub ToolStripMenuItem31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem31.Click
         Bar1.Chart.Aspect.Chart3DPercent = 25
-        Bar2.Chart.Graphics3D.Pen.Width = 25
-        Bar3.Chart.Graphics3D.Pen.Width = 25
+        Bar2.Chart.Aspect.Chart3DPercent = 25
+        Bar3.Chart.Aspect.Chart3DPercent = 25
     End Sub
 
     Private Sub ToolStripMenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem32.Click
         Bar1.Chart.Aspect.Chart3DPercent = 50
-        Bar2.Chart.Graphics3D.Pen.Width = 50
-        Bar3.Chart.Graphics3D.Pen.Width = 50
+        Bar2.Chart.Aspect.Chart3DPercent = 50
+        Bar3.Chart.Aspect.Chart3DPercent = 50
     End Sub
 
     Private Sub ToolStripMenuItem33_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem33.Click
         Bar1.Chart.Aspect.Chart3DPercent = 75
-        Bar2.Chart.Graphics3D.Pen.Width = 75
-        Bar3.Chart.Graphics3D.Pen.Width = 75
+        Bar2.Chart.Aspect.Chart3DPercent = 75
+        Bar3.Chart.Aspect.Chart3DPercent = 75
     End Sub
 
     Private Sub ToolStripMenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem28.Click
