@@ -159,7 +159,7 @@ skip:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Template Error")
     End Sub
     Private Sub BarGraph_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Any failure during load jumps to the end silently, leaving the form partly set up.
+        ' Any failure during load jumps to the end and reports the error, leaving the form partly set up.
         On Error GoTo Skip
         Call InitVariables()
         ᙙᙂ = True
@@ -248,6 +248,7 @@ skip:
         Exit Sub
 Skip:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Load Error")
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
