@@ -330,12 +330,12 @@ Partial Public Class BarGraph
             BottomMaxScale = Bar1.Chart.Axes.Bottom.MaxXValue
             BottomMinScale = Bar1.Chart.Axes.Bottom.MinXValue
             HorizMaxScale = Bar1.Chart.Axes.Left.MaxYValue
-            HorizMinScale = Bar1.Chart.Axes.Top.MinYValue
+            HorizMinScale = Bar1.Chart.Axes.Left.MinYValue
 
             'Set initial Increment
             Bar1.Chart.Axes.Bottom.Increment = (Bar1.Chart.Axes.Bottom.MaxXValue - Bar1.Chart.Axes.Bottom.MinXValue) / 10
-            Bar1.Chart.Axes.Left.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Top.MinYValue) / 10
-            Bar1.Chart.Axes.Right.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Top.MinYValue) / 10
+            Bar1.Chart.Axes.Left.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Left.MinYValue) / 10
+            Bar1.Chart.Axes.Right.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Left.MinYValue) / 10
             Bar1.Chart.Axes.Top.Increment = (Bar1.Chart.Axes.Bottom.MaxXValue - Bar1.Chart.Axes.Bottom.MinXValue) / 10
         End If
 
