@@ -319,7 +319,7 @@ a:
     Sub ChangeFonts()
         On Error GoTo a
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         ' CancelSelect = -1 means the dialog was cancelled. Setting it back to 0 stops the next
         ' dialog from being treated as cancelled too.
         If CancelSelect = -1 Then
@@ -437,6 +437,8 @@ a:
                         If XCoord(l) >= ChartXMin And XCoord(l) <= ChartXMax And YCoord(l) >= ScaleYMin And YCoord(l) <= ScaleYMax Then
                             XCoord(I) = XCoord(l)
                             YCoord(I) = YCoord(l)
+                            Coord3(I) = Coord3(l)
+                            XValues(I) = XValues(l)
                             SampleNames(I) = SampleNames(l)
                             SymbInt(I) = SymbInt(l)
                             SymbolColor(I) = ColorTranslator.FromOle(Symb(l))
@@ -456,6 +458,8 @@ a:
                         If XCoord(l) >= ScaleXMin And XCoord(l) <= ScaleXMax And YCoord(l) >= ScaleYMin And YCoord(l) <= ScaleYMax Then
                             XCoord(I) = XCoord(l)
                             YCoord(I) = YCoord(l)
+                            Coord3(I) = Coord3(l)
+                            XValues(I) = XValues(l)
                             SampleNames(I) = SampleNames(l)
                             SymbInt(I) = SymbInt(l)
                             SymbolColor(I) = ColorTranslator.FromOle(Symb(l))
@@ -473,6 +477,8 @@ a:
                         If XCoord(l) >= ChartXMin And XCoord(l) <= ChartXMax And YCoord(l) >= ChartYMin And YCoord(l) <= ChartYMax Then
                             XCoord(I) = XCoord(l)
                             YCoord(I) = YCoord(l)
+                            Coord3(I) = Coord3(l)
+                            XValues(I) = XValues(l)
                             SampleNames(I) = SampleNames(l)
                             SymbInt(I) = SymbInt(l)
                             SymbolColor(I) = ColorTranslator.FromOle(Symb(l))
@@ -518,7 +524,7 @@ a:
     Sub InsertText1()
         On Error GoTo a
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -566,7 +572,7 @@ a:
     Private Sub AxesFontToolStripMenuItem_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesFontToolStripMenuItem.Click
         On Error GoTo a
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -596,7 +602,7 @@ a:
     Private Sub AxesLabelFontToolStripMenuItem_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo a
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
