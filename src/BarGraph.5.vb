@@ -93,6 +93,7 @@ ErrHandler:
 
         CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Name = SetTitleFont1
         CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Size = SetTitleFontSize1
+        CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Bold = SetTitleFontBold1
         CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Italic = SetTitleFontItalic1
         CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Underline = SetTitleFontUnderline1
         CType(TChart1.Header, Steema.TeeChart.Drawing.TextShape).Font.Strikeout = SetTitleFontStrikeout1
@@ -351,15 +352,16 @@ ErrHandler:
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         On Error GoTo ErrHandler
         Dim proc As New System.Diagnostics.Process
-        ' Shell execution opens the PDF with the viewer registered for it; the name is relative,
-        ' so it resolves against the current directory, and a failure is swallowed.
+        ' Shell execution opens the PDF with the viewer registered for it; the file is taken
+        ' from the application folder, and a failure is reported.
         proc.StartInfo.UseShellExecute = True
-        proc.StartInfo.FileName = ("zaldetoman.pdf")
+        proc.StartInfo.FileName = AppPath & "\zaldetoman.pdf"
         proc.Start()
 
         Exit Sub
 ErrHandler:
         Windows.Forms.Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
@@ -416,14 +418,16 @@ ErrHandler:
 
     Private Sub PrintDiagramToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintDiagramToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        ' If the preview raises an error, the handler skips the line that turns the scroll bar
-        ' back on.
+        ' If the preview raises an error, the handler turns the scroll bar back on and reports
+        ' the error.
         Me.LegendScrollBar1.Active = False
         TChart1.Printer.Preview()
         Me.LegendScrollBar1.Active = True
         Exit Sub
 ErrHandler:
         Windows.Forms.Cursor.Current = Cursors.Default
+        Me.LegendScrollBar1.Active = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
@@ -536,11 +540,12 @@ ErrHandler:
 
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim Export1 As Object = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
-        ' The scroll bar stays off after the export editor opens; a later copy or print turns it
-        ' back on.
+        ' The scroll bar is off while the export editor is open and turned back on when it
+        ' closes.
         Me.LegendScrollBar1.Active = False
         Export1.Text = "Export Diagram"
-        Export1.Show()
+        Export1.ShowDialog()
+        Me.LegendScrollBar1.Active = True
         On Error GoTo lab1
 
 lab1:
