@@ -183,12 +183,12 @@ Partial Public Class BarGraph
             abmax = Bar1.Chart.Axes.Bottom.MaxXValue
             abmin = Bar1.Chart.Axes.Bottom.MinXValue
             obmax = Bar1.Chart.Axes.Left.MaxYValue
-            obmin = Bar1.Chart.Axes.Top.MinYValue
+            obmin = Bar1.Chart.Axes.Left.MinYValue
             ' Label step is a tenth of the data range; for example X values from 0 to 20 give a
             ' step of 2.
             Bar1.Chart.Axes.Bottom.Increment = (Bar1.Chart.Axes.Bottom.MaxXValue - Bar1.Chart.Axes.Bottom.MinXValue) / 10
-            Bar1.Chart.Axes.Left.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Top.MinYValue) / 10
-            Bar1.Chart.Axes.Right.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Top.MinYValue) / 10
+            Bar1.Chart.Axes.Left.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Left.MinYValue) / 10
+            Bar1.Chart.Axes.Right.Increment = (Bar1.Chart.Axes.Left.MaxYValue - Bar1.Chart.Axes.Left.MinYValue) / 10
             Bar1.Chart.Axes.Top.Increment = (Bar1.Chart.Axes.Bottom.MaxXValue - Bar1.Chart.Axes.Bottom.MinXValue) / 10
         End If
         TChart1.Draw()
