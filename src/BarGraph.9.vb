@@ -144,8 +144,7 @@ Partial Public Class BarGraph
                 Bar1.Chart.Axes.Left.MinorTicks.Visible = Grid_MinorTicks_
                 Bar1.Chart.Axes.Right.MinorTicks.Visible = Grid_MinorTicks_
                 Bar1.Chart.Axes.Top.MinorTicks.Visible = False
-            ' Minor tick visibility is left as it was here, so turning tick marks off does not
-            ' hide minor ticks that were shown earlier.
+            ' Minor ticks are hidden here as well, so turning tick marks off hides them on every axis.
             Case Else
                 Bar1.Chart.Axes.Right.Labels.Visible = False
                 Bar1.Chart.Axes.Bottom.Labels.Visible = False
@@ -155,6 +154,10 @@ Partial Public Class BarGraph
                 Bar1.Chart.Axes.Right.Ticks.Visible = False
                 Bar1.Chart.Axes.Bottom.Ticks.Visible = False
                 Bar1.Chart.Axes.Top.Ticks.Visible = False
+                Bar1.Chart.Axes.Bottom.MinorTicks.Visible = False
+                Bar1.Chart.Axes.Left.MinorTicks.Visible = False
+                Bar1.Chart.Axes.Right.MinorTicks.Visible = False
+                Bar1.Chart.Axes.Top.MinorTicks.Visible = False
         End Select
 
         Select Case DChartToolStripMenuItem.Checked
