@@ -62,7 +62,11 @@ Partial Public Class BarGraph
         End If
 
         ' This line is reached only on Yes, because a YesNo box returns nothing else. The chart
-        ' and then the form are disposed here, so nothing on them may be used after this point.
+        ' and then the form are disposed once the close sequence has finished.
+        Me.BeginInvoke(New System.Windows.Forms.MethodInvoker(AddressOf DisposeChart))
+    End Sub
+
+    Private Sub DisposeChart()
         TChart1.Dispose()
         MyBase.Dispose()
     End Sub
