@@ -4,11 +4,18 @@
 ''' </summary>
 Friend Class Borders1
     Private Sub Borders1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The first preview starts out marked. Borderstyle1 is not set here, so it keeps its
-        ' earlier value until a preview is clicked.
+        ' The preview for the stored style starts out marked, the first one otherwise. Borderstyle1
+        ' is not set here, so it keeps its earlier value until a preview is clicked.
         _Picture1_0.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         _Picture1_1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         _Picture1_2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        If Borderstyle1 = 2 Then
+            _Picture1_0.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+            _Picture1_1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        ElseIf Borderstyle1 = 3 Then
+            _Picture1_0.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+            _Picture1_2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        End If
 
         _Picture1_0.Refresh()
         _Picture1_1.Refresh()
@@ -31,6 +38,7 @@ Friend Class Borders1
 
         gr1.DrawLine(whitePen, 15, 85, 85, 85)
         gr1.DrawLine(whitePen, 15, 15, 15, 85)
+        whitePen.Dispose()
 
     End Sub
     ''' <summary>
@@ -48,6 +56,7 @@ Friend Class Borders1
         gr2.DrawLine(whitePen, 15, 85, 85, 85)
         gr2.DrawLine(whitePen, 15, 15, 15, 85)
         gr2.DrawLine(whitePen, 85, 15, 85, 85)
+        whitePen.Dispose()
 
     End Sub
     ''' <summary>
@@ -66,6 +75,7 @@ Friend Class Borders1
         gr3.DrawLine(whitePen, 15, 15, 15, 85)
         gr3.DrawLine(whitePen, 85, 15, 85, 85)
         gr3.DrawLine(whitePen, 15, 15, 85, 15)
+        whitePen.Dispose()
 
     End Sub
     Private Sub _Picture1_0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Picture1_0.Click
