@@ -266,7 +266,7 @@ Partial Module CIPW
             ReDim Preserve Alk(I), FeOtT(I), FelsicIdx(I), MaficIdx(I), MgNum(I), SIdx(I)
             ReDim Preserve SilicaGrade(I)
             Alk(I) = c(9) + c(MnCol)
-            FeOtT(I) = c(4) / 1.1134 + c(5)
+            FeOtT(I) = c(4) / 1.1113 + c(5)
             ' Fe from c(4) is counted twice per formula unit, so Mg is compared against all Fe
             ' atoms.
             MgNum(I) = 100 * (c(7) / 40.304) / (c(7) / 40.304 + (c(4) / 159.6882) * 2 + c(5) / 71.8444)
@@ -577,13 +577,13 @@ Partial Module CIPW
             If Not (Hyp > 0) Then
                 MolSi = MolSi - Oliv / 3
                 If Sph > 0 And MolSi < 0 Then
-                    Perov = -MolSi
+                    Perov = 2 * -MolSi
                     If Perov > 2 * Sph / 3 Then
-                        Perov = 3 * Sph / 3
+                        Perov = 2 * Sph / 3
                     End If
                 End If
                 Sph = Sph - 3 * Perov / 2
-                MolSi = MolSi + Perov
+                MolSi = MolSi + Perov / 2
                 If Sph < 0 Then Sph = 0
                 If MolSi < 0 Then
                     Neph = 3 * -MolSi / 2
@@ -604,7 +604,7 @@ Partial Module CIPW
                         End If
                         Woll = Woll - 4 * Dcs1 / 3
                         If Not (Woll > 0) Then
-                            MolSi = MolSi + 2 * Dcs1 / 3
+                            MolSi = MolSi + Dcs1 / 3
                             If Diop > 0 And MolSi < 0 Then
                                 Dcs2 = 3 * (-MolSi / 2)
                                 If Dcs2 > 3 * Diop / 8 Then Dcs2 = 3 * Diop / 8
@@ -614,7 +614,7 @@ Partial Module CIPW
                         End If
                         Dicalc = Dcs1 + Dcs2
                         MolSi = MolSi + 2 * Dcs2 / 3
-                        If Not (Diop > 0) Then
+                        If Not (Diop > 0) And Not (Woll > 0) Then
                             Kalio = 3 * -MolSi
                             If Kalio > 3 * Leuc / 4 Then Kalio = 3 * Leuc / 4
                             Leuc = Leuc - 4 * Kalio / 3
@@ -919,10 +919,10 @@ Partial Module CIPW
 
             ' Adding 100 keeps the Q share positive for silica-deficient norms.
             kW = 100 + kW
-            IW = IW / (IW + jW + 0.0001) * 100
-            ' IW has already been turned into a percentage when jW is divided here. Swapping these
-            ' two lines changes both results. The 0.0001 avoids dividing by zero.
-            jW = jW / (IW + jW + 0.0001) * 100
+            mW = IW + jW + 0.0001
+            IW = IW / mW * 100
+            ' Both lines divide by the raw sum held in mW. The 0.0001 avoids dividing by zero.
+            jW = jW / mW * 100
             mW = kW + jW + IW
             kW = kW * 100 / mW
             jW = jW * 100 / mW
@@ -931,7 +931,7 @@ Partial Module CIPW
             bz(I, 44) = kW
             bz(I, 45) = jW
             bz(I, 46) = IW
-            HC = Qtz + Orth + Alb + Neph + KMs + Leuc
+            HC = Qtz + Orth + Alb + Neph + Kalio + Leuc
             bz(I, 54) = HC
 
             ' The Q-Ab-Or columns are filled only when the three add up to more than 60. Otherwise
