@@ -24,6 +24,7 @@ Partial Module CIPW
         ReDim i(Num, 100)
         q = Num
         RangeOfData = 100
+        StartCol = 4
         Dim AluminaRatio, LarsenIndex As Single
         Dim Job As Long
         Dim NewCol As Single
@@ -102,7 +103,7 @@ Partial Module CIPW
             ReDim Preserve SilicaGrade(Job)
 
             TotalKNa(Job) = i(Job, 9) + i(Job, MnCol)
-            TotalFe(Job) = i(Job, 4) / 1.1134 + i(Job, 5)
+            TotalFe(Job) = i(Job, 4) / 1.1113 + i(Job, 5)
             ' Molar Mg number with all iron as Fe2+. For example, MgO 8 and FeO 8 give
             ' 0.1985/(0.1985+0.1113) = 64.1.
             MGRatio(Job) = 100 * (i(Job, 7) / 40.304) / (i(Job, 7) / 40.304 + i(Job, 4) / 159.6882 * 2 + i(Job, 5) / 71.8444)
@@ -140,7 +141,7 @@ Partial Module CIPW
             ' example, total 10 with FR 0.2 gives Fe2O3 2.22 and FeO 8.
             If CalcFr = -1 Then
                 ' fraction figs if necessary
-                For FrSample = 1 To q
+                For FrSample = Job To Job
                     i(FrSample, 0) = 0
                     FrTotalIron = i(FrSample, 4) / 1.1113 + i(FrSample, 5)
                     If FR > 0.0001 Then
@@ -258,7 +259,7 @@ Partial Module CIPW
             If Alumina < 0 Then
                 Orthoclase += 5 * Alumina
                 Alumina = 0
-                KMetasilicate = 1.5 * (Potash - Orthoclase / 5)
+                KMetasilicate = 1.5 * (i(Job, MnCol) - Orthoclase / 5)
                 Silica -= KMetasilicate / 3
             End If
             If Not (Soda < Alumina) Then
@@ -266,6 +267,8 @@ Partial Module CIPW
                 Soda -= Alumina
                 If FerricIron > Soda And Acmite = 0 Then
                     Acmite = 4 * Soda
+                    Alumina -= Albite / 5
+                    FerricIron -= Acmite / 4
                 Else
                     Acmite = 4 * FerricIron
                     Soda -= FerricIron
@@ -377,13 +380,13 @@ Partial Module CIPW
             If Not (Hypersthene > 0) Then
                 Silica -= Olivine / 3
                 If Sphene > 0 And Silica < 0 Then
-                    Perovskite = -Silica
+                    Perovskite = 2 * -Silica
                     If Perovskite > 2 * Sphene / 3 Then
-                        Perovskite = 3 * Sphene / 3
+                        Perovskite = 2 * Sphene / 3
                     End If
                 End If
                 Sphene -= 3 * Perovskite / 2
-                Silica += Perovskite
+                Silica += Perovskite / 2
                 If Sphene < 0 Then
                     Sphene = 0
                 End If
@@ -494,8 +497,9 @@ Partial Module CIPW
             If WT = 2 Then
                 NormSum = Quartz + Albite + Anorthite + Orthoclase + Apatite + Halite + Thenardite + Extra1 + Extra2 + Extra3 + Extra4 + Extra5 + Extra6 + Kaliophilite + Nepheline
                 NormSum = NormSum + Extra8 + Acmite + NaMetasilicate + KMetasilicate + Corundum + Extra9 + Magnetite + Diopside + Olivine + Extra10 + Hematite
-                NormSum = NormSum + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate
+                NormSum = NormSum + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate + Perovskite
                 NormSum = NormSum / 100
+                Perovskite = Perovskite / NormSum
                 Quartz = Quartz / NormSum
                 Corundum = Corundum / NormSum
                 Extra2 = Extra2 / NormSum
@@ -563,10 +567,12 @@ Partial Module CIPW
                 Olivine = Olivine * (67.9257 - MgFraction * 21.028)
                 Diopside = Diopside * (61.8715 - MgFraction * 7.75)
                 Hypersthene = Hypersthene * (65.96535 - MgFraction * 15.771)
+                Perovskite = Perovskite * 67.9791
                 NormSum = Quartz + Albite + Anorthite + Orthoclase + Apatite + Halite + Thenardite + Extra1 + Extra2 + Extra3 + Extra4 + Extra5 + Extra6 + Kaliophilite + Nepheline
                 NormSum = NormSum + Extra8 + Acmite + NaMetasilicate + KMetasilicate + Corundum + Extra9 + Magnetite + Diopside + Olivine + Extra10 + Hematite
-                NormSum = NormSum + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate
-                NormSum = NormSum / NormTotal
+                NormSum = NormSum + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate + Perovskite
+                NormSum = NormSum / i(Job, KCol)   ' rescaled to the anhydrous oxide total
+                Perovskite = Perovskite / NormSum
                 Quartz = Quartz / NormSum
                 Corundum = Corundum / NormSum
                 Extra2 = Extra2 / NormSum
@@ -602,7 +608,7 @@ Partial Module CIPW
             ' This is the total after cutoff and any rescale. It is stored in slot 40.
             NormTotal = Quartz + Albite + Anorthite + Orthoclase + Apatite + Halite + Thenardite + Extra1 + Extra2 + Extra3 + Extra4 + Extra5 + Extra6 + Kaliophilite + Nepheline
             NormTotal = NormTotal + Extra8 + Acmite + NaMetasilicate + KMetasilicate + Corundum + Extra9 + Magnetite + Diopside + Olivine + Extra10 + Hematite
-            NormTotal = NormTotal + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate
+            NormTotal = NormTotal + Ilmenite + Rutile + Extra11 + Wollastonite + Extra12 + Extra14 + Extra15 + Sphene + Leucite + Hypersthene + Extra16 + DicalSilicate + Perovskite
 
             ' Norm results reuse the grid column constants as slot numbers. The NormTitles
             ' assignments below use the same slots, so both lists must stay aligned.
@@ -651,14 +657,14 @@ Partial Module CIPW
             Min4(Job) = i(Job, ZRCol) + i(Job, CR2O3Col)
 
             ' Calculate volume per analysis
-            VolAn(Job) = i(Job, OtherCol)
-            VolPlag(Job) = i(Job, OtherCol) + i(Job, CO2Col)
+            VolAn(Job) = i(Job, H2O2Col)
+            VolPlag(Job) = i(Job, H2O1Col) + i(Job, H2O2Col)
             VolMafics(Job) = i(Job, 37) + i(Job, 36) + i(Job, 35) + i(Job, 34) + _
                              i(Job, SCol) + i(Job, CLCol) + i(Job, FCol) + i(Job, Rb2OCol) + _
                              i(Job, SrOCol) + i(Job, BaOCol) + i(Job, H2O1Col)
             VolMaficsPlag(Job) = i(Job, 37) + i(Job, 36) + i(Job, 35) + i(Job, 34) + _
                                  i(Job, SCol) + i(Job, CLCol) + i(Job, FCol) + i(Job, Rb2OCol) + _
-                                 i(Job, SrOCol) + i(Job, BaOCol) + i(Job, SCol) + i(Job, H2O1Col) + _
+                                 i(Job, SrOCol) + i(Job, BaOCol) + i(Job, H2O1Col) + _
                                  i(Job, OtherCol) + i(Job, CO2Col)
             VolPyroxenes(Job) = i(Job, BaOCol) + i(Job, 34) + i(Job, 36) + i(Job, 37)
             VolOl(Job) = i(Job, 35)
@@ -677,12 +683,13 @@ Partial Module CIPW
             SemiQ = 100 * SemiQ / SemiTotal
             SemiM = 100 * SemiM / SemiTotal
             SemiL = 100 * SemiL / SemiTotal
+            i(Job, 44) = SemiQ
             i(Job, 45) = SemiM
             i(Job, 46) = SemiL
             RangeOfData = 46
 
             ' The differentiation index is the sum of the felsic minerals.
-            DiffIndex = Quartz + Orthoclase + Albite + Nepheline + KMetasilicate + Leucite
+            DiffIndex = Quartz + Orthoclase + Albite + Nepheline + Kaliophilite + Leucite
             i(Job, 55) = DiffIndex
 
             ' calculate Q-Ab-Or
@@ -696,10 +703,7 @@ Partial Module CIPW
 
         Next Job
 
-        ' value of TypeOfStandard shows whether Q-Ab-Or were calculated.
-        RangeOfData = 51
-        ' TypeOfStandard is reset for each row, so this reflects only the last row.
-        If TypeOfStandard = 1 Then RangeOfData = 55
+        RangeOfData = 55
         NormTitles(PCol) = "quartz"
         NormTitles(H2O1Col) = "albite"
         NormTitles(H2O2Col) = "anorthite"
@@ -742,6 +746,7 @@ Partial Module CIPW
         NormTitles(50) = "Or"
         For YA = 0 To 100
             ColTitle(YA) = ""
+            If YA >= StartCol Then ColTitle(YA) = NormTitles(YA - StartCol)
         Next YA
         ' Now go through, removing any normative columns that hold no data
         NewCol = 1
