@@ -7,6 +7,7 @@ Module CIPW
         On Error GoTo exitline
             Dim Z As Long
             Dim XC As Short
+            Dim NewForm As Main1 = Nothing
 
             Call Enable1()
 
@@ -40,6 +41,7 @@ Module CIPW
             ReDim Preserve FState(0 To ArrayCount)
             ReDim Preserve Main(ArrayCount)
             Main(ArrayCount) = New Main1   ' Dim new form
+            NewForm = Main(ArrayCount)
             Main(ArrayCount).MdiParent = MDIForm1
             Main(ArrayCount).Show()
 
@@ -79,5 +81,8 @@ Module CIPW
             Exit Sub
 
 exitline:
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            MsgBox(Err.Description)
+            If Not NewForm Is Nothing Then NewForm.Close()
     End Sub
 End Module
