@@ -257,7 +257,7 @@ Partial Module CIPW
 
             ' A zero denominator in these ratios gives NaN or Infinity, which is stored as is.
             Bases(X) = Oxide(9) + Oxide(MnCol)
-            K1(X) = Oxide(4) / 1.1134 + Oxide(5)
+            K1(X) = Oxide(4) / 1.1113 + Oxide(5)
             QO1(X) = 100 * (Oxide(7) / 40.304) / (Oxide(7) / 40.304 + Oxide(4) / 159.6882 * 2 + Oxide(5) / 71.8444)
             ALK(X) = Bases(X) / (Bases(X) + Oxide(8)) * 100
             QO2(X) = 100 * (Oxide(4) + Oxide(5)) / (Oxide(4) + Oxide(5) + Oxide(7))
@@ -514,6 +514,7 @@ Partial Module CIPW
                 Kalsilite = Kalsilite + 4 * MolK
                 Nepheline = Nepheline - 4 * MolK
                 MolNa = MolNa + MolK
+                MolK = 0
             ElseIf MolK > 0 And Nepheline < 4 * MolK Then
                 Kalsilite = Kalsilite + Nepheline
                 MolNa = MolNa + 1 / 4 * Nepheline
@@ -626,7 +627,7 @@ Partial Module CIPW
             If MolCa <= 3 / 2 * MolFe3 Then
                 Melanite = 1.6667 * MolCa
             Else
-                Melanite = 5 * MolFe3
+                Melanite = 4 * MolFe3
             End If
 1030:
             MolCa = MolCa - 3 * Melanite / 8
@@ -689,8 +690,8 @@ Partial Module CIPW
                             MolSi = 0
                             Leucite = Leucite - 0.8 * Orthoclase
                         Else
-                            Orthoclase = 1.2 * Leucite
-                            MolSi = MolSi - 0.2 * Leucite
+                            Orthoclase = 1.25 * Leucite
+                            MolSi = MolSi - 0.25 * Leucite
                             Leucite = 0
                             If MolSi <= 0.66667 * Carnegieite Then
                                 Albite = 2.5 * MolSi
@@ -719,7 +720,7 @@ Partial Module CIPW
                                     End If
                                     If MolSi > 0 And Olivine > 0 Then
                                         Hypersthene = 4 * (Olivine - OlRest) / 3
-                                        MolSi = 0
+                                        MolSi = MolSi - (Olivine - OlRest) / 3
                                         Olivine = OlRest
                                         OlRest = 0
                                     End If
@@ -842,7 +843,7 @@ Partial Module CIPW
                 Gehlenite = Gehlenite * 274
                 Akermanite = DiRatio * Akermanite * 304 + (1 - DiRatio) * Akermanite * 273
                 Wollastonite = Wollastonite * 116
-                Olivine = DiRatio * Olivine * 204 + (1 - DiRatio) * Olivine * 140
+                Olivine = OlRatio * Olivine * 204 + (1 - OlRatio) * Olivine * 140
                 Melanite = Melanite * 508
                 Hematite = Hematite * 80
                 Magnetite = Magnetite * 232
@@ -860,6 +861,7 @@ Partial Module CIPW
                 Pyrite = 120 * Pyrite
                 Chromite = Chromite * 112
                 NaCarbonate = NaCarbonate * 106
+                KCarbonate = KCarbonate * 138
                 Diopside = Diopside * DiRatio * 248 + (1 - DiRatio) * Diopside * 216
                 Hypersthene = OlRatio * Hypersthene * 264 + (1 - OlRatio) * Hypersthene * 200
                 Factor = Quartz + MolCr + Orthoclase + Albite + Leucite + Kalsilite + Nepheline + Carnegieite + NaMetasil + Acmite + Gehlenite + Akermanite + Wollastonite
@@ -946,7 +948,7 @@ Partial Module CIPW
             Mins(X, TotalCol) = Wollastonite
             Mins(X, 32) = Akermanite
             Mins(X, 33) = Gehlenite
-            Mins(X, 34) = Zircon
+            Mins(X, 34) = ZrSilicate
             Mins(X, 35) = Badylleite
             Mins(X, 36) = Sphene
             Mins(X, 37) = Leucite
@@ -963,10 +965,10 @@ Partial Module CIPW
             Min1(X) = Mins(X, 1)
             Min2(X) = Mins(X, 4)
             Min3(X) = Mins(X, 2) + Mins(X, 3)
-            Min4(X) = Mins(X, H2O1Col) + Mins(X, 36)
+            Min4(X) = Mins(X, H2O1Col) + Mins(X, 37)
             VolAn(X) = Mins(X, 3)
             VolMafics(X) = Mins(X, 37) + Mins(X, 35) + Mins(X, SCol) + Mins(X, FCol) + Mins(X, Rb2OCol) + Mins(X, CoOCol) + Mins(X, CR2O3Col) + Mins(X, NiOCol) + Mins(X, CO2Col) + Mins(X, CaCol) + Mins(X, MnCol)
-            VolOl(X) = Mins(X, 35)
+            VolOl(X) = Mins(X, SrOCol)
             VolSio2(X) = Oxide(1)
         Next
 
