@@ -561,11 +561,11 @@ Partial Module CIPW
             If Not (And1 > 0) Then
                 SiMol = SiMol - Ol / 3
                 If Ru > 0 And SiMol < 0 Then
-                    [Or] = -SiMol
-                    If [Or] > 2 * Ru / 3 Then [Or] = 3 * Ru / 3
+                    [Or] = 2 * -SiMol
+                    If [Or] > 2 * Ru / 3 Then [Or] = 2 * Ru / 3
                 End If
                 Ru = Ru - 3 * [Or] / 2
-                SiMol = SiMol + [Or]
+                SiMol = SiMol + [Or] / 2
                 If Ru < 0 Then Ru = 0
                 If SiMol < 0 Then
                     Ac = 3 * -SiMol / 2
@@ -586,7 +586,7 @@ Partial Module CIPW
                         End If
                         Pf = Pf - 4 * CsWo / 3
                         If Not (Pf > 0) Then
-                            SiMol = SiMol + 2 * CsWo / 3
+                            SiMol = SiMol + CsWo / 3
                             If [On] > 0 And SiMol < 0 Then
                                 CsDi = 3 * (-SiMol / 2)
                                 If CsDi > 3 * [On] / 8 Then CsDi = 3 * [On] / 8
@@ -597,7 +597,7 @@ Partial Module CIPW
 895:
                         Dcs = CsWo + CsDi
                         SiMol = SiMol + 2 * CsDi / 3
-                        If Not ([On] > 0) Then
+                        If Not ([On] > 0) And Not (Pf > 0) Then
                             Ap = 3 * -SiMol
                             If Ap > 3 * An / 4 Then Ap = 3 * An / 4
                             An = An - 4 * Ap / 3
@@ -840,8 +840,9 @@ Partial Module CIPW
             ' Q is offset by 100 so samples with a negative raw value stay positive. The 0.0001
             ' keeps an all-zero L and M from dividing by zero.
             QIdx = 100 + QIdx
-            LIdx = LIdx / (LIdx + MIdx + 0.0001) * 100
-            MIdx = MIdx / (LIdx + MIdx + 0.0001) * 100
+            QmlSum = LIdx + MIdx + 0.0001
+            LIdx = LIdx / QmlSum * 100
+            MIdx = MIdx / QmlSum * 100
             QmlSum = QIdx + MIdx + LIdx
             QIdx = QIdx * 100 / QmlSum
             MIdx = MIdx * 100 / QmlSum
@@ -850,7 +851,7 @@ Partial Module CIPW
             Norm(Rec, 45) = MIdx 'M
             Norm(Rec, 46) = LIdx 'L
             'Differentiation Index
-            DIdx = Qz + S1 + Tn + Ac + Cm + An
+            DIdx = Qz + S1 + Tn + Ac + Ap + An
             Norm(Rec, 54) = DIdx
             ' Q-Ab-Or shares are written only here. Otherwise columns 47 to 49 stay zero and are
             ' removed if zero for all records.
