@@ -258,7 +258,7 @@ Partial Module CIPW
             ReDim Preserve SilicaGrade(i)
 
             AlkSum(i) = Ox(9) + Ox(MnCol)
-            FeOt(i) = Ox(4) / 1.1134 + Ox(5)
+            FeOt(i) = Ox(4) / 1.1113 + Ox(5)
             ' Molar Mg ratio, with Ox(4) counted twice because each formula unit holds two Fe. For
             ' example, Ox(7) = 10, Ox(4) = 0 and Ox(5) = 10 give 0.2481 / (0.2481 + 0.1392) * 100,
             ' about 64.1.
@@ -581,7 +581,7 @@ Partial Module CIPW
             SiO2m = SiO2m - Ol / 3
 
             If Tn > 0 And SiO2m < 0 Then
-                Pf = -SiO2m
+                Pf = 2 * -SiO2m
 
                 If Pf > 2 * Tn / 3 Then
                     Pf = 2 * Tn / 3
@@ -589,7 +589,7 @@ Partial Module CIPW
             End If
 
             Tn = Tn - 3 * Pf / 2
-            SiO2m = SiO2m + Pf
+            SiO2m = SiO2m + Pf / 2
 
             If Tn < 0 Then Tn = 0
 
@@ -633,7 +633,7 @@ Partial Module CIPW
             ' When wollastonite remains, the diopside step is skipped, so DiSi stays zero.
             If Wo > 0 Then GoTo 895
 
-            SiO2m = SiO2m + 2 * WoSi / 3
+            SiO2m = SiO2m + WoSi / 3
 
             If Di > 0 And SiO2m < 0 Then
                 DiSi = 3 * (-SiO2m / 2)
@@ -648,7 +648,7 @@ Partial Module CIPW
             Cs = WoSi + DiSi
             SiO2m = SiO2m + 2 * DiSi / 3
 
-            If Di > 0 Then GoTo 899
+            If Di > 0 Or Wo > 0 Then GoTo 899
 
             Kp = 3 * (-SiO2m)
 
@@ -920,8 +920,9 @@ Partial Module CIPW
             LPole = Ort + Ab + An + 5 * (Ne + Kp) / 3 + 5 * (Lc / 4)
             QPole = 100 + QPole
 
-            LPole = LPole / (LPole + MPole + 0.0001) * 100
-            MPole = MPole / (LPole + MPole + 0.0001) * 100
+            PoleSum = LPole + MPole + 0.0001
+            LPole = LPole / PoleSum * 100
+            MPole = MPole / PoleSum * 100
 
             PoleSum = QPole + MPole + LPole
             QPole = QPole * 100 / PoleSum
@@ -932,7 +933,7 @@ Partial Module CIPW
             Normative_Minerals(i, 45) = MPole
             Normative_Minerals(i, 46) = LPole
 
-            DIndex = Qz + Ort + Ab + Ne + KMs + Lc
+            DIndex = Qz + Ort + Ab + Ne + Kp + Lc
             Normative_Minerals(i, 54) = DIndex
 
             ' Qz, Ab and Or slots are filled only when their sum exceeds 60. Otherwise slots 47 to
