@@ -15,7 +15,7 @@ Public Class ClassOpt
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Any failure, such as having no active sheet window, jumps to err_. The cursor is
-        ' restored and the dialog stays open without a message.
+        ' restored, the error is shown and the dialog stays open.
         On Error GoTo err_
 
         Cursor.Current = Cursors.WaitCursor
@@ -80,6 +80,7 @@ Public Class ClassOpt
         Exit Sub
 err_:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Critical, "Plot")
         Exit Sub
     End Sub
 
@@ -91,19 +92,18 @@ err_:
     Private Sub ClassOpt_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim K As Short
 
-        On Error GoTo err_
+        On Error Resume Next
 
         ReDim ColTitle(100)
         ' Prefilled with the title used last.
         TextBox1.Text = Title11
         If Main IsNot Nothing Then
             ' ActiveControl is converted to Grid without a check, so any other kind of active
-            ' control throws. That error jumps to err_ before the combo list is filled, and the
-            ' dialog opens with an empty list.
+            ' control throws. That error is passed over so the combo list is still filled.
             Dim MainGrid As Grid = MDIForm1.ActiveMdiChild.ActiveControl
             If MainGrid IsNot Nothing Then
                 ' Only columns 1 to 100 of row 1 are read as titles, so XCol, YCol, ZCol and Z2Col
-                ' must be 0 to 100 or the lookup fails the same way.
+                ' must be 0 to 100 or that title is skipped the same way.
                 For K = 1 To 100
                     ColTitle(K) = MainGrid.Cell(1, K).Text
                 Next K
@@ -118,6 +118,7 @@ err_:
             End If
         End If
 
+        On Error GoTo err_
         ComboBox1.Items.Add("**Plutonic**")
         ComboBox1.Items.Add("AnAbOr-Barker, 1979")
         ComboBox1.Items.Add("Carbonatites, IUGS")
