@@ -142,10 +142,11 @@ Partial Public Class FileProcOpt
             PlaceText()
         End If
         Exit Sub
-' Any runtime error jumps here and only the cursor is restored. Rows already named keep their
+' Any runtime error jumps here, the cursor is restored and the error is shown. Rows already named keep their
 ' changes, and an error before the write step leaves nothing written.
 ErrHand:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 
     ''' <summary>
@@ -252,5 +253,6 @@ ErrHand:
         Exit Sub
 ErrHand:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 End Class
