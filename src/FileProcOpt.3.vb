@@ -75,10 +75,10 @@ Partial Public Class FileProcOpt
 			areas(21, J) = Val(DataB(25, J))
 			areas(22, J) = Val(DataB(26, J))
 			areas(23, J) = Val(DataB(27, J))
-			' Slot 24 reads column 29 and slot 25 reads column 28, the reverse of their
+			' Slot 24 reads column 28 and slot 25 reads column 29, in line with their
 			' neighbours.
-			areas(24, J) = Val(DataB(29, J))
-			areas(25, J) = Val(DataB(28, J))
+			areas(24, J) = Val(DataB(28, J))
+			areas(25, J) = Val(DataB(29, J))
 			areas(26, J) = Val(DataB(30, J))
 			areas(27, J) = Val(DataB(31, J))
 
@@ -102,8 +102,8 @@ Partial Public Class FileProcOpt
 			'WRITE TO TEXT
 			'-----
 
-			For mi = 1 To 100
-				' Clears every column, the name column included, so anything not rewritten below
+			For mi = 5 To 100
+				' Clears every column from 5 up, so anything there not rewritten below
 				' comes back empty.
 				DataB(mi, J) = ""
 			Next mi
@@ -249,9 +249,10 @@ Partial Public Class FileProcOpt
 
 
 		Exit Sub
-' Any runtime error exits with no message, leaving DataB partly rewritten.
+' Any runtime error shows its message and exits, leaving DataB partly rewritten.
 Err_Renamed: 
 		System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
 		Exit Sub
 
 	End Sub
