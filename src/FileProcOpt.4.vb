@@ -92,7 +92,7 @@ Partial Public Class FileProcOpt
                     End If
                     If VolOl(i) <= 10 Then DataB(NameCol, i) = "Phonolitic Tephrite"
                 End If
-                If Min1(i) = 0 And Min4(i) >= 10 And Min3(i) <= 100 And Min3(i) >= 90 Then
+                If Min1(i) = 0 And Min4(i) >= 10 And Min4(i) <= 60 And Min3(i) <= 100 And Min3(i) >= 90 Then
                     If VolOl(i) <= 10 Then DataB(NameCol, i) = "Tephrite"
                     If VolOl(i) > 10 Then DataB(NameCol, i) = "Basanite"
                 End If
@@ -107,7 +107,7 @@ Partial Public Class FileProcOpt
                     If Val(DataD(11, i)) >= 18 And Val(DataD(6, i)) > 1 Then DataB(NameCol, i) = "Meimechite"
                 End If
             End If
-            If Val(DataD(5, i)) >= 52 And Val(DataD(5, i)) <= 52 And Val(DataD(11, i)) > 8 And Val(DataD(6, i)) < 0.5 Then DataB(NameCol, i) = "Boninite"
+            If Val(DataD(5, i)) >= 52 And Val(DataD(11, i)) > 8 And Val(DataD(6, i)) < 0.5 Then DataB(NameCol, i) = "Boninite"
 
             ' Rows 14 to 100 are cleared so that input columns do not linger beside the nine
             ' volume columns.
@@ -150,9 +150,10 @@ Next1:
         Exit Sub
 
 
-    ' The handler only restores the cursor. Names already written to DataB stay there.
+    ' The handler restores the cursor and shows the error. Names already written to DataB stay there.
     QAPFError:
         Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description)
 
     End Sub
 End Class
