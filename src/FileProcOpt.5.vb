@@ -10,8 +10,8 @@ Partial Public Class FileProcOpt
     ''' </summary>
     Public Sub QAPFPlutonicCModal()
 
-        ' Any runtime error jumps to bye. That handler only restores the cursor, so the run stops
-        ' without writing results.
+        ' Any runtime error jumps to bye. That handler restores the cursor and reports the error,
+        ' so the run stops without writing results.
         On Error GoTo bye
 
         ' This ReDim clears DataD before each run.
@@ -267,6 +267,7 @@ Partial Public Class FileProcOpt
 bye:
 
         Cursor.Current = Cursors.Default
+        MessageBox.Show(Err.Description)
 
     End Sub
 
