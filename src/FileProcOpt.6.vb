@@ -161,9 +161,9 @@ Partial Public Class FileProcOpt
         End If
 
 
-        ' This runs last, so mafics+plagioclase >= 95 with quartz <= 5 forces Gabbro over any
-        ' earlier name, including Diorite and Anorthosite.
-        If VolMaficsPlag(i) >= 95 And VolMafics(i) <= 90 And Min1(i) <= 5 Then DataB(NameCol, i) = "Gabbro"
+        ' This runs last, so mafics+plagioclase >= 95 with quartz <= 5, mafics >= 10 and
+        ' VolAn/VolPlag*100 > 50 forces Gabbro over any earlier name.
+        If VolMaficsPlag(i) >= 95 And VolMafics(i) <= 90 And Min1(i) <= 5 AndAlso VolMafics(i) >= 10 AndAlso VolAn(i) / VolPlag(i) * 100 > 50 Then DataB(NameCol, i) = "Gabbro"
         ' This exit keeps a normal run from falling into the Err handler.
         Exit Sub
 
