@@ -25,8 +25,8 @@ Partial Public Class FileProcOpt
         ' was already in the column.
         For Sample = 1 To Num
             If Min1(Sample) <= 10 And Min3(Sample) <= 10 Then DataB(NameCol, Sample) = "Pyroxenite"
-            If Min1(Sample) <= 10 And Min3(Sample) > 10 And Min3(Sample) <= 50 Then DataB(NameCol, Sample) = "Pyroxene Hornblendite"
-            If Min1(Sample) <= 10 And Min3(Sample) > 50 And Min3(Sample) <= 90 Then DataB(NameCol, Sample) = "Hornblende Pyroxenite"
+            If Min1(Sample) <= 10 And Min3(Sample) > 10 And Min3(Sample) <= 50 Then DataB(NameCol, Sample) = "Hornblende Pyroxenite"
+            If Min1(Sample) <= 10 And Min3(Sample) > 50 And Min3(Sample) <= 90 Then DataB(NameCol, Sample) = "Pyroxene Hornblendite"
             ' Comes after the pyroxene and hornblende rules, so a sample with Min2 <= 10 is named
             ' Hornblendite even when an earlier line also matched.
             If Min1(Sample) <= 10 And Min2(Sample) <= 10 Then DataB(NameCol, Sample) = "Hornblendite"
@@ -58,10 +58,11 @@ Partial Public Class FileProcOpt
             PlaceConvertText()
         End If
         Exit Sub
-' Any runtime error ends the routine here. The cursor is restored and no results are written or
-' placed.
+' Any runtime error ends the routine here. The cursor is restored, the error is shown and no
+' results are written or placed.
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        System.Windows.Forms.MessageBox.Show(Err.Description)
         Exit Sub
     End Sub
     ''' <summary>
@@ -103,6 +104,7 @@ ErrHandler:
         Exit Sub
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        System.Windows.Forms.MessageBox.Show(Err.Description)
         Exit Sub
     End Sub
     ''' <summary>
@@ -153,6 +155,7 @@ ErrHandler:
         Exit Sub
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        System.Windows.Forms.MessageBox.Show(Err.Description)
         Exit Sub
     End Sub
 
@@ -299,6 +302,7 @@ ErrHandler:
         Exit Sub
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        System.Windows.Forms.MessageBox.Show(Err.Description)
         Exit Sub
     End Sub
 End Class
