@@ -139,7 +139,7 @@ Partial Public Class FileProcOpt
                         DataB(NameCol, i) = "Phonolitic Tephrite"
                     End If
                 End If
-                If Min1(i) = 0 And Min4(i) >= 10 And Min3(i) <= 100 And Min3(i) >= 90 Then
+                If Min1(i) = 0 And Min4(i) >= 10 And Min4(i) <= 60 And Min3(i) <= 100 And Min3(i) >= 90 Then
                     If VolOl(i) <= 10 Then
                         DataB(NameCol, i) = "Tephrite"
                     End If
@@ -160,10 +160,10 @@ Partial Public Class FileProcOpt
                         If Val(DataB(11, i)) > 18 And Val(DataB(6, i)) > 1 Then
                             DataB(NameCol, i) = "Meimechite"
                         End If
-                        If Val(DataB(14, i)) + Val(DataB(13, i)) < 2 And Val(DataB(14, i)) + Val(DataB(13, i)) > 1 Then
-                            If Val(DataB(11, i)) > 18 Then
-                                DataB(NameCol, i) = "Picrite"
-                            End If
+                    End If
+                    If Val(DataB(14, i)) + Val(DataB(13, i)) < 2 And Val(DataB(14, i)) + Val(DataB(13, i)) > 1 Then
+                        If Val(DataB(11, i)) > 18 Then
+                            DataB(NameCol, i) = "Picrite"
                         End If
                     End If
                 Else
@@ -184,10 +184,11 @@ Partial Public Class FileProcOpt
             PlaceNorm()
         End If
         Exit Sub
-' Any runtime error jumps here. The cursor is reset and nothing is written back, even for samples
-' already named in DataB.
+' Any runtime error jumps here. The cursor is reset, the error is shown and nothing is written
+' back, even for samples already named in DataB.
 err_Renamed:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description)
 
     End Sub
 
@@ -222,16 +223,16 @@ err_Renamed:
                 DataB(NameCol, i) = "Olivine Clinopyroxenite"
             End If
         End If
-        ' This chain is evaluated after the olivine checks and replaces their name whenever Min2
-        ' is above 90 or at most 10, or whenever Min1 is at most 5 with Min2 between those bounds.
-        If Min2(i) > 90 Then 'Ultramafic Mafic
+        ' This chain is evaluated after the olivine checks and names a sample only when Min1 is
+        ' at most 5.
+        If Min2(i) > 90 And Min1(i) <= 5 Then 'Ultramafic Mafic
             DataB(NameCol, i) = "Orthopyroxenite"
         ElseIf Min2(i) <= 90 And Min2(i) > 10 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Websterite"
-        ElseIf Min2(i) <= 10 Then
+        ElseIf Min2(i) <= 10 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Clinopyroxenite"
         Else
-            If Min2(i) > 90 Then 'Ultramafic Mafic
+            If Min2(i) > 90 And Min1(i) <= 5 Then 'Ultramafic Mafic
                 DataB(NameCol, i) = "Orthopyroxenite"
             End If
         End If
@@ -302,7 +303,7 @@ err_Renamed:
             DataB(NameCol, i) = "Anorthosite"
         End If
         If Min1(i) <= 90 And Min1(i) > 65 Then 'Plagioclase rich mafic
-            If Min3(i) <= 95 Then
+            If Min2(i) > 95 Then
                 DataB(NameCol, i) = "Gabbro"
             ElseIf Min2(i) <= 95 And Min2(i) > 5 Then
                 DataB(NameCol, i) = "Pyroxene Hornblende Gabbro"
