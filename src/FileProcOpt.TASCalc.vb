@@ -14,8 +14,8 @@ Partial Public Class FileProcOpt
         Dim Mafic() As Single, Sindex() As Single, SolidIndex() As Single
         Dim II As Long
         ' Any runtime error, including a cast failure when the active control is not a grid, jumps
-        ' to Err_Renamed. That handler only restores the cursor, and DataB keeps whatever was
-        ' written so far.
+        ' to Err_Renamed. That handler reports the error and restores the cursor, and DataB keeps
+        ' whatever was written so far.
         On Error GoTo Err_Renamed
 
         ReDim DataCalc(100, Module1.Num)
@@ -24,7 +24,7 @@ Partial Public Class FileProcOpt
             Readfromfile()
         Else
             If Not Main Is Nothing Then
-                Dim ActiveSS As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
+                Dim ActiveSS As FlexCell.Grid = CType(MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
                 If Not ActiveSS Is Nothing Then
                     With ActiveSS
                         .Cell(1, 32).Text = "K2O+Na2O"
@@ -81,10 +81,10 @@ Partial Public Class FileProcOpt
             DataCalc(21, I) = Val(Module1.DataB(25, I))
             DataCalc(22, I) = Val(Module1.DataB(26, I))
             DataCalc(23, I) = Val(Module1.DataB(27, I))
-            ' Rows 24 and 25 are read crosswise, so when DataCalc is written back, columns 28 and
-            ' 29 trade places.
-            DataCalc(24, I) = Val(Module1.DataB(29, I))
-            DataCalc(25, I) = Val(Module1.DataB(28, I))
+            ' Rows 24 and 25 come from columns 28 and 29, so when DataCalc is written back, both
+            ' columns keep their places.
+            DataCalc(24, I) = Val(Module1.DataB(28, I))
+            DataCalc(25, I) = Val(Module1.DataB(29, I))
             DataCalc(26, I) = Val(Module1.DataB(30, I))
             DataCalc(27, I) = Val(Module1.DataB(31, I))
 
@@ -107,9 +107,9 @@ Partial Public Class FileProcOpt
                 Sumcatsanhy(I) = DataCalc(II, I) + Sumcatsanhy(I)
             Next II
 
-            ' All 100 columns, including 1-4, are cleared. Oxides then go back to columns 5-32,
+            ' Columns 5-100 are cleared, so columns 1-4 are kept. Oxides then go back to columns 5-32,
             ' and columns 31 and 32 are overwritten by the indices.
-            For II = 1 To 100
+            For II = 5 To 100
                 Module1.DataB(II, I) = ""
             Next II
             For II = 1 To 28
@@ -286,6 +286,7 @@ Partial Public Class FileProcOpt
         Exit Sub
 Err_Renamed:
 
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
         Cursor.Current = Cursors.Default
 
     End Sub
