@@ -172,8 +172,8 @@ Partial Public Class FileProcOpt
 	''' </summary>
 	Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
 
-		' Any runtime error jumps to MsgErr, which only restores the cursor. The batch ends
-		' silently at the failing file.
+		' Any runtime error jumps to MsgErr, which restores the cursor and reports the error. The
+		' batch ends at the failing file.
 		On Error GoTo MsgErr
 
 		Calcfromfile1 = True
@@ -195,9 +195,9 @@ Partial Public Class FileProcOpt
         FR = Val(TextBox3.Text)
 
         If CheckBox1.Checked = True Then
-            UseFeR = False And CalcFr = 0
+            UseFeR = False : CalcFr = 0
         Else
-            UseFeR = True And CalcFr = -1
+            UseFeR = False : CalcFr = -1
         End If
 
         ' WT, and ConvtoVolume, are only set when a matching option is checked. Otherwise they
@@ -261,6 +261,7 @@ Partial Public Class FileProcOpt
         Exit Sub
 MsgErr:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
 
     End Sub
 
@@ -301,9 +302,9 @@ MsgErr:
         FR = Val(TextBox3.Text)
 
         If CheckBox1.Checked = True Then
-            UseFeR = False And CalcFr = 0
+            UseFeR = False : CalcFr = 0
         Else
-            UseFeR = True And CalcFr = -1
+            UseFeR = False : CalcFr = -1
         End If
 
         If Usebatchfiles = True Then
@@ -389,6 +390,7 @@ MsgErr:
         Exit Sub
 MsgErr:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
     End Sub
 
     ''' <summary>
@@ -451,9 +453,9 @@ MsgErr:
             If Min2(i) > 90 Then
                 DataB(NameCol, i) = "Pyroxenite"
             ElseIf Min2(i) <= 90 And Min2(i) > 50 And Min1(i) <= 5 Then
-                DataB(NameCol, i) = "Pyroxene Hornblendite"
-            ElseIf Min2(i) <= 50 And Min2(i) > 10 And Min1(i) <= 5 Then
                 DataB(NameCol, i) = "Hornblende Pyroxenite"
+            ElseIf Min2(i) <= 50 And Min2(i) > 10 And Min1(i) <= 5 Then
+                DataB(NameCol, i) = "Pyroxene Hornblendite"
             ElseIf Min2(i) <= 10 Then
                 DataB(NameCol, i) = "Hornblendite"
             End If
