@@ -313,7 +313,7 @@ Partial Public Class LineGraph
 
                 Line1.Chart.Axes.Bottom.Grid.Visible = True
                 Line1.Chart.Axes.Left.Grid.Visible = True
-                Line1.Chart.Axes.Top.Grid.Visible = True
+                Line1.Chart.Axes.Right.Grid.Visible = True
                 Line1.Chart.Axes.Top.Grid.Visible = True
 
         End Select
