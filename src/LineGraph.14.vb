@@ -114,7 +114,7 @@ Partial Public Class LineGraph
             ' Data coordinates are kept alongside the pixel position so CompactObjects can
             ' reposition the label.
             AX(Objects) = Line1.XScreenToValue(AL(Objects))
-            BX(Objects) = Line1.YScreenToValue(e.Y)
+            BX(Objects) = Line1.YScreenToValue(BL(Objects))
             RectSymbol(Objects).Active = True 'ENABLE MRANNOTATION # Objects
             RectSymbol(Objects).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -193,7 +193,7 @@ Partial Public Class LineGraph
             AL(Objects) = RectSymbol(Objects).Left
             BL(Objects) = RectSymbol(Objects).Top
             AX(Objects) = Line1.XScreenToValue(AL(Objects))
-            BX(Objects) = Line1.YScreenToValue(e.Y)
+            BX(Objects) = Line1.YScreenToValue(BL(Objects))
             RectSymbol(Objects).Active = True 'ENABLE MRANNOTATION # Objects
             RectSymbol(Objects).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -349,7 +349,7 @@ ErrHandler:
             Case 3
         End Select
         Template0 = 0
-        InputFileStream = New FileStream(TemplateFile, FileMode.Open)
+        InputFileStream = New FileStream(TemplateFile, FileMode.Open, FileAccess.Read)
         StreamReader1 = New StreamReader(InputFileStream)
         Dim LineDelimited As Object
 
@@ -379,6 +379,8 @@ ErrHandler:
 ErrHandler:
         Cursor.Current = Cursors.Default
         ErrorMsg1 = Err.Description
+        If StreamReader1 IsNot Nothing Then StreamReader1.Close()
+        If InputFileStream IsNot Nothing Then InputFileStream.Close()
         MsgBox(ErrorMsg1, MsgBoxStyle.Exclamation, "Open File Error")
         Exit Sub
     End Sub
