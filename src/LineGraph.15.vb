@@ -137,7 +137,7 @@ DiaErr1:
 
     Private Sub SortPoints()
         Dim N, JZ As Integer
-        Dim A As Single
+        Dim A As Double
         Dim B As String
         Dim C As Color
         Dim D As Boolean
