@@ -312,30 +312,29 @@ Partial Public Class LineGraph
     End Sub
 
     Private Sub ToolStripMenuItem26_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem26.Click
-        ' Line1's chart gets the 3D depth percent, while Line2 and Line3 get a pen width of the
-        ' same number.
+        ' Sets the same 3D depth percent through all three series.
         Line1.Chart.Aspect.Chart3DPercent = 10
-        Line2.Chart.Graphics3D.Pen.Width = 10
-        Line3.Chart.Graphics3D.Pen.Width = 10
+        Line2.Chart.Aspect.Chart3DPercent = 10
+        Line3.Chart.Aspect.Chart3DPercent = 10
 
     End Sub
 
     Private Sub ToolStripMenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem27.Click
         Line1.Chart.Aspect.Chart3DPercent = 25
-        Line2.Chart.Graphics3D.Pen.Width = 25
-        Line3.Chart.Graphics3D.Pen.Width = 25
+        Line2.Chart.Aspect.Chart3DPercent = 25
+        Line3.Chart.Aspect.Chart3DPercent = 25
     End Sub
 
     Private Sub ToolStripMenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem28.Click
         Line1.Chart.Aspect.Chart3DPercent = 50
-        Line2.Chart.Graphics3D.Pen.Width = 50
-        Line3.Chart.Graphics3D.Pen.Width = 50
+        Line2.Chart.Aspect.Chart3DPercent = 50
+        Line3.Chart.Aspect.Chart3DPercent = 50
     End Sub
 
     Private Sub ToolStripMenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem29.Click
         Line1.Chart.Aspect.Chart3DPercent = 75
-        Line2.Chart.Graphics3D.Pen.Width = 75
-        Line3.Chart.Graphics3D.Pen.Width = 75
+        Line2.Chart.Aspect.Chart3DPercent = 75
+        Line3.Chart.Aspect.Chart3DPercent = 75
     End Sub
 
     Private Sub ToolStripMenuItem25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem25.Click
