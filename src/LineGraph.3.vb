@@ -243,7 +243,8 @@ Err_Handler:
     End Sub
 
     ''' <summary>
-    ''' Asks before closing. No cancels the close; Yes disposes the chart and then the form.
+    ''' Asks before closing. No cancels the close; Yes disposes the chart, and the form once the
+    ''' close has finished.
     ''' </summary>
     Private Sub LineGraph_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim AMsg As String = "Exiting will delete all. Do you want to close the chart and delete all?"
@@ -260,7 +261,7 @@ Err_Handler:
         End If
         TChart1.Dispose()
 
-        Me.Dispose()
+        Me.BeginInvoke(New MethodInvoker(Sub() If Not Me.IsDisposed Then Me.Dispose()))
     End Sub
 
     Public Sub PlotTemplate()   ' Subroutine to plot an external legend line
@@ -430,11 +431,11 @@ Err_Handler:
                 XMax1 = Line1.Chart.Axes.Bottom.MaxXValue
                 XMin1 = Line1.Chart.Axes.Bottom.MinXValue
                 YMax1 = Line1.Chart.Axes.Left.MaxYValue
-                YMin1 = Line1.Chart.Axes.Top.MinYValue
+                YMin1 = Line1.Chart.Axes.Left.MinYValue
 
                 Line1.Chart.Axes.Bottom.Increment = (Line1.Chart.Axes.Bottom.MaxXValue - Line1.Chart.Axes.Bottom.MinXValue) / 10
-                Line1.Chart.Axes.Left.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Top.MinYValue) / 10
-                Line1.Chart.Axes.Right.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Top.MinYValue) / 10
+                Line1.Chart.Axes.Left.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Left.MinYValue) / 10
+                Line1.Chart.Axes.Right.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Left.MinYValue) / 10
                 Line1.Chart.Axes.Top.Increment = (Line1.Chart.Axes.Bottom.MaxXValue - Line1.Chart.Axes.Bottom.MinXValue) / 10
         End Select
 
