@@ -354,10 +354,12 @@ Partial Public Class LineGraph
         Next i
 
         Exit Sub
-' Any error ends the pass silently. The arrays are then only partly filled, and NumSamps1 holds
-' whatever count was reached.
+' Any error ends the pass and is reported. The arrays are then only partly filled, so NumSamps1
+' is set to 0 and no points are plotted.
 errorhandler:
+        NumSamps1 = 0
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 
     Sub Color1()
@@ -425,6 +427,7 @@ errorhandler:
         Cursor.Current = Cursors.Default
         FoundText = False
         MoveBox = False
+        DrawBox = False
         DrawBoxStatus = False
         MoveStatus2 = False
         TextLine = False
