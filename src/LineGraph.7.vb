@@ -38,12 +38,13 @@ Partial Public Class LineGraph
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
 
         Dim ExportDialog1 As Object = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
-        ' Nothing in this form turns the legend scroll bar back on after exporting.
+        ' The legend scroll bar is turned back on when the export dialog closes.
         LegendScrollBar1.Active = False
         With ExportDialog1
             ExportDialog1.Text = "Export Diagram"
-            ExportDialog1.Show()
+            ExportDialog1.ShowDialog()
         End With
+        LegendScrollBar1.Active = True
 
         On Error GoTo EndHere
 EndHere:
