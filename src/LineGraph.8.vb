@@ -478,12 +478,12 @@ Partial Public Class LineGraph
                 MaxX = Line1.Chart.Axes.Bottom.MaxXValue
                 minx = Line1.Chart.Axes.Bottom.MinXValue
                 MaxyY = Line1.Chart.Axes.Left.MaxYValue
-                minY = Line1.Chart.Axes.Top.MinYValue
+                minY = Line1.Chart.Axes.Left.MinYValue
 
 
                 Line1.Chart.Axes.Bottom.Increment = (Line1.Chart.Axes.Bottom.MaxXValue - Line1.Chart.Axes.Bottom.MinXValue) / 10
-                Line1.Chart.Axes.Left.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Top.MinYValue) / 10
-                Line1.Chart.Axes.Right.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Top.MinYValue) / 10
+                Line1.Chart.Axes.Left.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Left.MinYValue) / 10
+                Line1.Chart.Axes.Right.Increment = (Line1.Chart.Axes.Left.MaxYValue - Line1.Chart.Axes.Left.MinYValue) / 10
                 Line1.Chart.Axes.Top.Increment = (Line1.Chart.Axes.Bottom.MaxXValue - Line1.Chart.Axes.Bottom.MinXValue) / 10
             End If
         End With
@@ -493,9 +493,10 @@ Partial Public Class LineGraph
 
 LL:
 
-        ' The error is not re-raised or shown. The method returns with whatever points were added
-        ' before the failure, and TChart1.Draw is skipped.
+        ' The cursor is reset and the error is raised again to the caller. Points added before
+        ' the failure stay, and TChart1.Draw is skipped.
         Cursor.Current = Cursors.Default
+        Err.Raise(Err.Number, Err.Source, Err.Description)
 
     End Sub
 
