@@ -190,8 +190,8 @@ Partial Public Class LineGraph
         Resizing = True
         Offset = 10
         Repeat = False
-        ' SetChartFonts colours both the axis labels and the axis titles with this value, not with
-        ' the stored axis font colours.
+        ' SetChartFonts colours the axis labels and the axis titles with the stored axis font
+        ' colours, not with this value.
         FontBackColor = System.Drawing.ColorTranslator.FromOle(Module1.DefaultColor)
         ' Draw Color... changes the pen of new lines, boxes and ellipses; it starts in this colour.
         DrawColor = FontBackColor
@@ -449,11 +449,11 @@ Trap:
         Line1.Chart.Axes.Left.Labels.Font.Strikeout = AxesFontStrikeOut1
         Line1.Chart.Axes.Top.Labels.Font.Strikeout = AxesFontStrikeOut1
 
-        ' FontBackColor is set in InitVariables; before that it holds Color.Empty.
-        Line1.Chart.Axes.Bottom.Labels.Font.Color = FontBackColor
-        Line1.Chart.Axes.Right.Labels.Font.Color = FontBackColor
-        Line1.Chart.Axes.Left.Labels.Font.Color = FontBackColor
-        Line1.Chart.Axes.Top.Labels.Font.Color = FontBackColor
+        ' Label colours come from the stored axis label font colour.
+        Line1.Chart.Axes.Bottom.Labels.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesFontColor1)
+        Line1.Chart.Axes.Right.Labels.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesFontColor1)
+        Line1.Chart.Axes.Left.Labels.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesFontColor1)
+        Line1.Chart.Axes.Top.Labels.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesFontColor1)
 
 
         'Axes title style
@@ -488,10 +488,10 @@ Trap:
         Line1.Chart.Axes.Left.Title.Font.Strikeout = AxesTFontStrikeOut1
         Line1.Chart.Axes.Top.Title.Font.Strikeout = AxesTFontStrikeOut1
 
-        Line1.Chart.Axes.Bottom.Title.Font.Color = FontBackColor
-        Line1.Chart.Axes.Right.Title.Font.Color = FontBackColor
-        Line1.Chart.Axes.Left.Title.Font.Color = FontBackColor
-        Line1.Chart.Axes.Top.Title.Font.Color = FontBackColor
+        Line1.Chart.Axes.Bottom.Title.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesTFontColor1)
+        Line1.Chart.Axes.Right.Title.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesTFontColor1)
+        Line1.Chart.Axes.Left.Title.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesTFontColor1)
+        Line1.Chart.Axes.Top.Title.Font.Color = System.Drawing.ColorTranslator.FromOle(AxesTFontColor1)
 
         ' AutoSize lets each title grow to fit the new font size.
         Line1.Chart.Axes.Bottom.Title.AutoSize = True
