@@ -45,9 +45,9 @@ Partial Public Class MDIForm1
             If Min2(i) > 90 Then
                 DataB(NameCol, i) = "Pyroxenite"
             ElseIf Min2(i) <= 90 And Min2(i) > 50 And Min1(i) <= 5 Then
-                DataB(NameCol, i) = "Pyroxene Hornblendite"
-            ElseIf Min2(i) <= 50 And Min2(i) > 10 And Min1(i) <= 5 Then
                 DataB(NameCol, i) = "Hornblende Pyroxenite"
+            ElseIf Min2(i) <= 50 And Min2(i) > 10 And Min1(i) <= 5 Then
+                DataB(NameCol, i) = "Pyroxene Hornblendite"
             ElseIf Min2(i) <= 10 Then
                 DataB(NameCol, i) = "Hornblendite"
             End If
@@ -93,13 +93,13 @@ colorerr:
                 DataB(NameCol, i) = "Olivine Clinopyroxenite"
             End If
         End If
-        If Min2(i) > 90 Then
+        If Min2(i) > 90 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Orthopyroxenite"
         ElseIf Min2(i) <= 90 And Min2(i) > 10 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Websterite"
-        ElseIf Min2(i) <= 10 Then
+        ElseIf Min2(i) <= 10 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Clinopyroxenite"
-        ElseIf Min2(i) > 90 Then
+        ElseIf Min2(i) > 90 And Min1(i) <= 5 Then
             DataB(NameCol, i) = "Orthopyroxenite"
         End If
         Exit Sub
@@ -158,7 +158,7 @@ colorerr:
             DataB(NameCol, i) = "Anorthosite"
         End If
         If Min1(i) <= 90 And Min1(i) > 65 Then
-            If Min3(i) <= 95 Then
+            If Min2(i) > 95 Then
                 DataB(NameCol, i) = "Gabbro"
             ElseIf Min2(i) <= 95 And Min2(i) > 5 Then
                 DataB(NameCol, i) = "Pyroxene Hornblende Gabbro"
