@@ -165,7 +165,7 @@ Partial Public Class MDIForm1
                     If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Diorite"
                     If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Anorthosite"
-                    If VolMafics(i) + ff(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
+                    If VolMafics(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
 
                     If VolMafics(i) >= 90 And VolOl(i) >= 40 And VolOl(i) <= 90 Then DataB(NameCol, i) = "Peridotite"
                     If VolMafics(i) >= 90 And VolOl(i) <= 40 Then DataB(NameCol, i) = "Pyroxenite or Hornblendite"
@@ -292,8 +292,9 @@ Partial Public Class MDIForm1
 
 Err_Renamed:
 
-        ' Resets the cursor so the form is usable after a failed run. No message is shown.
+        ' Resets the cursor so the form is usable after a failed run. The error description is shown.
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
         Exit Sub
 
     End Sub
@@ -361,8 +362,8 @@ Err_Renamed:
     End Sub
 
     ''' <summary>
-    ''' Volcanic counterpart of QAPFPlutonic. It always writes the names through PlaceConvertText,
-    ''' whatever Calcfromfile1 is.
+    ''' Volcanic counterpart of QAPFPlutonic. It writes the names back to the source chosen by
+    ''' Calcfromfile1.
     ''' </summary>
     Public Sub QAPFVolcanic()
         'QAP Volcanic Diagram
@@ -406,10 +407,13 @@ Err_Renamed:
                     DataB(NameCol, i) = "Alkali Feldspar Trachyte"
                 End If
 
-                ' Uses strict bounds, so Min1 of exactly 5 or 20 with ff <= 10 matches neither
-                ' this block nor the one above it unless Min4 = 0.
-                If Min1(i) > 5 And Min1(i) < 20 And ff(i) <= 10 Then
+                ' Uses inclusive bounds, as the plutonic routine does.
+                If Min1(i) >= 5 And Min1(i) <= 20 And ff(i) <= 10 Then
                     DataB(NameCol, i) = "Quartz Alkali Feldspar Trachyte"
+                End If
+
+                If Min1(i) >= 20 And Min1(i) <= 60 And ff(i) <= 10 Then
+                    DataB(NameCol, i) = "Alkali Feldspar Rhyolite"
                 End If
 
                 If Min4(i) = 0 And Min1(i) <= 5 And ff(i) <= 65 And ff(i) >= 35 Then
@@ -542,13 +546,18 @@ Err_Renamed:
 
         Next i
 
-        PlaceConvertText()
+        If Calcfromfile1 = True Then
+            Writetofile()
+        Else
+            PlaceConvertText()
+        End If
 
         Exit Sub
 
 
 Error_handler:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
         Exit Sub
 
     End Sub
