@@ -15,7 +15,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Birefringence" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ' AutoSize makes the picture box take the full size of the image.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
@@ -25,7 +25,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "PeriodicTable" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -34,7 +34,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Colorchart" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -43,7 +43,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Geoage" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -52,7 +52,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Mapsymbols1" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -61,7 +61,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Mapsymbols2" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -70,7 +70,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Paleosymbols" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -79,7 +79,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Sedsymbol" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -88,7 +88,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Timescale1" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -97,7 +97,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Timescale2" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -106,7 +106,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Timescale3" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -115,7 +115,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Timescale4" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -128,7 +128,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Conglomerates" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub DynamometamorphicToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DynamometamorphicToolStripMenuItem1.Click
@@ -136,7 +136,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Dyno" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub LamprophyresToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LamprophyresToolStripMenuItem1.Click
@@ -144,7 +144,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Lamprophyres" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub LimestonesToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LimestonesToolStripMenuItem3.Click
@@ -152,7 +152,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Limestones" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub MeteoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MeteoritesToolStripMenuItem1.Click
@@ -160,7 +160,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Meteorites" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub MudstonesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MudstonesToolStripMenuItem1.Click
@@ -168,7 +168,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Mudstones" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub PhosphoritesToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PhosphoritesToolStripMenuItem1.Click
@@ -176,7 +176,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Phosphorites" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub PyroclasticsToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PyroclasticsToolStripMenuItem2.Click
@@ -184,7 +184,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Pyro2" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub SubdivisionsToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SubdivisionsToolStripMenuItem1.Click
@@ -192,7 +192,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Subdivisions" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub VolcaniclasticsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VolcaniclasticsToolStripMenuItem.Click
@@ -200,7 +200,13 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Volcaniclastics" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
+        ReplacePicture(bmp)
+    End Sub
+
+    Private Sub ReplacePicture(ByVal bmp As Bitmap)
+        Dim oldImage As System.Drawing.Image = ShowPicture1.PictureBox1.Image
         ShowPicture1.PictureBox1.Image = bmp
+        If oldImage IsNot Nothing AndAlso oldImage IsNot bmp Then oldImage.Dispose()
     End Sub
 
     Private Sub GeneralRockClassificationGSLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneralRockClassificationGSLToolStripMenuItem.Click
@@ -208,7 +214,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "RockClassGSL" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
     End Sub
 
     Private Sub ToolStripMenuItem35_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
@@ -216,7 +222,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "ColorchartGSL" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -225,7 +231,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "RockHardness" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -234,7 +240,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "Weathering" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -243,7 +249,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "OreDeposits" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -252,7 +258,7 @@ Partial Public Class MDIForm1
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\" & "MohsHardness" & ".jpg"
         Dim bmp As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bmp
+        ReplacePicture(bmp)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -335,7 +341,7 @@ Partial Public Class MDIForm1
     ''' <summary>
     ''' The filter list matches mnuSave except that the tab delimited entry lists only *.txt, so the
     ''' indexes are the same. Any error from the dialog or from SaveAs1 jumps to the end label and
-    ''' the click ends with no message.
+    ''' is shown in a message box.
     ''' </summary>
     Private Sub butSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butSave.Click
 7:      On Error GoTo 30
@@ -346,7 +352,8 @@ Partial Public Class MDIForm1
 26:         Filter1 = sfd.FilterIndex
 27:         SaveAs1(Filename1, Filter1)
         End If
-30:
+        Exit Sub
+30:     MsgBox(Err.Description, MsgBoxStyle.Critical)
     End Sub
 
     Private Sub butPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butPrintPreview.Click
@@ -447,18 +454,18 @@ Partial Public Class MDIForm1
 
     End Sub
     ''' <summary>
-    ''' The manual's name is relative, so it is looked up in the current working directory, not
-    ''' necessarily the program folder. Shell execute opens it with the default PDF viewer. On
-    ''' failure the cursor is reset and no message is shown; GoTo 100 skips that reset on success.
+    ''' The manual is looked up in the program folder. Shell execute opens it with the default PDF
+    ''' viewer. On failure the cursor is reset and the error is shown; GoTo 100 skips both on success.
     ''' </summary>
     Private Sub ContentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         On Error GoTo 30
         Dim proc As New Process()
         proc.StartInfo.UseShellExecute = True
-        proc.StartInfo.FileName = "zaldetoman.pdf"
+        proc.StartInfo.FileName = Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         proc.Start()
         GoTo 100
 30:     Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 100:
     End Sub
 
