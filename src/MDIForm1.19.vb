@@ -107,7 +107,7 @@ Partial Public Class MDIForm1
                     If VolOl(I) > 10 Then DataB(NameCol, I) = "Phonolitic Basanite"
                     If VolOl(I) <= 10 Then DataB(NameCol, I) = "Phonolitic Tephrite"
                 End If
-                If Min1(I) = 0 And Min4(I) >= 10 And Min3(I) <= 100 And Min3(I) >= 90 Then
+                If Min1(I) = 0 And Min4(I) >= 10 And Min4(I) <= 60 And Min3(I) <= 100 And Min3(I) >= 90 Then
                     If VolOl(I) <= 10 Then
                         DataB(NameCol, I) = "Tephrite"
                     Else
@@ -145,7 +145,7 @@ Partial Public Class MDIForm1
                 End If
 
             End If
-            If Val(DataD(5, I)) >= 52 And Val(DataD(5, I)) <= 52 And Val(DataD(11, I)) > 8 And Val(DataD(6, I)) < 0.5 Then
+            If Val(DataD(5, I)) >= 52 And Val(DataD(11, I)) > 8 And Val(DataD(6, I)) < 0.5 Then
                 For J = 14 To 100
                     DataB(J, I) = ""
                 Next J
