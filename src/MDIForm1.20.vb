@@ -14,7 +14,7 @@ Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
     Public Sub QAPFPlutonicCModal()
-        ' Any runtime error jumps to oops, which only restores the cursor. Names and columns
+        ' Any runtime error jumps to oops, which restores the cursor and shows the error. Names and columns
         ' already written for earlier samples stay as they are.
         On Error GoTo oops
         '
@@ -207,6 +207,7 @@ oops:
         ' Error Trap
         '
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     ''' <summary>
@@ -352,6 +353,7 @@ oops:
         ' Error Trap
         '
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
 End Class
