@@ -16,8 +16,8 @@ Partial Public Class MDIForm1
         Dim VolCalc(,) As Single
         Dim A As Long
 
-        ' Any runtime error jumps to the end and only resets the cursor, leaving DataB partly
-        ' updated.
+        ' Any runtime error jumps to the end, resets the cursor and reports the error, leaving
+        ' DataB partly updated.
         On Error GoTo TASCerror
 
         ReDim VolCalc(100, Num)
@@ -218,6 +218,7 @@ Partial Public Class MDIForm1
 
 TASCerror:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
 
     End Sub
 
