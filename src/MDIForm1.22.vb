@@ -12,7 +12,7 @@ Partial Public Class MDIForm1
     Sub TASCModal()
         ' Index 0 is unused. Each array grows to hold samples 1 to Num.
         Dim i2(), IM(), FeoC(), K2ON2O(), ABPlusAN(), ANOL(), QC() As Single
-        ' Any runtime error jumps to err_, which only restores the cursor. No message is shown,
+        ' Any runtime error jumps to err_, which restores the cursor and shows the error message,
         ' and DataB keeps whatever was written before the failure.
         On Error GoTo err_
 
@@ -85,10 +85,13 @@ Partial Public Class MDIForm1
             DatX(21, j) = Val(DataB(25, j))
             DatX(22, j) = Val(DataB(26, j))
             DatX(23, j) = Val(DataB(27, j))
-            DatX(24, j) = Val(DataB(29, j))
-            DatX(25, j) = Val(DataB(28, j))
+            DatX(24, j) = Val(DataB(28, j))
+            DatX(25, j) = Val(DataB(29, j))
             DatX(26, j) = Val(DataB(30, j))
             DatX(27, j) = Val(DataB(31, j))
+            For ar = 34 To 85
+                DatX(ar, j) = Val(DataB(ar + 4, j))
+            Next
 
             'alkalinity indices
             K2ON2O(j) = DatX(9, j) + DatX(10, j) 'k2o+na2o
@@ -261,8 +264,8 @@ Partial Public Class MDIForm1
             Next j
         End If
 
-        ' Columns 5 to 100 are reset to "0" and then refilled from DatX rows 1 to 80. Only rows 1
-        ' to 27 were ever read, so columns 32 to 84 come out 0, apart from the indices rewritten
+        ' Columns 5 to 100 are reset to "0" and then refilled from DatX rows 1 to 85. Rows 28 to
+        ' 33 were never read, so columns 32 to 37 come out 0 until the indices are rewritten
         ' below.
         For j = 1 To Num
 
@@ -272,7 +275,7 @@ Partial Public Class MDIForm1
 
             Next ar
 
-            For ar = 1 To 80
+            For ar = 1 To 85
 
                 DataB(ar + 5 - 1, j) = DatX(ar, j)
 
@@ -289,14 +292,14 @@ Partial Public Class MDIForm1
 
             ' Each grade includes its lower bound and excludes its upper: SiO2 45.0 is Basic and
             ' 63.0 is Acid. Below 35 the column keeps the "0" set above.
-            If Val(DataB(5, j)) >= 35.0# And Val(DataB(5, j)) < 45.0# Then DataB(85, j) = "Ultrabasic"
-            If Val(DataB(5, j)) >= 45.0# And Val(DataB(5, j)) < 52.0# Then DataB(85, j) = "Basic"
-            If Val(DataB(5, j)) >= 52.0# And Val(DataB(5, j)) < 63.0# Then DataB(85, j) = "Intermediate"
-            If Val(DataB(5, j)) >= 63.0# Then DataB(85, j) = "Acid"
+            If Val(DataB(5, j)) >= 35.0# And Val(DataB(5, j)) < 45.0# Then DataB(90, j) = "Ultrabasic"
+            If Val(DataB(5, j)) >= 45.0# And Val(DataB(5, j)) < 52.0# Then DataB(90, j) = "Basic"
+            If Val(DataB(5, j)) >= 52.0# And Val(DataB(5, j)) < 63.0# Then DataB(90, j) = "Intermediate"
+            If Val(DataB(5, j)) >= 63.0# Then DataB(90, j) = "Acid"
 
         Next j
-        ' Matches the last column written, the silica grade in column 85.
-        NumCols = 85
+        ' Matches the last column written, the silica grade in column 90.
+        NumCols = 90
         ' In file mode the results are written and the routine leaves before any grid or
         ' status-bar update.
         If Calcfromfile1 = True Then
@@ -429,6 +432,7 @@ Partial Public Class MDIForm1
 
 err_:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
     End Sub
 
     Private Sub LettersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LettersToolStripMenuItem.Click
