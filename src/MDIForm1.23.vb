@@ -115,8 +115,7 @@ onfullcipwclick:
 
 
     ''' <summary>
-    ''' Runs the full CIPW norm in volume mode. This path has no cancel check before the result is
-    ''' placed in the grid.
+    ''' Runs the full CIPW norm in volume mode. A cancelled run leaves the grid untouched.
     ''' </summary>
     Private Sub DoFullCIPW()
         CIPW.CalcFr = 0
@@ -137,6 +136,10 @@ onfullcipwclick:
         ConvtoVolume = True
         WT = 3 ' Calculate volumes
         CIPWFull(WT)
+        If CancelSelect = -1 Then
+            CancelSelect = 0
+            Exit Sub
+        End If
         PlaceNorm()
         FState(Val(ActiveMdiChild.Tag)).Edit1 = True
         If ConvtoVolume = True Then
@@ -221,8 +224,8 @@ oniupuscw1click:
             Exit Sub
         End If
         ConvtoVolume = True
-        ' The CO2 usage here is passed as a fixed value.
-        CalcCIPWIUGS1(IUGSNorm.ECO2Usage.kCO2AsOthers)
+        ' The CO2 usage chosen in the dialog is passed on.
+        CalcCIPWIUGS1(CO2Allocation)
         ConvtoVolume = False
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -287,7 +290,7 @@ onfullioputclick:
         GraphicsFile1 = AppPath & "\diagrams\PeriodicTableXRF.jpg"
         Dim objectAsTypeValue As System.Drawing.Bitmap
         objectAsTypeValue = New System.Drawing.Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = objectAsTypeValue
+        ReplacePicture(objectAsTypeValue)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -299,7 +302,7 @@ onfullioputclick:
         GraphicsFile1 = AppPath & "\diagrams\ElementsList.jpg"
         Dim objectAsTypeValue As System.Drawing.Bitmap
         objectAsTypeValue = New System.Drawing.Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = objectAsTypeValue
+        ReplacePicture(objectAsTypeValue)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -310,9 +313,9 @@ onfullioputclick:
         Dim myProcess As New Process()
         With myProcess
             ' Shell execute is needed to open a document or web page with its associated program.
-            ' A bare file name is looked up from the current working directory.
+            ' The file is looked up in the program folder.
             .StartInfo.UseShellExecute = True
-            .StartInfo.FileName = "IMA_Master_List.pdf"
+            .StartInfo.FileName = My.Application.Info.DirectoryPath & "\IMA_Master_List.pdf"
             .Start()
         End With
         Exit Sub
@@ -400,10 +403,10 @@ onviewf76:
     Private Sub ToolStripMenuItem28_Click_1(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles ToolStripMenuItem28.Click
         Dim r As FlexCell.Grid
-        If Main Is Nothing = False Then
-            ' CType throws InvalidCastException when the active control is not a Grid. Nothing
-            ' passes through and is caught by the check below.
-            r = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Main Is Nothing = False AndAlso ActiveMdiChild IsNot Nothing Then
+            ' TryCast gives Nothing when the active control is not a Grid, and that is caught by
+            ' the check below.
+            r = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             Dim i As Int16
             If r Is Nothing = False Then
                 ' Columns 1 to 100 of the header row are blanked first, so headers left by another
@@ -447,8 +450,8 @@ onviewf76:
     Private Sub ToolStripMenuItem33_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
         Dim r As FlexCell.Grid
-        If Main Is Nothing = False Then
-            r = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Main Is Nothing = False AndAlso ActiveMdiChild IsNot Nothing Then
+            r = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             Dim i As Int16
             If r Is Nothing = False Then
                 For i = 1 To 100
