@@ -13,8 +13,8 @@ Partial Public Class MDIForm1
 
 
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click, OpenToolStripButton.Click
-        ' Any error from the dialog or from Open1 jumps to EndSub and ends the handler without a
-        ' message.
+        ' Any error from the dialog or from Open1 jumps to EndSub, which shows its message and
+        ' ends the handler.
         On Error GoTo EndSub
         Dim z As New OpenFileDialog()
         Const tit As String = "Cannot Open"
@@ -50,10 +50,11 @@ Partial Public Class MDIForm1
             Open1(Filename1, Delimiter1, Skip1, Filter1)
         End If
 EndSub:
+        If Err.Number <> 0 Then MessageBox.Show(Err.Description, tit, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
 
     Private Sub mnuSaveAs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSaveAs.Click
-        ' Any error from the dialog or from SaveAs1 ends the handler without a message.
+        ' Any error from the dialog or from SaveAs1 shows its message and ends the handler.
         On Error GoTo EndHere
 
         Dim d As New SaveFileDialog()
@@ -68,6 +69,7 @@ EndSub:
 
         End If
 EndHere:
+        If Err.Number <> 0 Then MessageBox.Show(Err.Description, "Cannot Save", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         ' Closing the main window ends the program.
