@@ -63,10 +63,10 @@ Partial Public Class MDIForm1
     Private Sub CharnockitesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CharnockitesToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
             ' Only a focused grid gets headings. The Nothing test covers a child with no focused
-            ' control, while a focused control of another type makes CType throw.
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            ' control or a focused control of another type.
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 ' Row 1 holds the headings. Clearing 100 columns covers the widest layout, Whole
@@ -108,10 +108,16 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub PlutonicToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlutonicToolStripMenuItem.Click
 
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        Dim Counter As Short
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
+                For Counter = 1 To 100 'eliminate existing columns
+
+                    Form.Cell(1, Counter).Text = ""
+
+                Next Counter
 
                 ' This string alone separates this layout from Melilite-Volcanic.
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Melilite-Plutonic"
@@ -138,8 +144,8 @@ Partial Public Class MDIForm1
     Private Sub VolcanicToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles VolcanicToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -171,8 +177,8 @@ Partial Public Class MDIForm1
     Private Sub QAPPlutonicToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QAPPlutonicToolStripMenuItem1.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -207,9 +213,9 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub FAPPlutonicToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FAPPlutonicToolStripMenuItem2.Click
         Dim Counter As Short
-        If Not Main Is Nothing Then
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
 
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
             If Not Form Is Nothing Then
 
@@ -242,9 +248,9 @@ Partial Public Class MDIForm1
     Private Sub PlagPxOlToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlagPxOlToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
 
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
             If Not Form Is Nothing Then
 
@@ -279,8 +285,8 @@ Partial Public Class MDIForm1
     Private Sub PlagPxHblToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlagPxHblToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -311,8 +317,8 @@ Partial Public Class MDIForm1
     Private Sub PlagOpxCpxToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PlagOpxCpxToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -344,8 +350,8 @@ Partial Public Class MDIForm1
     Private Sub OlOpxCpxToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OlOpxCpxToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -378,8 +384,8 @@ Partial Public Class MDIForm1
 
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
@@ -412,8 +418,8 @@ Partial Public Class MDIForm1
     Private Sub QAPFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles QAPFToolStripMenuItem.Click
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -439,8 +445,8 @@ Partial Public Class MDIForm1
 
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -467,8 +473,8 @@ Partial Public Class MDIForm1
 
 
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -493,8 +499,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub SandstonesQtzClayFeldsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SandstonesQtzClayFeldsToolStripMenuItem.Click
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -519,8 +525,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub SandstonesToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SandstonesToolStripMenuItem1.Click
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -547,8 +553,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub ArenitesQtzFEldsRFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArenitesQtzFEldsRFToolStripMenuItem.Click
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -578,8 +584,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub WackesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WackesToolStripMenuItem.Click
         Dim Counter As Short
-        If Not Main Is Nothing Then
-            Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
+            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Form Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
                     Form.Cell(1, Counter).Text = ""
@@ -603,16 +609,16 @@ Partial Public Class MDIForm1
     End Sub
 
     ''' <summary>
-    ''' Whole Rock layout. It uses the same guards as the other handlers, written as early exits. It
+    ''' Whole Rock layout. Its guards, written as early exits, also skip a missing child or a non-grid control. It
     ''' fills columns 1 to 93, the widest layout, which sets the lower bound for the 100-column
     ''' clear.
     ''' </summary>
     Private Sub InsertWholeRockHeadingsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsertWholeRockHeadingsToolStripMenuItem.Click
 
-        If Main Is Nothing Then Exit Sub
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
         Dim counter As Short
-        Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
         If Form Is Nothing Then Exit Sub
 
