@@ -12,11 +12,10 @@ Partial Public Class MDIForm1
 	Private Sub InsertMultiElementHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertMultiElementHeadingsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			' Precondition: the active control of the active child must be its FlexCell grid. With
-			' Option Strict Off this narrowing assignment compiles, and the type is checked only
-			' at run time.
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			' Precondition: the active control of the active child must be its FlexCell grid. Any
+			' other control leaves Grid as Nothing, and the command does nothing.
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				
@@ -68,8 +67,8 @@ Partial Public Class MDIForm1
 	Private Sub InsertDiamindHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDiamindHeadingsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -94,8 +93,8 @@ Partial Public Class MDIForm1
 	Private Sub InsertXYHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertXYHeadingsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -117,8 +116,8 @@ Partial Public Class MDIForm1
 	Private Sub InsertTernaryHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertTernaryHeadingsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -142,8 +141,8 @@ Partial Public Class MDIForm1
 	Private Sub IgneousToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles IgneousToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -229,8 +228,8 @@ Partial Public Class MDIForm1
     Private Sub PyroclasticsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PyroclasticsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -260,8 +259,8 @@ Partial Public Class MDIForm1
     Private Sub MixedPyroEpiclasticsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MixedPyroEpiclasticsToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -297,8 +296,8 @@ Partial Public Class MDIForm1
 	Private Sub MetamorphicToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MetamorphicToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -378,8 +377,8 @@ Partial Public Class MDIForm1
 	Private Sub SedimentaryToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SedimentaryToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -444,8 +443,8 @@ Partial Public Class MDIForm1
 	Private Sub LimestonesToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LimestonesToolStripMenuItem.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
 				Dim i As Short
 				For i = 1 To 100
@@ -526,8 +525,8 @@ Partial Public Class MDIForm1
 		' returns.
 		OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1171Ig.wrr", Delimiter1, Skip1, Filter1)
 		Dim Grid As FlexCell.Grid
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not (Grid Is Nothing) Then
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Report-Igneous"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
@@ -564,8 +563,8 @@ Partial Public Class MDIForm1
 	Private Sub FormatToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FormatToolStripMenuItem1.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
 			If Not Grid Is Nothing Then
                 ' Uses the same GraphType string as the igneous loader, so a sheet carries one
                 ' label whether it was loaded or only restyled.
@@ -602,8 +601,8 @@ Partial Public Class MDIForm1
 		Skip1 = 0
 		OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1175pyro.wrr", Delimiter1, Skip1, Filter1)
 		Dim Grid As FlexCell.Grid
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not (Grid Is Nothing) Then
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Report-Pyro/Epi"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
@@ -636,8 +635,8 @@ Partial Public Class MDIForm1
 	Private Sub FormatToolStripMenuItem3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FormatToolStripMenuItem3.Click
 		Dim Grid As FlexCell.Grid
 		
-		If Not (Main Is Nothing) Then
-			Grid = ActiveMdiChild.ActiveControl
+		If Not (ActiveMdiChild Is Nothing) Then
+			Grid = TryCast(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Not Grid Is Nothing Then
                 ' Uses the same GraphType string as the pyro loader.
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Report-Pyro/Epi"
