@@ -11,12 +11,12 @@ Partial Public Class MDIForm1
         ' OpenTextFile call.
         OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1172met.wrr", Delimiter1, Skip1, Filter1)
 
-        ' Checked only after the template is opened. The active child is then assumed to exist.
-        If Main Is Nothing Then Exit Sub
+        ' Checked only after the template is opened.
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
-        ' The active control of the active child must be a FlexCell grid. The conversion fails
-        ' otherwise, and this handler has no error trap.
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        ' The active control of the active child must be a FlexCell grid; any other control
+        ' gives Nothing and the handler ends.
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         ' The child's Tag holds its FState index as text, read with Val.
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Metamorphic"
@@ -55,8 +55,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub FormatToolStripMenuItem6_Click(sender As System.Object, e As System.EventArgs) Handles FormatToolStripMenuItem6.Click
 
-        If Main Is Nothing Then Exit Sub
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Metamorphic"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -89,9 +89,9 @@ Partial Public Class MDIForm1
         ' repeats the same cells.
         OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1173sed.wrr", Delimiter1, Skip1, Filter1)
 
-        If Main Is Nothing Then Exit Sub
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Sedimentary"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -129,8 +129,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub FormatToolStripMenuItem2_Click(sender As System.Object, e As System.EventArgs) Handles FormatToolStripMenuItem2.Click
 
-        If Main Is Nothing Then Exit Sub
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Sedimentary"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -169,9 +169,9 @@ Partial Public Class MDIForm1
         ' The limestone layout differs: a heading is on row 10, and the sheet is sized to 41 rows.
         OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1174lime.wrr", Delimiter1, Skip1, Filter1)
 
-        If Main Is Nothing Then Exit Sub
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Limestones"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -207,8 +207,8 @@ Partial Public Class MDIForm1
     ''' </summary>
     Private Sub FormatToolStripMenuItem5_Click(sender As System.Object, e As System.EventArgs) Handles FormatToolStripMenuItem5.Click
 
-        If Main Is Nothing Then Exit Sub
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Limestones"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -243,9 +243,9 @@ Partial Public Class MDIForm1
         ' The ore layout adds a heading at row 34, column 9.
         OpenTextFile(My.Application.Info.DirectoryPath & "\templates\1176ore.wrr", Delimiter1, Skip1, Filter1)
 
-        If Main Is Nothing Then Exit Sub
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Ore"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -278,8 +278,8 @@ Partial Public Class MDIForm1
     ''' Must match the ore cell list in NewToolStripMenuItem4_Click.
     ''' </summary>
     Private Sub FormatToolStripMenuItem4_Click(sender As System.Object, e As System.EventArgs) Handles FormatToolStripMenuItem4.Click
-        If Main Is Nothing Then Exit Sub
-        Dim ReportGrid As FlexCell.Grid = Me.ActiveMdiChild.ActiveControl
+        If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
+        Dim ReportGrid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
         If ReportGrid Is Nothing Then Exit Sub
         FState(Val(Me.ActiveMdiChild.Tag)).GraphType = "Report-Ore"
         ToolStripStatusLabel1.Text = FState(Val(Me.ActiveMdiChild.Tag)).GraphType
@@ -311,10 +311,14 @@ Partial Public Class MDIForm1
         On Error GoTo err_cmdRenorm
         Dim i As Long
         Dim j As Short
-        ' A blank or non-numeric entry becomes 0 after Val, which makes the scale divisor zero for
-        ' every row.
+        ' A blank or non-numeric entry becomes 0 after Val, and the recalculation is then
+        ' abandoned.
         TotalNormal = InputBox("Please input the the new sum:", , "100")
         TotalNormal = Val(TotalNormal)
+        If TotalNormal = 0 Then
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
         ReadGrid()
         If Num <= 0 Then
             MsgBox("Insufficient Data", MsgBoxStyle.Exclamation, "Calculation Error")
@@ -372,6 +376,7 @@ Partial Public Class MDIForm1
             ' TotalChem now holds old total divided by new total, used as a divisor. For example,
             ' oxides summing to 98.50 with a new sum of 100 give 0.985, so 49.25 becomes 50.00.
             TotalChem(i) = TotalChem(i) / TotalNormal
+            If TotalChem(i) = 0 Then TotalChem(i) = 1
 
             D1(1, i) = D1(1, i) / TotalChem(i)
             D1(2, i) = D1(2, i) / TotalChem(i)
