@@ -61,6 +61,7 @@ Partial Public Class MDIForm1
         End If
         WT = 3
         Call CIPWFull(WT)
+        If CancelSelect = True Then Exit Sub
         Call PlaceNorm()
         FState(Val(ActiveMdiChild.Tag)).Edit1 = True
         FState(Val(ActiveMdiChild.Tag)).GraphType = "Full CIPW wt%"
@@ -223,8 +224,8 @@ Partial Public Class MDIForm1
 
         End If
 
-        ' The status label only changes when the data came from files.
-        If Calcfromfile1 = True Then
+        ' The status label only changes when the data came from the grid.
+        If Calcfromfile1 = False Then
             FState(Val(ActiveMdiChild.Tag)).Edit1 = True
             FState(Val(ActiveMdiChild.Tag)).GraphType = "Chemical Classification"
             ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
@@ -234,7 +235,7 @@ Partial Public Class MDIForm1
     Public Sub QAPFPlutonicC()
 Dim K As Long
 Dim Fm As Single
-' Any run-time error jumps to L0, which only resets the cursor. Samples after the failing one keep
+' Any run-time error jumps to L0, which resets the cursor and reports the error. Samples after the failing one keep
 ' their old names, and nothing is written to file or placed in the grid.
 On Error GoTo L0
 
@@ -499,6 +500,7 @@ End If
 Exit Sub
 L0:
 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Calculation Error")
 End Sub
 
 End Class
