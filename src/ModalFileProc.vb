@@ -66,6 +66,7 @@ Public Class ModalFileProc
 
         ' Set only after a valid scheme is chosen.
         Calcfromfile1 = True
+        Cancel1 = 0
 
         Me.Close()
 
