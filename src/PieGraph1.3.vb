@@ -539,7 +539,7 @@ InitXY_Error:
 
 		Pie1.ColorEach = True
 
-		Pie1.PercentFormat = CStr(True)
+		Pie1.PercentFormat = "##0.## %"
 
 		' A pointCount of 0 adds no slices. Min1 must hold at least pointCount entries
 		' starting at index 0.
