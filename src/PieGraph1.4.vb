@@ -46,7 +46,7 @@ Partial Public Class PieGraph1
         Dim THeight1 As Integer
         THeight1 = TChart1.Height
         ' With Minimum 0, Maximum 100 and a 400-pixel chart, YUser1 = 25 gives 100.
-        YPix1 = ((YUser1 - Pie1.Chart.Axes.Left.Minimum) * (THeight1 / Pie1.Chart.Axes.Left.Maximum))
+        YPix1 = ((YUser1 - Pie1.Chart.Axes.Left.Minimum) * (THeight1 / (Pie1.Chart.Axes.Left.Maximum - Pie1.Chart.Axes.Left.Minimum)))
     End Sub
     Sub ConvYtoPix2(ByRef XUser1 As Single, ByRef YUser1 As Single, ByRef YPix1 As Integer)
         TChart1.Draw()
