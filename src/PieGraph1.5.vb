@@ -30,7 +30,7 @@ Partial Public Class PieGraph1
             nobj += 1
             ReDim Preserve TextTools(nobj)
             TextTools(nobj) = New RectangleTool(TChart1.Chart)
-            TextTools(nobj).PositionUnits = Steema.TeeChart.PositionUnits.Percent
+            TextTools(nobj).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
             TextTools(nobj).AllowResize = True
             TextTools(nobj).AllowEdit = True
             TextTools(nobj).AllowDrag = True
@@ -91,7 +91,7 @@ Partial Public Class PieGraph1
             LinesCounter += 1
             ReDim Preserve TextTools(nobj)
             TextTools(nobj) = New RectangleTool(TChart1.Chart)
-            TextTools(nobj).PositionUnits = Steema.TeeChart.PositionUnits.Percent
+            TextTools(nobj).PositionUnits = Steema.TeeChart.PositionUnits.Pixels
             TextTools(nobj).AllowResize = True
             TextTools(nobj).AllowEdit = True
             TextTools(nobj).AllowDrag = True
@@ -142,6 +142,7 @@ Partial Public Class PieGraph1
             ReDim Preserve TextYValues(nobj)
             ReDim Preserve IsNewText(nobj) 'new text string
             IsNewText(nobj) = True 'new text string
+            TextStrings(nobj) = SymbolType
             TextColors(nobj) = TextColor
             TextFontNames(nobj) = TextFontName
             TextFontSizes(nobj) = TextFontSize
