@@ -53,7 +53,7 @@ Partial Public Class PieGraph1
         ' used.
         For Count4 = NewObjectCount To 1 Step -1
             CType(DrawTextArray(Count4), Steema.TeeChart.Tools.Annotation).EndEdit()
-            If DrawTextDeleted(Count4) = False Then
+            If DrawTextDeleted(Count4) = True Then
                 TempObjectCount = TempObjectCount + 1
                 For Count5 = Count4 To NewObjectCount - 1
                     FontColorArray(Count5) = FontColorArray(Count5 + 1)
@@ -85,8 +85,8 @@ Partial Public Class PieGraph1
                 Next
             End If
         Next Count4
-        ' TempObjectCount is the number of slots that were not marked deleted, and NewObjectCount
-        ' drops by that amount. Example: 5 slots with 2 kept gives a new count of 3.
+        ' TempObjectCount is the number of slots that were marked deleted, and NewObjectCount
+        ' drops by that amount. Example: 5 slots with 2 deleted gives a new count of 3.
         NewObjectCount = NewObjectCount - TempObjectCount
 
         For Count4 = 1 To NewObjectCount
@@ -340,6 +340,8 @@ err_:
         TemplateLoaded = True
         Exit Sub
 err_:
+        If aStreamReader IsNot Nothing Then aStreamReader.Close()
+        If aFileStream IsNot Nothing Then aFileStream.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
         System.Windows.Forms.Cursor.Current = Cursors.Default
         Exit Sub
