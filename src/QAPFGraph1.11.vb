@@ -572,7 +572,8 @@ OuterError1:
                 ' selected line and a selected text.
                 If (AnnotSel = True) Then
                     UndoDrawToolStripMenuItem.Enabled = False
-                    ' The text tool stays active. Only its frame and fill are turned off.
+                    ' The text tool is switched off, and its frame and fill are turned off too.
+                    DrawText(AnnotSelIndex).Active = False
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Visible = True
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Color = System.Drawing.Color.Black
                     CType(DrawText(AnnotSelIndex).Shape, Steema.TeeChart.Drawing.Shape).Pen.Visible = False
