@@ -103,7 +103,7 @@ Partial Public Class QAPFGraph1
             ' Axis values are kept alongside the pixel positions so CompactObjects can place the
             ' object again with CalcXPosValue and CalcYPosValue.
             MoveLeftX(NumObjects) = Points1.XScreenToValue(AnnLeft(NumObjects))
-            MoveTopY(NumObjects) = Points1.YScreenToValue(e.Y)
+            MoveTopY(NumObjects) = Points1.YScreenToValue(AnnTop(NumObjects))
 
             GSel(NumObjects).Active = True
             GSel(NumObjects).Shape.Visible = True
@@ -178,7 +178,7 @@ Partial Public Class QAPFGraph1
             AnnLeft(NumObjects) = GSel(NumObjects).Left
             AnnTop(NumObjects) = GSel(NumObjects).Top
             MoveLeftX(NumObjects) = Points1.XScreenToValue(AnnLeft(NumObjects))
-            MoveTopY(NumObjects) = Points1.YScreenToValue(e.Y)
+            MoveTopY(NumObjects) = Points1.YScreenToValue(AnnTop(NumObjects))
             GSel(NumObjects).Active = True
             GSel(NumObjects).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
