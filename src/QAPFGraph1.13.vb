@@ -64,8 +64,8 @@ Partial Public Class QAPFGraph1
 
         End Select
 
-        Dim myfile As System.IO.FileStream
-        Dim myreader As System.IO.StreamReader
+        Dim myfile As System.IO.FileStream = Nothing
+        Dim myreader As System.IO.StreamReader = Nothing
         Dim thingArray As Object
 
         Dim i As Integer = 0
@@ -107,6 +107,8 @@ Partial Public Class QAPFGraph1
         Exit Sub
 
 Err_Handler:
+        If Not myreader Is Nothing Then myreader.Close()
+        If Not myfile Is Nothing Then myfile.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
