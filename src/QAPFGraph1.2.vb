@@ -125,9 +125,10 @@ Partial Public Class QAPFGraph1
         Exit Sub
 
 
-' Any error ends plotting, leaving whatever was already drawn.
+' Any error ends plotting, leaving whatever was already drawn, and is shown.
 ErrHandler:
         Cursor.Current = System.Windows.Forms.Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
     Sub Convert1()
         On Error GoTo ErrHandler
