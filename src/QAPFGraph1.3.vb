@@ -380,10 +380,10 @@ Partial Public Class QAPFGraph1
 
             'M.
             a = 96
-            ' a = 96 is the width at y = 6, whose left edge is 2, and it is reused by N through Q.
+            ' a = 96 is the width at y = 4, whose left edge is 2, and it is reused by N through Q.
             ' For Q, x = 2 + 0.95 * 96 = 93.2.
             fx = 0.03 * a + 2
-            fy = 6
+            fy = 4
             ConvXtoPix2(fx, fy, fx)
             ConvYtoPix2(fx, fy, fy)
             fx2(13) = fx
@@ -394,7 +394,7 @@ Partial Public Class QAPFGraph1
 
             'N.
             fx = 0.14 * a + 2
-            fy = 6
+            fy = 4
             ConvXtoPix2(fx, fy, fx)
             ConvYtoPix2(fx, fy, fy)
             fx2(14) = fx
@@ -405,7 +405,7 @@ Partial Public Class QAPFGraph1
 
             'O.
             fx = 0.39 * a + 2
-            fy = 6
+            fy = 4
             ConvXtoPix2(fx, fy, fx)
             ConvYtoPix2(fx, fy, fy)
             fx2(15) = fx
@@ -416,7 +416,7 @@ Partial Public Class QAPFGraph1
 
             'P.
             fx = 0.69 * a + 2
-            fy = 6
+            fy = 4
             ConvXtoPix2(fx, fy, fx)
             ConvYtoPix2(fx, fy, fy)
             fx2(16) = fx
@@ -427,7 +427,7 @@ Partial Public Class QAPFGraph1
 
             'Q.
             fx = 0.95 * a + 2
-            fy = 6
+            fy = 4
             ConvXtoPix2(fx, fy, fx)
             ConvYtoPix2(fx, fy, fy)
             fx2(17) = fx
