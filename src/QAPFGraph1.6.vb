@@ -773,7 +773,7 @@ ToolStripButton5_ClickError:
 
 
     ''' <summary>
-    ''' Cancel is read from CancelSelect instead of the ShowDialog result. Resetting it to 0 stops
+    ''' Cancel in the dialog sets CancelSelect to -1. Resetting it to 0 stops
     ''' the next call from being treated as cancelled.
     ''' </summary>
     Public Sub ChangeFonts()
@@ -781,7 +781,7 @@ ToolStripButton5_ClickError:
 
         FontDialog1.ShowColor = True
 
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
