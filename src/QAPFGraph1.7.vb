@@ -217,7 +217,7 @@ ParseError:
         On Error GoTo DispError
         ' ShowColor must be on for the colour chosen in the dialog to be read below.
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -241,7 +241,7 @@ DispError:
         'Fonts for Axes labels
         On Error GoTo ParseError
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -268,7 +268,7 @@ ParseError:
         'font for axes label
         On Error GoTo ParseError
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -315,6 +315,7 @@ ParseError:
         TChart1.Header.Font.Name = GraphTitleFont
         ' CInt rounds halves to even, so a size of 10.5 becomes 10 and 11.5 becomes 12.
         TChart1.Header.Font.Size = CInt(GraphTitleFontSize)
+        TChart1.Header.Font.Bold = GraphTitleBold
         TChart1.Header.Font.Italic = GraphTitleItalic
         TChart1.Header.Font.Underline = GraphTitleUnderline
         TChart1.Header.Font.Strikeout = GraphTitleStrikeOut
