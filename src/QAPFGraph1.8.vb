@@ -93,19 +93,20 @@ ME1:    Cursor.Current = Cursors.Default
         Dim myProcess As New Diagnostics.Process
         ' use a ProcessStartInfo to instruct what to open the PDF with
         With myProcess.StartInfo
-            ' Shell execution opens the PDF with its associated program. The bare file name is
-            ' resolved against the current directory.
+            ' Shell execution opens the PDF with its associated program. The file is taken from
+            ' the application folder.
             .UseShellExecute = True
-            .FileName = "zaldetoman.pdf"
+            .FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         End With
 
         ' start the process
         myProcess.Start()
         Exit Sub
 
-' If the start fails, only the cursor is reset, and no message is shown.
+' If the start fails, the cursor is reset and the error is shown.
 MF1:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
     Private Sub StartRockWizardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         Shell(AppPath & "/wrwizard.exe", AppWinStyle.NormalFocus)
@@ -146,13 +147,15 @@ MF1:
 
     Private Sub PrintToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintDiagramToolStripMenuItem.Click
         On Error GoTo Errorhand
-        ' If Preview throws, the handler does not switch the scroll bar back on.
+        ' If Preview throws, the handler switches the scroll bar back on.
         LegendScrollBar1.Active = False
         TChart1.Printer.Preview()
         LegendScrollBar1.Active = True
         Exit Sub
 Errorhand:
+        LegendScrollBar1.Active = True
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
     Public Sub PrintDiagram1()
     End Sub
@@ -180,7 +183,7 @@ Errorhand:
             Qs = CSng(100 - Bs * 0.5 - Bs * 0.5)
             ' Qs reduces to 100 - Bs, so Ys works out to Xs - Bs/2. For example, a point at X=60,
             ' Y=20 gives Bs=20, Qs=80, Ys=50 and Y=30, and the three values sum to 100.
-            Ys = CSng((Xs - Bs * 0.5) / Qs * 100) / 100 * (100 - Bs)
+            Ys = CSng(Xs - Bs * 0.5)
             Y = CSng(100 - Bs - Ys)
             xVal = Format(Bs, "##0.0")
             yVal = Format(Y, "##0.0")
@@ -361,7 +364,8 @@ Errorhand: Cursor.Current = Cursors.Default
         ExportDiagram = New Steema.TeeChart.Editors.Export.ExportEditor(TChart1.Chart)
         LegendScrollBar1.Active = False
         ExportDiagram.Text = "Export Diagram"
-        ExportDiagram.Show()
+        ExportDiagram.ShowDialog()
+        LegendScrollBar1.Active = True
         On Error GoTo ExportExit
 ExportExit:
 
