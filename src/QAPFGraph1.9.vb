@@ -42,7 +42,7 @@ Partial Public Class QAPFGraph1
 
         ' Scroll bars are needed when the chart is wider than the form or taller than the client
         ' area below the menu and tool strips.
-        If TChart1.Width > Me.Width Or TChart1.Height > Me.ClientSize.Height - Me.ToolStrip1.Height - Me.MenuStrip1.Height Then
+        If PlotIt = False And (CInt(PointWidth) > Me.Width Or CInt(PointSize) > Me.ClientSize.Height - Me.ToolStrip1.Height - Me.MenuStrip1.Height) Then
             HScrollBar1.Height = 20
             VScrollBar1.Width = 20
 
