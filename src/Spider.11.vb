@@ -152,7 +152,7 @@ Partial Public Class Spider
                 Points1.Chart.Axes.Bottom.Grid.Visible = True
                 Points1.Chart.Axes.Left.Grid.Visible = True
                 Points1.Chart.Axes.Top.Grid.Visible = True
-                Points1.Chart.Axes.Top.Grid.Visible = True
+                Points1.Chart.Axes.Right.Grid.Visible = True
         End Select
         Exit Sub
 
@@ -295,6 +295,7 @@ ShowGridError:
 
     Private Sub ToolStripTextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox2.KeyPress
 
+        On Error GoTo ToolStripTextBox2Error
         Dim keyc As Char
         keyc = e.KeyChar
         Dim NewPoint As Integer
@@ -308,6 +309,7 @@ ShowGridError:
 
         End If
 
+ToolStripTextBox2Error:
     End Sub
 
     Private Sub ToolStripTextBox2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
