@@ -121,7 +121,7 @@ Partial Public Class Spider
             LeftObj(SymX) = UndoColors(SymX).Left
             TopObj(SymX) = UndoColors(SymX).Top
             XValO(SymX) = Points1.XScreenToValue(LeftObj(SymX))
-            YValO(SymX) = CSng(Points1.YScreenToValue(e.Y))
+            YValO(SymX) = CSng(Points1.YScreenToValue(TopObj(SymX)))
             UndoColors(SymX).Active = True
             UndoColors(SymX).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -200,7 +200,7 @@ Partial Public Class Spider
             LeftObj(SymX) = UndoColors(SymX).Left
             TopObj(SymX) = UndoColors(SymX).Top
             XValO(SymX) = Points1.XScreenToValue(LeftObj(SymX))
-            YValO(SymX) = CSng(Points1.YScreenToValue(e.Y))
+            YValO(SymX) = CSng(Points1.YScreenToValue(TopObj(SymX)))
             UndoColors(SymX).Active = True
             UndoColors(SymX).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
