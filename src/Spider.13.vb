@@ -54,10 +54,10 @@ Partial Public Class Spider
             ThisWidth = TempBox(i).Width
             ThisHeight = TempBox(i).Height
 
-            ' A box's top-left corner is stored as data values (RectX, RectY) and converted to
-            ' pixels here, while its width and height are already in pixels. Boxes not yet drawn
+            ' A box's left edge and vertical centre are stored as data values (RectX, RectY) and
+            ' converted to pixels here, while its width and height are already in pixels. Boxes not yet drawn
             ' are skipped.
-            If RectDrawn(i) AndAlso (XPix >= Points1.CalcXPosValue(RectX(i)) And XPix <= Points1.CalcXPosValue(RectX(i)) + ThisWidth And YPix >= Points1.CalcYPosValue(RectY(i)) And YPix <= Points1.CalcYPosValue(RectY(i)) + ThisHeight) Then
+            If RectDrawn(i) AndAlso (XPix >= Points1.CalcXPosValue(RectX(i)) And XPix <= Points1.CalcXPosValue(RectX(i)) + ThisWidth And YPix >= Points1.CalcYPosValue(RectY(i)) - ThisHeight / 2 And YPix <= Points1.CalcYPosValue(RectY(i)) + ThisHeight / 2) Then
 
                 CurrList = i
                 EditingList = True
@@ -407,7 +407,7 @@ EndCheckList:
                 For j = 1 To NumFixeds
 
                     Shape2FixList(j).PositionUnits = PositionUnits.Percent
-                    Shape2FixList(j).Left = FixedX(j) - Shape2FixList(1).Bounds.Width / 4
+                    Shape2FixList(j).Left = FixedX(j) - Shape2FixList(j).Bounds.Width / 4
                     Shape2FixList(j).Top = FixedY(j)
 
                 Next
