@@ -8,8 +8,8 @@ Partial Public Class Spider
     Inherits System.Windows.Forms.Form
 
     Sub Spider_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Any error ends the load at this point. Only the cursor is reset, and the title and point
-        ' label may be left unset.
+        ' Any error ends the load at this point. The cursor is reset and the error is reported, and
+        ' the title and point label may be left unset.
         On Error GoTo Show
 
         InitVariables()
@@ -99,6 +99,7 @@ Partial Public Class Spider
         Exit Sub
 Show:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem7.Click
@@ -208,7 +209,9 @@ Show:
         ' constructor throw. The returned Graphics draws into PBox.Image and is disposable, so it
         ' belongs to the caller.
         Dim Bmp As New Bitmap(PBox.Width, PBox.Height)
+        Dim OldImage As Image = PBox.Image
         PBox.Image = Bmp
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         Dim g As Graphics = Graphics.FromImage(PBox.Image)
 
         Return g
@@ -336,10 +339,10 @@ Show:
             Lxmax = Points1.Chart.Axes.Bottom.MaxXValue
             Lxmin = Points1.Chart.Axes.Bottom.MinXValue
             Lymax = Points1.Chart.Axes.Left.MaxYValue
-            Lymin = Points1.Chart.Axes.Top.MinYValue
+            Lymin = Points1.Chart.Axes.Left.MinYValue
             Points1.Chart.Axes.Bottom.Increment = (Points1.Chart.Axes.Bottom.MaxXValue - Points1.Chart.Axes.Bottom.MinXValue) / 10
-            Points1.Chart.Axes.Left.Increment = (Points1.Chart.Axes.Left.MaxYValue - Points1.Chart.Axes.Top.MinYValue) / 10
-            Points1.Chart.Axes.Right.Increment = (Points1.Chart.Axes.Left.MaxYValue - Points1.Chart.Axes.Top.MinYValue) / 10
+            Points1.Chart.Axes.Left.Increment = (Points1.Chart.Axes.Left.MaxYValue - Points1.Chart.Axes.Left.MinYValue) / 10
+            Points1.Chart.Axes.Right.Increment = (Points1.Chart.Axes.Left.MaxYValue - Points1.Chart.Axes.Left.MinYValue) / 10
             Points1.Chart.Axes.Top.Increment = (Points1.Chart.Axes.Bottom.MaxXValue - Points1.Chart.Axes.Bottom.MinXValue) / 10
         End If
 
