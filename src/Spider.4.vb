@@ -331,6 +331,7 @@ cancelgraph:
         Dim W1 As Integer
         Dim P As Integer
 
+        For W1 = 1 To TotalSamples
         For P = 1 To 100
             ' Labels must match exactly, including case, and a label not listed leaves its entry
             ' unchanged. Every test runs for each P, so a later match would override an earlier
@@ -422,6 +423,7 @@ cancelgraph:
             If GraphX(P) = "Yb" Then tempstring(P, W1) = DataB(87, W1)
             If GraphX(P) = "Lu" Then tempstring(P, W1) = DataB(88, W1)
         Next P
+        Next W1
         Exit Sub
 cancelgraph:
         Cursor.Current = Cursors.Default
