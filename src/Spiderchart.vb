@@ -12,8 +12,8 @@ Partial Public Class Spider
     ''' </summary>
     Sub NormSpider()
         ' Any runtime error (an index past an array bound, or a cell that cannot be used as a
-        ' number) jumps to ErrorTag. The method then returns quietly, leaving whatever rows and
-        ' columns were already rescaled.
+        ' number) jumps to ErrorTag. The error is then passed on to the caller, and whatever rows
+        ' and columns were already rescaled stay rescaled.
         On Error GoTo ErrorTag
         Dim colSpider, rowSpider As Integer
         ' Rows are elements and columns are samples, both counted from 1. Index 0 of each
@@ -229,6 +229,7 @@ ErrorTag:
         ' Restores the normal cursor that a caller may have changed before starting the work, so
         ' an error does not leave the wait cursor showing.
         Cursor.Current = Cursors.Default
+        Throw Err.GetException()
     End Sub
 
     Private Sub Spider_Activated(sender As Object, e As EventArgs) Handles Me.Activated
@@ -254,11 +255,11 @@ ErrorTag:
             Exit Sub
         End If
         ' Reached only after a Yes. The chart is released first, then the form itself, which
-        ' discards everything the window held.
+        ' discards everything the window held once the close has finished.
         With TChart1
             .Dispose()
         End With
-        Me.Dispose()
+        Me.BeginInvoke(New MethodInvoker(Sub() If Not Me.IsDisposed Then Me.Dispose()))
 
     End Sub
 End Class
