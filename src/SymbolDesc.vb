@@ -24,7 +24,7 @@ Friend Class SymbolDesc
         Next Counter
 
         Label1.Font = New Font("Minsymbol", SymbSize1, FontStyle.Regular, GraphicsUnit.Pixel)
-        ' Setting the text raises TextChanged, so a stored size outside 2 to 72 is reported and
+        ' Setting the text raises TextChanged, so a stored size above 72 is reported and
         ' replaced by 16 before the form shows.
         ComboBox1.Text = SymbSize1
         Label1.Text = "%"
@@ -62,7 +62,7 @@ Friend Class SymbolDesc
         _Label3_2.Text = "#"
         _Label3_3.Text = "$"
         _Label3_4.Text = "%"
-        _Label3_5.Text = ","
+        _Label3_5.Text = "&&" ' a single & would be taken as a mnemonic prefix
         _Label3_6.Text = "'"
         _Label3_7.Text = "("
         _Label3_8.Text = ")"
@@ -340,7 +340,7 @@ SymbLegendErr:
         SymbNum(2) = 34 '"
         SymbNum(3) = 35 '#
         SymbNum(4) = 36 '$
-        SymbNum(5) = 54
+        SymbNum(5) = 37 '%
         SymbNum(6) = 38 '&
         SymbNum(7) = 39 ''
         SymbNum(8) = 40 '(
@@ -386,6 +386,8 @@ SymbLegendErr:
             ' x = 100 and the description at x = 130.
             e.Graphics.DrawString(VB.Chr(Desc9(K3)), fontbcA, Brushes.Black, 100, 150 + K3 * 30)
             e.Graphics.DrawString(Desc(K3), fontbcD, Brushes.Black, 130, 150 + K3 * 30)
+            fontbcA.Dispose()
+            fontbcD.Dispose()
         Next K3
 
         Exit Sub
@@ -414,7 +416,8 @@ PrintTeeErr:
         Dim SymbSize9 As Single
 
         SymbSize9 = Val(ComboBox1.Text)
-        If SymbSize9 < 2 Or SymbSize9 > 72 Then
+        If SymbSize9 < 2 Then Exit Sub
+        If SymbSize9 > 72 Then
             MsgBox("Enter a Value Between 2 and 72", MsgBoxStyle.OkOnly, "Incorrect Size")
             ComboBox1.Text = 16
             Exit Sub
