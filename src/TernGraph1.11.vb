@@ -163,8 +163,12 @@ Error_Handler:
 
             ' The two steps reduce to x minus half of y. For a plotted point (60, 20), LScale is
             ' 80, the first step gives 62.5 and the second gives 50.
-            xInteger = (xsingle - ySingle * 0.5) / LScale * 100
-            xInteger = (xInteger / 100) * (100 - ySingle)
+            If LScale <> 0 Then
+                xInteger = (xsingle - ySingle * 0.5) / LScale * 100
+                xInteger = (xInteger / 100) * (100 - ySingle)
+            Else
+                xInteger = xsingle - ySingle * 0.5
+            End If
 
             Dim ksingle As Single
             ' The third value is whatever remains of 100, so for (60, 20) the callout shows 20.0,
@@ -262,11 +266,13 @@ Error_Handler:
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
         Dim ExportDialog1 As Object
         ExportDialog1 = New Editors.Export.ExportEditor(TChart1.Chart)
-        ' The legend scroll bar is switched off before export and is not turned back on here.
+        ' The legend scroll bar is switched off during export and turned back on when the dialog
+        ' closes.
         LegendScrollBar1.Active = False
 
         ExportDialog1.Text = "Export Diagram"
-        ExportDialog1.Show()
+        ExportDialog1.ShowDialog()
+        LegendScrollBar1.Active = True
         On Error GoTo Error_Handler
 Error_Handler:
     End Sub
@@ -374,9 +380,10 @@ Error_Handler:
 
         On Error GoTo ResizeError
 
-        ' Scroll bars appear only when the chart is wider than the form or taller than the area
-        ' below the tool and menu strips.
-        If TChart1.Width > Me.Width Or TChart1.Height > Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height Then
+        ' Scroll bars appear only when the chart's new size (PictureWidth by PictureHeight, unless
+        ' AutoScale makes it fill the area) is wider than the form or taller than the area below
+        ' the tool and menu strips.
+        If AutoScale = False And (CInt(PictureWidth) > Me.Width Or CInt(PictureHeight) > Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) Then
 
             HScrollBar1.Height = 20
             VScrollBar1.Width = 20
