@@ -119,11 +119,11 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(0)
         DataGridView2.CurrentCell.Value = "D."
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(1)
-        DataGridView2.CurrentCell.Value = "Basalt (M = 35-90% or SiO2 > 52%)"
+        DataGridView2.CurrentCell.Value = "Basalt (M = 35-90% or SiO2 < 52%)"
         DataGridView2.CurrentCell = DataGridView2.Rows(4).Cells(0)
         DataGridView2.CurrentCell.Value = "D."
         DataGridView2.CurrentCell = DataGridView2.Rows(4).Cells(1)
-        DataGridView2.CurrentCell.Value = "Andesite (M = 0-35% or SiO2 < 52%)"
+        DataGridView2.CurrentCell.Value = "Andesite (M = 0-35% or SiO2 > 52%)"
         DataGridView2.CurrentCell = DataGridView2.Rows(5).Cells(0)
         DataGridView2.CurrentCell.Value = "E."
         DataGridView2.CurrentCell = DataGridView2.Rows(5).Cells(1)
