@@ -358,6 +358,7 @@ Partial Public Class TernGraph1
             AvailPntXTri(5) = Points1.XScreenToValue(AvailPntXTri1(5))
             AvailPntYTri(5) = Points1.YScreenToValue(AvailPntYTri1(5))
             DBName = "E."
+            InitClassLabel(5, xx, yy, DBName)
 
             xx = 9 '9
             yy = 7 '7
