@@ -153,7 +153,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "MORB-Mid Ocean Ridge Basalt"
 
         DataGridView2.CurrentCell = DataGridView2.Rows(2).Cells(0)
-        DataGridView2.CurrentCell.Value = "OIT."
+        DataGridView2.CurrentCell.Value = "OIT"
         DataGridView2.CurrentCell = DataGridView2.Rows(2).Cells(1)
         DataGridView2.CurrentCell.Value = "OIT-Ocean Island Tholeiite"
 
