@@ -239,7 +239,7 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(2).Cells(0)
         DataGridView2.CurrentCell.Value = "OF"
         DataGridView2.CurrentCell = DataGridView2.Rows(2).Cells(1)
-        DataGridView2.CurrentCell.Value = "Ocean Floor" & Chr(34)
+        DataGridView2.CurrentCell.Value = "Ocean Floor"
 
         ' Leaves the current cell on the first blank row below the legend.
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(0)
