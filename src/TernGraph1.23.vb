@@ -273,7 +273,7 @@ Partial Public Class TernGraph1
             YScreen(6) = Y
             LabelX(6) = Points1.XScreenToValue(XScreen(6))
             LabelY(6) = Points1.YScreenToValue(YScreen(6))
-            InitClassLabel(6, X, Y, "F")
+            InitClassLabel(6, X, Y, "F.")
 
             X = (LineLengthC * 0.53) + 19.5
             Y = 39
