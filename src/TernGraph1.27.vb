@@ -98,7 +98,7 @@ Partial Public Class TernGraph1
             Xdata(ExtLines) = LinesID(ExtLines).Left
             Ydata(ExtLines) = LinesID(ExtLines).Top
             XValData(ExtLines) = Points1.XScreenToValue(Xdata(ExtLines))
-            YValData(ExtLines) = Points1.YScreenToValue(e.Y)
+            YValData(ExtLines) = Points1.YScreenToValue(Ydata(ExtLines))
             LinesID(ExtLines).Active = True
             LinesID(ExtLines).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
@@ -171,7 +171,7 @@ Partial Public Class TernGraph1
             Xdata(ExtLines) = LinesID(ExtLines).Left
             Ydata(ExtLines) = LinesID(ExtLines).Top
             XValData(ExtLines) = Points1.XScreenToValue(Xdata(ExtLines))
-            YValData(ExtLines) = Points1.YScreenToValue(e.Y)
+            YValData(ExtLines) = Points1.YScreenToValue(Ydata(ExtLines))
             LinesID(ExtLines).Active = True
             LinesID(ExtLines).Shape.Visible = True
             UndoDrawToolStripMenuItem.Enabled = True
