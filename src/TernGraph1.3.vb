@@ -285,7 +285,7 @@ Partial Public Class TernGraph1
             Ypos(6) = k1
             PstckXsng(6) = (TChart1.Series(0).XScreenToValue(Xpos(6)))
             PstckYsng(6) = (TChart1.Series(0).YScreenToValue(Ypos(6)))
-            LabelStr = "F"
+            LabelStr = "F."
             InitClassLabel(6, n2, k1, LabelStr)
 
             n2 = a * 0.67 + 9.5
