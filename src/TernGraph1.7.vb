@@ -519,7 +519,7 @@ Partial Public Class TernGraph1
             ' This row uses width 96 and left side 2.0: M lands at 96 × 0.02 + 2.0 = 3.92 and Q at
             ' 91.28.
             CLabX = PlagPerc * 0.02 + 2.0
-            CLabY = 5.0
+            CLabY = 4.0
             Pix = CLabX
             ConvXtoPix2(CLabX, CLabY, Pix)
             CLabX = Pix
@@ -537,7 +537,7 @@ Partial Public Class TernGraph1
 
             'N.
             CLabX = PlagPerc * 0.12 + 2.0
-            CLabY = 5.0
+            CLabY = 4.0
             Pix = CLabX
             ConvXtoPix2(CLabX, CLabY, Pix)
             CLabX = Pix
@@ -555,7 +555,7 @@ Partial Public Class TernGraph1
 
             'O.
             CLabX = PlagPerc * 0.37 + 2.0
-            CLabY = 5.0
+            CLabY = 4.0
             Pix = CLabX
             ConvXtoPix2(CLabX, CLabY, Pix)
             CLabX = Pix
@@ -573,7 +573,7 @@ Partial Public Class TernGraph1
 
             'P.
             CLabX = PlagPerc * 0.67 + 2.0
-            CLabY = 5.0
+            CLabY = 4.0
             Pix = CLabX
             ConvXtoPix2(CLabX, CLabY, Pix)
             CLabX = Pix
@@ -591,7 +591,7 @@ Partial Public Class TernGraph1
 
             'Q.
             CLabX = PlagPerc * 0.93 + 2.0
-            CLabY = 5.0
+            CLabY = 4.0
             Pix = CLabX
             ConvXtoPix2(CLabX, CLabY, Pix)
             CLabX = Pix
