@@ -188,6 +188,7 @@ EndHere:
 		
 		TChart1.Header.Font.Name = TitleFontName
 		TChart1.Header.Font.Size = TitleFontSize
+		TChart1.Header.Font.Bold = TitleFontBold
 		TChart1.Header.Font.Italic = TitleFontItalic
 		TChart1.Header.Font.Underline = TitleFontUnderline
 		TChart1.Header.Font.Strikeout = TitleFontStrikeOut
@@ -434,6 +435,11 @@ EndHere:
 	Private Sub TChart1_CancelMouse(ByVal sender As System.Object, ByVal e As System.EventArgs)
 	End Sub
 	
+	' The legend fonts are made once and shared by every display: the legend box keeps drawing
+	' with the fonts it is given, so they are never disposed and no new ones pile up.
+	Private Shared ReadOnly legendHeadFont As New System.Drawing.Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
+	Private Shared ReadOnly legendEntryFont As New System.Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+	Private Shared ReadOnly legendGlyphFont As New System.Drawing.Font("Minsymbol", 12, FontStyle.Bold, GraphicsUnit.Pixel)
 	Sub DisplaySymbols()
 		On Error GoTo EndHere
 		
@@ -453,7 +459,7 @@ EndHere:
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
  
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
-		SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
+		SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = legendHeadFont
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
 		SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "Symbol Legend"
@@ -464,15 +470,15 @@ EndHere:
 		' The loop starts at 1 to match the 1-based arrays filled by GetNumSymbols2.
 		For i = 1 To numsymb
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectionIndent = 50
-			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = legendEntryFont
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = tsymbcolor(i)
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = CStr(i) & ". "
-			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Minsymbol", 12, FontStyle.Bold, GraphicsUnit.Pixel)
+			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = legendGlyphFont
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = tsymbcolor(i)
 			' The symbol code is written as a character in the Minsymbol font, so the glyph shown
 			' depends on that font.
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(symbcode(i))
-			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New System.Drawing.Font("Arial", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+			SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = legendEntryFont
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = System.Drawing.Color.Black
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = "  " & Sname(i)
 			SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = Chr(13)
@@ -505,15 +511,15 @@ EndHere:
 		On Error GoTo EndHere
 		Dim webHelper As New System.Diagnostics.Process()
 
-		' Shell execute opens the PDF in the viewer registered for that file type. The relative
-		' name is resolved against the current working directory, and a failure to start is
-		' ignored.
+		' Shell execute opens the PDF in the viewer registered for that file type. The file is
+		' taken from the application folder, and a failure to start is reported.
 		webHelper.StartInfo.UseShellExecute = True
-		webHelper.StartInfo.FileName = "zaldetoman.pdf"
+		webHelper.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
 
 		webHelper.Start()
-		
+		Exit Sub
 EndHere: 
+		MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 	End Sub
 	Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
 		' Shell starts the wizard and returns without waiting for it to close.
