@@ -51,12 +51,14 @@ Partial Public Class XYGraph1
     Private Sub PrintDiagramToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PrintDiagramToolStripMenuItem.Click
         On Error GoTo PrintErr
         ' The legend scroll bar is kept off while the preview is open. If Preview raises an error,
-        ' control jumps past the line that turns it back on.
+        ' control jumps to PrintErr, which turns it back on and reports the error.
         LegendScrollBar1.Active = False
         TChart1.Printer.Preview()
         LegendScrollBar1.Active = True
-PrintErr:
         Exit Sub
+PrintErr:
+        LegendScrollBar1.Active = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(sender As System.Object, e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
@@ -162,11 +164,12 @@ DisplayPointErr:
     Private Sub SaveDiagramAsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
 
         Dim dlg As Editors.Export.ExportEditor = New Editors.Export.ExportEditor(TChart1.Chart)
-        ' The legend scroll bar is turned off here, and this method never turns it back on.
+        ' The legend scroll bar is turned off here and turned back on when the dialog closes.
         LegendScrollBar1.Active = False
 
         dlg.Text = "Export Diagram"
-        dlg.Show()
+        dlg.ShowDialog()
+        LegendScrollBar1.Active = True
         On Error GoTo TryAgainSaveAs
 1:
         Exit Sub
