@@ -250,7 +250,6 @@ Partial Public Class XYGraph1
         End If
 
         'Display labels flag
-        displayLabels = False
         If Not displayLabels Then 'Default to display labels
             FieldLabelsToolStripMenuItem.Checked = False
         Else
