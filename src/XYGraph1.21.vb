@@ -156,7 +156,7 @@ errhandler:
     End Sub
     Public Sub ConvXtoPix(ByRef XUser1 As Single, ByRef XPix1 As Single)
         Dim FormWidth As Single
-        FormWidth = TChart1.Height
+        FormWidth = TChart1.Width
         ' A ᙞᙂ of zero does not throw, because Single division yields infinity or NaN.
         XPix1 = ((XUser1 - ᙝᙂ) * (FormWidth / ᙞᙂ))
     End Sub
