@@ -163,15 +163,15 @@ Partial Public Class XYGraph1
             Ilg(nSV).Text = SymbolType
 
             Ilg(nSV).EndEdit()
-            ' The chart's drawing font is set to the symbol's font, in pixels, so TextWidth
-            ' measures with the same font and units as the pixel-positioned box.
+            ' The chart's drawing font is set to the symbol's font, in the box's own font unit, so
+            ' TextWidth measures with the same font and units as the box's text.
             Points1.Chart.Graphics3D.Font.Name = LineFont
             Points1.Chart.Graphics3D.Font.Size = LineSize
             Points1.Chart.Graphics3D.Font.Italic = FontItalic
             Points1.Chart.Graphics3D.Font.Bold = FontBold
             Points1.Chart.Graphics3D.Font.Underline = FontUnderLine
             Points1.Chart.Graphics3D.Font.Color = TextColor
-            Points1.Chart.Graphics3D.Font.Unit = GraphicsUnit.Pixel
+            Points1.Chart.Graphics3D.Font.Unit = Ilg(nSV).Shape.Font.Unit
 
             Ilg(nSV).Height = Ilg(nSV).Shape.Font.DrawingFont.Height
             Ilg(nSV).Width = Points1.Chart.Graphics3D.TextWidth(SymbolType)
