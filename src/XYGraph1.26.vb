@@ -103,7 +103,7 @@ ErrHand:
 
 		End Select
 
-		Dim progStream As New FileStream(strInput1, FileMode.Open)
+		Dim progStream As New FileStream(strInput1, FileMode.Open, FileAccess.Read)
 		Dim readStream As New StreamReader(progStream)
 
 		'Loop until end of file
@@ -153,6 +153,8 @@ ErrHand:
 
 ErrHand:
 		ErrMsg1 = Err.Description
+		If readStream IsNot Nothing Then readStream.Close()
+		If progStream IsNot Nothing Then progStream.Close()
 		MsgBox(ErrMsg1, MsgBoxStyle.Exclamation, "Open File Error")
 	End Sub
 
