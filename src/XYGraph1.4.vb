@@ -13,7 +13,7 @@ Partial Public Class XYGraph1
     Private m_Ymax As Single
 
     Sub PlotTAS()
-        ' Any runtime error jumps to the empty handler and leaves silently, so the chart can stay
+        ' Any runtime error jumps to the handler, which reports it to the user; the chart can stay
         ' half configured and undrawn.
         On Error GoTo MyErrorHandler
         TChart1.Chart.Header.Text = ""
@@ -181,6 +181,7 @@ Partial Public Class XYGraph1
 
         Exit Sub
 MyErrorHandler:
+        MsgBox("The graph could not be plotted: " & Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     ''' <summary>
