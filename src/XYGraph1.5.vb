@@ -509,7 +509,7 @@ ErrHandler:
             aYat(6) = iY
             aXatValue(6) = Points1.XScreenToValue(aXat(6))
             aYatValue(6) = Points1.YScreenToValue(aYat(6))
-            InitClassLabel(6, iX, iY, "6")
+            InitClassLabel(6, iX, iY, "6.")
         End If
     End Sub
 End Class
