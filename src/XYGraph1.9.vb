@@ -108,7 +108,7 @@ Partial Public Class XYGraph1
         If myClassLabel = True Then
             ' Legend numbers here must match the label strings "1." to "4." placed below and the
             ' row numbers in the legend table.
-            CtlNumbers = 6
+            CtlNumbers = 4
             Dim myClassLabelX, myClassLabelY As Single
             Dim myString1 As String
             'Within Plate Granites
