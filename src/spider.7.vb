@@ -110,10 +110,10 @@ Partial Public Class Spider
                             Points1.Chart.Axes.Right.Minimum = 0.0001
                         Case 0.001F
                             Points1.Chart.Axes.Left.Minimum = 0.001
-                            Points1.Chart.Axes.Right.Minimum = 0.0001
+                            Points1.Chart.Axes.Right.Minimum = 0.001
                         Case 0.01F
                             Points1.Chart.Axes.Left.Minimum = 0.01
-                            Points1.Chart.Axes.Right.Minimum = 0.001
+                            Points1.Chart.Axes.Right.Minimum = 0.01
                         Case 0.1F
                             Points1.Chart.Axes.Left.Minimum = 0.1
                             Points1.Chart.Axes.Right.Minimum = 0.1
@@ -172,10 +172,10 @@ Partial Public Class Spider
                             Points1.Chart.Axes.Right.Minimum = 0.0001
                         Case 0.001F
                             Points1.Chart.Axes.Left.Minimum = 0.001
-                            Points1.Chart.Axes.Right.Minimum = 0.0001
+                            Points1.Chart.Axes.Right.Minimum = 0.001
                         Case 0.01F
                             Points1.Chart.Axes.Left.Minimum = 0.01
-                            Points1.Chart.Axes.Right.Minimum = 0.001
+                            Points1.Chart.Axes.Right.Minimum = 0.01
                         Case 0.1F
                             Points1.Chart.Axes.Left.Minimum = 0.1
                             Points1.Chart.Axes.Right.Minimum = 0.1
