@@ -419,8 +419,8 @@ Partial Public Class TernGraph1
 
         End If
 
-        ' Only rows 0 to 3 are written here. If PlagOpxCpx filled the grid earlier, rows 4 and 5
-        ' keep its E and F entries.
+        ' Rows 0 to 3 are written here. Rows 4 and 5 are emptied so that E and F entries left by
+        ' PlagOpxCpx do not remain.
         DataGridView2.RowCount = 27
         DataGridView2.ColumnCount = 3
         DataGridView2.CurrentCell = DataGridView2.Rows(0).Cells(0)
@@ -439,6 +439,10 @@ Partial Public Class TernGraph1
         DataGridView2.CurrentCell.Value = "D."
         DataGridView2.CurrentCell = DataGridView2.Rows(3).Cells(1)
         DataGridView2.CurrentCell.Value = "IAT, Island Arc Tholeiite"
+        DataGridView2.Rows(4).Cells(0).Value = Nothing
+        DataGridView2.Rows(4).Cells(1).Value = Nothing
+        DataGridView2.Rows(5).Cells(0).Value = Nothing
+        DataGridView2.Rows(5).Cells(1).Value = Nothing
 
         If DisplayLabels = True Then
             ' Four labels are placed, one inside each field. The coordinate arrays must hold index
