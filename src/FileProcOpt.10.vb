@@ -50,9 +50,10 @@ Partial Public Class FileProcOpt
 		If CalcFromFile1 = True Then Call Writetofile() Else Call PlaceConvertText()
         Exit Sub
 		
-' Any error lands here. The cursor is restored and nothing is written back.
+' Any error lands here. The cursor is restored, the error is shown and nothing is written back.
 MinerError: 
 		Cursor.Current = Cursors.Default
+		MsgBox(Err.Description)
         Exit Sub
 	End Sub
 	
@@ -104,6 +105,7 @@ MinerError:
 
 MinerError: 
 		Cursor.Current = Cursors.Default
+		MsgBox(Err.Description)
         Exit Sub
 	End Sub
 	
@@ -143,6 +145,7 @@ MinerError:
 
 MinerError: 
 		Cursor.Current = Cursors.Default
+		MsgBox(Err.Description)
         Exit Sub
 	End Sub
 	
@@ -179,6 +182,7 @@ MinerError:
 
 MinerError: 
 		Cursor.Current = Cursors.Default
+		MsgBox(Err.Description)
         Exit Sub
 	End Sub
 #End Region

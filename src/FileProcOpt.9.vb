@@ -108,7 +108,7 @@ Partial Public Class FileProcOpt
                     If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Diorite"
                     If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Anorthosite"
-                    If VolMafics(i) + colx2(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
+                    If VolMafics(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) >= 90 And VolOl(i) >= 40 And VolOl(i) <= 90 Then DataB(NameCol, i) = "Peridotite"
                     If VolMafics(i) >= 90 And VolOl(i) <= 40 Then DataB(NameCol, i) = "Pyroxenite or Hornblendite"
                     If VolMafics(i) >= 90 And VolOl(i) >= 90 And VolOl(i) <= 100 Then DataB(NameCol, i) = "Dunite"
@@ -213,10 +213,11 @@ Partial Public Class FileProcOpt
 
         ' Without this Exit, a normal run would fall into the error handler.
         Exit Sub
-' Any run-time error in reading, naming or writing ends here quietly. Names already set in DataB
-' stay set and nothing is written.
+' Any run-time error in reading, naming or writing ends here and is shown. Names already set in
+' DataB stay set and nothing is written.
 err_:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 
     ''' <summary>
@@ -249,7 +250,9 @@ err_:
                 ' Alkali Feldspar Trachyte
                 If Min4(i) = 0 And Min1(i) <= 5 And colx2(i) <= 10 Then DataB(NameCol, i) = "Alkali Feldspar Trachyte"
                 'Quartz Alkali Feldspar Trachyte
-                If Min1(i) > 5 And Min1(i) < 20 And colx2(i) <= 10 Then DataB(NameCol, i) = "Quartz Alkali Feldspar Trachyte"
+                If Min1(i) >= 5 And Min1(i) <= 20 And colx2(i) <= 10 Then DataB(NameCol, i) = "Quartz Alkali Feldspar Trachyte"
+                ' Alkali Feldspar Rhyolite
+                If Min1(i) >= 20 And Min1(i) <= 60 And colx2(i) <= 10 Then DataB(NameCol, i) = "Alkali Feldspar Rhyolite"
                 ' Latite
                 If Min4(i) = 0 And Min1(i) <= 5 And colx2(i) <= 65 And colx2(i) >= 35 Then DataB(NameCol, i) = "Latite"
                 ' Quartz Latite
@@ -347,6 +350,7 @@ err_:
         Exit Sub
 err_:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description)
     End Sub
 
 End Class
