@@ -83,7 +83,7 @@ Partial Public Class MDIForm1
 					If VolOl(I) > 10 Then DataB(NameCol, I) = "Phonolitic Basanite"
 					If VolOl(I) <= 10 Then DataB(NameCol, I) = "Phonolitic Tephrite"
 				End If
-				If Min1(I) = 0 And Min4(I) >= 10 And Min3(I) <= 100 And Min3(I) >= 90 Then
+				If Min1(I) = 0 And Min4(I) >= 10 And Min4(I) <= 60 And Min3(I) <= 100 And Min3(I) >= 90 Then
 					If VolOl(I) <= 10 Then DataB(NameCol, I) = "Tephrite"
 					If VolOl(I) > 10 Then DataB(NameCol, I) = "Basanite"
 				End If

@@ -436,7 +436,7 @@ errorhandle:
         ' from the Bitmap constructor, and this handler does not catch it. A Bitmap built from a
         ' path keeps the file open for as long as it lives.
         Dim bm As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bm
+        ReplacePicture(bm)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -446,7 +446,7 @@ errorhandle:
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\Grainsize2.jpg"
         Dim bm As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bm
+        ReplacePicture(bm)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -456,7 +456,7 @@ errorhandle:
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\Roundness.jpg"
         Dim bm As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bm
+        ReplacePicture(bm)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 
@@ -466,7 +466,7 @@ errorhandle:
         ShowPicture1.Show()
         GraphicsFile1 = My.Application.Info.DirectoryPath & "\diagrams\Volume.jpg"
         Dim bm As New Bitmap(GraphicsFile1)
-        ShowPicture1.PictureBox1.Image = bm
+        ReplacePicture(bm)
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
 End Class

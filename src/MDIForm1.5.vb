@@ -205,10 +205,9 @@ MDIForm1_Load_Error:
 
     Private Sub mnuQAPPlu_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles FAPPlutonicToolStripMenuItem1.Click
         Dim i As Short
-        If Main IsNot Nothing Then
-            ' The active control of the active child must be the Grid. The Main check doesn't test
-            ' ActiveMdiChild itself, and Option Strict Off makes this an implicit cast.
-            Dim GG7 As Grid = ActiveMdiChild.ActiveControl
+        If Main IsNot Nothing AndAlso ActiveMdiChild IsNot Nothing Then
+            ' Only a focused Grid gets the headings; any other control gives Nothing.
+            Dim GG7 As Grid = TryCast(ActiveMdiChild.ActiveControl, Grid)
             If GG7 IsNot Nothing Then
                 ' Columns 1 to 100 of row 1 are blanked first, so header text left by a diagram
                 ' type with more columns doesn't remain past column 7.
