@@ -54,7 +54,7 @@ Partial Public Class PieGraph1
         On Error GoTo ChartErr
         'FontDialog fonts
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         ' CancelSelect = -1 marks a cancelled dialog. It is reset to 0 so the next dialog does not
         ' see it as cancelled.
         If CancelSelect = -1 Then
@@ -398,15 +398,16 @@ ChartError:
         '************************* show help file *************************
         Dim useViewer As New Process()
 
-        ' With shell execute, the PDF opens in whatever viewer is registered. The relative name is
-        ' resolved against the working directory, and a failure lands in ChartError.
+        ' With shell execute, the PDF opens in whatever viewer is registered. The file is taken
+        ' from the application folder, and a failure lands in ChartError, which reports it.
         useViewer.StartInfo.UseShellExecute = True
-        useViewer.StartInfo.FileName = "zaldetoman.pdf"
+        useViewer.StartInfo.FileName = AppPath & "\zaldetoman.pdf"
         useViewer.Start()
         Exit Sub
 
 ChartError:
         Cursor.Current = Cursors.Default        'Change cursor to normal
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
 
@@ -464,7 +465,7 @@ ChartError:
         On Error GoTo ChartError
 
         ' The scrollbar is turned off so the preview holds every legend entry, then turned back
-        ' on.
+        ' on, also when the preview fails.
         LegendScrollBar1.Active = False 'Disable scrollbar to allow printing of all symbols 5/1/09
         TChart1.Printer.Preview()    'Preview printout
         LegendScrollBar1.Active = True  'Reset zoom/scroll to original settings
@@ -473,6 +474,8 @@ ChartError:
 
 ChartError:
         Cursor.Current = Cursors.Default        'Change cursor to normal
+        LegendScrollBar1.Active = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
 
@@ -668,12 +671,14 @@ ChartError:
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
 
 
-        ' Export_Dialog1 is declared As Object, so Text and Show are bound late at run time.
+        ' Export_Dialog1 is declared As Object, so Text and ShowDialog are bound late at run time.
         Dim Export_Dialog1 As Object = New Steema.TeeChart.Editors.Export.ExportEditor(Me.TChart1.Chart) 'Open up a save dialog to allow printing
-        ' The scrollbar is turned off so the exported image holds every legend entry.
+        ' The scrollbar is turned off so the exported image holds every legend entry, and turned
+        ' back on when the dialog closes.
         LegendScrollBar1.Active = False 'Disable scrollbar to allow printing of all symbols 5/1/09
         Export_Dialog1.Text = "Export Diagram"
-        Export_Dialog1.Show()           'Save diagram as an image
+        Export_Dialog1.ShowDialog()           'Save diagram as an image
+        LegendScrollBar1.Active = True
 
         On Error GoTo ExportError
 

@@ -43,7 +43,8 @@ Partial Public Class PieGraph1
         MyTitle = "Close Chart?"
 
         MyResponse = MessageBox.Show(MyMessage, MyTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' Only No cancels the close. After Yes the chart is disposed before the form itself.
+        ' Only No cancels the close. After Yes the chart and then the form are disposed once the
+        ' close sequence has finished.
         If MyResponse = DialogResult.Yes Then
             e.Cancel = False
         End If
@@ -51,14 +52,18 @@ Partial Public Class PieGraph1
             e.Cancel = True
             Exit Sub
         End If
-        TChart1.Dispose()
-        Dispose()
+        Me.BeginInvoke(New MethodInvoker(AddressOf DisposeChart))
         Exit Sub
 
     End Sub
 
+    Private Sub DisposeChart()
+        TChart1.Dispose()
+        Dispose()
+    End Sub
+
     Private Sub PieGraph1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Any error stops the rest of the setup and only resets the cursor.
+        ' Any error stops the rest of the setup, resets the cursor and reports the error.
         On Error GoTo ErrorHandler
 
         Dim Pos As Point
@@ -117,6 +122,7 @@ Partial Public Class PieGraph1
 ErrorHandler:
 
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Load Error")
         Exit Sub
     End Sub
 
@@ -624,9 +630,9 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        ' Cancellation is read from CancelSelect rather than from the ShowDialog result. It is
-        ' reset to 0 so the next dialog does not see a stale cancel.
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets CancelSelect to -1. It is reset to 0 so the next dialog does
+        ' not see a stale cancel.
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -773,7 +779,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -832,7 +838,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
 
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
