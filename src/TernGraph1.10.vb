@@ -128,7 +128,7 @@ err_grid:
 
         On Error GoTo err_inst
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = True
 
         If CancelSelect = True Then
             CancelSelect = False
@@ -180,7 +180,7 @@ err_inst:
         ' ShowColor is off, so the colour stored for the axis title comes from TernColour1 and not
         ' from the dialog.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = True
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -208,7 +208,7 @@ err_fonta:
         On Error GoTo err_fontl
         ' As with the axis title, the label colour comes from TernColour1.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = True
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -330,6 +330,7 @@ err_title:
         On Error GoTo err_title
         TChart1.Header.Font.Name = TitleFont
         TChart1.Header.Font.Size = TitleFontSize
+        TChart1.Header.Font.Bold = tbold1
         TChart1.Header.Font.Italic = titalic1
         TChart1.Header.Font.Underline = tunderline1
         TChart1.Header.Font.Strikeout = tstrikeout1
@@ -632,14 +633,15 @@ err_legend:
         On Error GoTo err_help
         'help
         Dim p As New System.Diagnostics.Process
-        ' With shell execution, the manual opens in the viewer associated with .pdf. The bare file
-        ' name is resolved against the current working directory.
+        ' With shell execution, the manual opens in the viewer associated with .pdf. The file is
+        ' taken from the application folder.
         p.StartInfo.UseShellExecute = True
-        p.StartInfo.FileName = "zaldetoman.pdf"
+        p.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         p.Start()
         Exit Sub
 err_help:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
 
@@ -699,7 +701,9 @@ err_help:
         Exit Sub
 
 errhandler:
+        LegendScrollBar1.Active = True
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
     Private Sub PrintDocument1_BeginPrint(ByVal I1 As Object, ByVal I2 As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint

@@ -629,8 +629,8 @@ handle:
         Delimiter1 = ","
         Skip1 = 0
 
-        Dim myfile As System.IO.FileStream
-        Dim myreader As System.IO.StreamReader
+        Dim myfile As System.IO.FileStream = Nothing
+        Dim myreader As System.IO.StreamReader = Nothing
         Dim thingArray As Object
 
         Dim i As Integer = 0
@@ -658,6 +658,8 @@ handle:
         Exit Sub
 
 Err_Handler:
+        If Not myreader Is Nothing Then myreader.Close()
+        If Not myfile Is Nothing Then myfile.Close()
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub

@@ -407,9 +407,9 @@ L0:
         On Error GoTo L0
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        ' The dialog's return value is not used. Cancel is read from CancelSelect = -1, which is
-        ' reset to 0 so the next call is not taken as cancelled.
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets CancelSelect to -1, which is reset to 0 so the next call is not
+        ' taken as cancelled.
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
