@@ -102,11 +102,11 @@ Partial Public Class XYGraph1
         ' Any error jumps to the end and leaves the earlier text settings unchanged.
         On Error GoTo ExitFonts
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        ' Cancel in the dialog leaves the earlier text settings unchanged.
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
 
-        ' Cancel is read from CancelSelect, not from ShowDialog's result. The flag is reset here
-        ' so the next call starts clear.
+        ' A CancelSelect left set by another dialog is reset here so the next call starts clear.
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub

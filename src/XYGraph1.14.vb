@@ -433,7 +433,8 @@ NextColor:
         'now select text to insert
         On Error GoTo NextText2
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        ' Cancel in the dialog leaves text placing off.
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         ' Same cancel rule as Color1: the flag is reset before leaving.
         If CancelSelect = True Then
             CancelSelect = 0

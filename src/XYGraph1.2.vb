@@ -206,8 +206,8 @@ Partial Public Class XYGraph1
         End If
         TChart1.Dispose()
 
-        '--- flush the memory
-        Me.Dispose()
+        '--- flush the memory once the close sequence has finished
+        Me.BeginInvoke(New MethodInvoker(Sub() If Not Me.IsDisposed Then Me.Dispose()))
     End Sub
 #End Region
 
