@@ -191,6 +191,11 @@ Public Class BarPieLinePlotTests
         Assert.True(bar.TChart1.Axes.Left.Grid.Visible)
         Assert.Equal("0.0", bar.TChart1.Axes.Left.Labels.ValueFormat)
         Assert.Equal({10.0, 20.0, 30.0, 40.0}, Values(bar.Bar1))
+        ' Minor Ticks > True, then Tick Marks off: no tick of any kind is left on the value axis.
+        bar.TrueToolStripMenuItem2.PerformClick()
+        bar.TickMarksToolStripMenuItem.PerformClick()
+        Assert.False(bar.TickMarksToolStripMenuItem.Checked)
+        Assert.False(bar.TChart1.Axes.Left.Ticks.Visible Or bar.TChart1.Axes.Left.MinorTicks.Visible)
         bar.Dispose()
         Dim line = Lines(False)
         line.ToolStripMenuItem9.PerformClick()

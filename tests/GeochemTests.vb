@@ -114,6 +114,9 @@ Public Class GeochemTests
         Assert.Null(Under("quartz"))
         Near(99.46, Under("Total"), 0.005)   ' the analysis without H2O+ and H2O-
         Assert.Equal("Basic", Under("Silica Grade"))
+        ' Q-M-L: Q = 100 + ol/3 - (mt + il), M = di + hy + 4 ol/3 + 2 (mt + il), L = or + ab + an;
+        ' M and L both share the raw M + L, then all three close to 100.
+        Near(26.02, Under("L"))
     End Sub
 
     <Fact>
@@ -183,6 +186,34 @@ Public Class GeochemTests
             Assert.Equal(0, CalcFr)          ' the split applies to that one norm only
         Finally
             CIPW.FR = oldRatio
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub FileNormSplitsTheIronByTheRatioOfTheOptions()
+        ' File Processing > CIPW Norm on a folder of .CSV files, "Keep the iron oxides as analysed"
+        ' unchecked: the ratio box splits the iron as Adjust Fe Ratio does above (magnetite 2.374 at
+        ' 0.15). The second sample's line is read, in the column the norm titled "magnetite".
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "filenorm-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        File.WriteAllLines(Path.Combine(folder, "b.CSV"), {"Sample,Rockname,Symbol,Color", Basalt.Replace(vbTab, ","), Basalt.Replace(vbTab, ",")})
+        Dim cwd As String = Environment.CurrentDirectory
+        Dim dialog As FileProcOpt = ZaldeTo.My.MyProject.Forms.FileProcOpt
+        Try
+            dialog.Show()
+            Usebatchfiles = True : FileType1 = "CSV" : CalcModalClass = False : ConvtoVolume = False : Delimiter1 = ","
+            dialog.TextBox2.Text = folder
+            dialog.TextBox3.Text = "0.15"
+            dialog.CheckBox1.Checked = False
+            dialog.RadioButton1.Checked = True
+            Answering("OK", Sub() dialog.Button5.PerformClick())
+            Dim lines() As String = File.ReadAllLines(Path.Combine(folder, "norm", "b-norm.csv"))
+            Near(2.374, lines(2).Split(","c)(Array.IndexOf(ColTitle, "magnetite") - 1))
+        Finally
+            dialog.Button1.PerformClick()
+            Usebatchfiles = False
+            Environment.CurrentDirectory = cwd
+            Directory.Delete(folder, True)
         End Try
     End Sub
 
@@ -284,6 +315,12 @@ Public Class GeochemTests
         AlkaliNorm(3)
         PlaceNorm()
         Assert.InRange(Val(Under("calcite")) + Val(Under("magnesite")), 0.85 * 95, 95)
+        ' ZrO2 with silica to spare goes to zircon.
+        Analyses(carbonatite & "	0	0.5")
+        ReadGrid()
+        AlkaliNorm(3)
+        PlaceNorm()
+        Near(0.75, Under("zircon"))
     End Sub
 
     <Fact>
@@ -313,6 +350,21 @@ Public Class GeochemTests
         Assert.NotNull(Under("halite"))      ' the Cl of TR-1, read from the Cl column
         Assert.Null(Under("fluorite"))
         Assert.Equal("TAS Classification", MainWindow.ToolStripStatusLabel1.Text)
+    End Sub
+
+    ' The modal TAS run puts the analysis back in its own columns: F and Cl stay apart, and the
+    ' trace elements from column 38 on are kept.
+    <Fact>
+    Public Sub ModalTasClassificationKeepsTheAnalysisInItsColumns()
+        MainWindow.ToolStripMenuItem2.PerformClick()     ' Help > Demo Data Geochem (trace.rok)
+        ActiveGrid().Cell(2, 28).Text = "0.1"            ' F in TR-1
+        ActiveGrid().Cell(2, 29).Text = "0.2"            ' Cl in TR-1
+        Calcfromfile1 = False
+        SubdivideTAS = False
+        MainWindow.TASCModal()
+        Dim grid As FlexCell.Grid = ActiveGrid()
+        Assert.Equal({0.1, 0.2}, {Val(grid.Cell(2, 28).Text), Val(grid.Cell(2, 29).Text)})
+        Assert.Equal(8, Val(grid.Cell(2, 38).Text))      ' Rb of TR-1
     End Sub
 
     <Fact>

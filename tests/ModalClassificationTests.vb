@@ -44,10 +44,13 @@ Public Class ModalClassificationTests
     <Fact>
     Public Sub QAPAndFAPPlutonicNameTheSamplesOnANewSheet()
         ' Q 30 A 35 P 35: P/(A+P) = 50 → monzogranite; Q 25 A 15 P 60: 80 → granodiorite.
+        ' Q 2 A 3 P 95 with no mafic minerals → anorthosite.
+        VolMafics = New Single(0) {} : VolAn = New Single(0) {}
         Dim g = Classify(MainWindow.QAPPlutonicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
-                         Row(30, 35, 35), Row(25, 15, 60))
+                         Row(30, 35, 35), Row(25, 15, 60), Row(2, 3, 95))
         Assert.Equal("Monzogranite", g.Cell(2, 2).Text)
         Assert.Equal("Granodiorite", g.Cell(3, 2).Text)
+        Assert.Equal("Anorthosite", g.Cell(4, 2).Text)
         Assert.Equal({"Q", "A", "P"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
         Assert.Equal({"30", "35", "35"}, {g.Cell(2, 5).Text, g.Cell(2, 6).Text, g.Cell(2, 7).Text})
         Assert.Equal("QAP Plutonic", MainWindow.ToolStripStatusLabel1.Text)
@@ -60,10 +63,12 @@ Public Class ModalClassificationTests
 
     <Fact>
     Public Sub QAPAndFAPVolcanicNameTheSamplesOnANewSheet()
+        ' Q 30 A 68 P 2: P/(A+P) below 10 → alkali feldspar rhyolite.
         Dim g = Classify(MainWindow.QAPVolcanicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
-                         Row(30, 35, 35), Row(25, 15, 60))
+                         Row(30, 35, 35), Row(25, 15, 60), Row(30, 68, 2))
         Assert.Equal("Rhyolite", g.Cell(2, 2).Text)
         Assert.Equal("Dacite", g.Cell(3, 2).Text)
+        Assert.Equal("Alkali Feldspar Rhyolite", g.Cell(4, 2).Text)
         Assert.Equal("QAP Volcanic", MainWindow.ToolStripStatusLabel1.Text)
         g = Classify(MainWindow.FAPVolcanicToolStripMenuItem, "F" & vbTab & "A" & vbTab & "P", Row(30, 65, 5))
         Assert.Equal("Phonolite", g.Cell(2, 2).Text)
@@ -92,6 +97,12 @@ Public Class ModalClassificationTests
         g = Classify(MainWindow.OlPxHblToolStripMenuItem1, "Ol" & vbTab & "Px" & vbTab & "Hbl", Row(20, 70, 10))
         Assert.Equal("Olivine Hornblende Pyroxenite", g.Cell(2, 2).Text)
         Assert.Equal("OlPxHbl-UMafic", MainWindow.ToolStripStatusLabel1.Text)
+        ' The batch dialog's OlPxHbl scheme (FileProcOpt): olivine-poor, pyroxene over hornblende is a
+        ' hornblende pyroxenite, hornblende over pyroxene a pyroxene hornblendite.
+        SheetWith(IdHeads & "Ol" & vbTab & "Px" & vbTab & "Hbl", "S1" & vbTab & "-" & vbTab & "1" & vbTab & "1" & vbTab & Row(2, 68, 30),
+                  "S2" & vbTab & "-" & vbTab & "1" & vbTab & "1" & vbTab & Row(2, 30, 68))
+        ZaldeTo.My.MyProject.Forms.FileProcOpt.OlPxHblUMafic()
+        Assert.Equal({"Hornblende Pyroxenite", "Pyroxene Hornblendite"}, {ActiveGrid().Cell(2, 2).Text, ActiveGrid().Cell(3, 2).Text})
     End Sub
 
     <Fact>

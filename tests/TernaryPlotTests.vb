@@ -201,6 +201,26 @@ Public Class TernaryPlotTests
         q.Hide()
     End Sub
 
+    ' Field labels and legend rows of further classification diagrams: each field's label shows,
+    ' with the period the legend codes carry, and the legend tells basalt (SiO2 < 52%) from andesite.
+    <Fact>
+    Public Sub FieldLabelsAndLegendsOfTheJensenAndVolcanicDiagrams()
+        Dim heads = Ids & "SiO2" & vbTab & "TiO2" & vbTab & "Al2O3" & vbTab & "Fe2O3" & vbTab & "FeO" & vbTab & "MnO" &
+                    vbTab & "MgO" & vbTab & "CaO" & vbTab & "Na2O" & vbTab & "K2O" & vbTab & "P2O5"
+        Dim j = Ternary("Jensen Cation, 1976", heads, Row("B1", "49.2", "1.5", "15.8", "1.8", "8.2", "0.17", "8", "11.2", "2.9", "0.5", "0.14"))
+        j.FieldLabelsToolStripMenuItem.PerformClick()
+        Assert.Contains("E.", ShownTexts(j.TChart1))
+        j.Hide()
+        Dim v = Ternary("QAP-Volcanic, IUGS", Qapf, Row("S1", "30", "35", "35", "0"))
+        v.FieldLabelsToolStripMenuItem.PerformClick()
+        Assert.Contains("F.", ShownTexts(v.TChart1))
+        v.Hide()
+        Dim f = Ternary("FAP-Volcanic, IUGS", Qapf, Row("S1", "0", "35", "35", "30"))
+        Assert.Equal("Basalt (M = 35-90% or SiO2 < 52%)", f.DataGridView2.Rows(3).Cells(1).Value)
+        Assert.Equal("Andesite (M = 0-35% or SiO2 > 52%)", f.DataGridView2.Rows(4).Cells(1).Value)
+        f.Hide()
+    End Sub
+
     ' The drawn texts and symbols: active rectangle tools.
     Private Shared Function Placed(chart As Steema.TeeChart.TChart) As Integer
         Return Tools(chart).OfType(Of Steema.TeeChart.Tools.RectangleTool)().Count(Function(t) t.Active)

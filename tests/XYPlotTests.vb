@@ -11,6 +11,8 @@ Public Class XYPlotTests
         XCol = 5 : YCol = 6 : ZCol = 7 : Z2Col = 8
         AutoSymbol = False : AutoColor = False
         Fieldlines1 = -1 : DefaultColor = 0
+        ' The stored Field Labels choice (Options > Field Labels keeps it) starts off.
+        DisplayLabels1 = 0
     End Sub
 
     ' Picks the diagram in the dialog the menu item opens and presses Plot; returns the new window.
@@ -89,6 +91,11 @@ Public Class XYPlotTests
         Assert.Equal(15, Labels(w).Count)
         Assert.Contains("G.", Labels(w))
         w.Dispose()
+        ' The next diagram opens with the field labels the stored choice now asks for.
+        w = Plot(MainWindow.ClassificationPlotToolStripMenuItem, "TAS-Le Bas, 1986")
+        Assert.True(w.FieldLabelsToolStripMenuItem.Checked)
+        Assert.Equal(15, Labels(w).Count)
+        w.Dispose()
     End Sub
 
     <Fact>
@@ -146,6 +153,7 @@ Public Class XYPlotTests
         Assert.InRange(p(1), 2999.5, 3000.5)
         w.FieldLabelsToolStripMenuItem.PerformClick()
         Assert.Equal(6, Labels(w).Count)
+        Assert.Contains("6.", Labels(w))
         w.Dispose()
     End Sub
 
