@@ -557,7 +557,7 @@ Err_Renamed:
             ' The per-sample arrays grow by one element on each pass, keeping earlier samples.
             ReDim Preserve AlkSum(Iplot), FeOTot(Iplot), FelsicIdx(Iplot), MaficIdx(Iplot), MgNum(Iplot), SolidIdx(Iplot), RockType(Iplot)
             AlkSum(Iplot) = Oxide(9) + Oxide(10)
-            FeOTot(Iplot) = Oxide(4) / 1.1134 + Oxide(5)
+            FeOTot(Iplot) = Oxide(4) / 1.1113 + Oxide(5)
             MgNum(Iplot) = 100 * (Oxide(7) / 40.304) / (Oxide(7) / 40.304 + Oxide(4) / 159.6882 * 2 + Oxide(5) / 71.8444)
             FelsicIdx(Iplot) = AlkSum(Iplot) / (AlkSum(Iplot) + Oxide(8)) * 100
             MaficIdx(Iplot) = 100 * (Oxide(4) + Oxide(5)) / (Oxide(4) + Oxide(5) + Oxide(7))
