@@ -132,13 +132,14 @@ Partial Public Class Spider
 
     Private Sub SaveDiagramAsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveDiagramAsToolStripMenuItem.Click
 
-        ' holdEdit is typed as Object, so Text and Show are bound late at run time. The legend
-        ' scroll bar is switched off before the export dialog opens.
+        ' holdEdit is typed as Object, so Text and ShowDialog are bound late at run time. The legend
+        ' scroll bar is switched off while the export dialog is open.
         Dim holdEdit As Object = New Editors.Export.ExportEditor(Me.TChart1.Chart)
         Me.LegendScrollBar1.Active = False
 
         holdEdit.Text = "Export Diagram"
-        holdEdit.Show()
+        holdEdit.ShowDialog()
+        Me.LegendScrollBar1.Active = True
 
         On Error GoTo DoNothing
         Exit Sub
