@@ -149,7 +149,7 @@ err_grid:
 err_inst:
     End Sub
 
-    Private Sub TernGraph1_Activated1(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub TernGraph1_Activated1(ByVal sender As Object, ByVal e As System.EventArgs)
         If Not app Then
             app = True
         End If
@@ -170,12 +170,12 @@ err_inst:
 
     End Sub
 
-    Private Sub UndoDrawToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
+    Private Sub UndoDrawToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UndoDrawToolStripMenuItem.Click
         Call UnDoDraw1()
 
     End Sub
 
-    Private Sub AxesFontToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles AxesFontToolStripMenuItem.Click
+    Private Sub AxesFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxesFontToolStripMenuItem.Click
         On Error GoTo err_fonta
         ' ShowColor is off, so the colour stored for the axis title comes from TernColour1 and not
         ' from the dialog.
@@ -204,7 +204,7 @@ err_fonta:
 
     End Sub
 
-    Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+    Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo err_fontl
         ' As with the axis title, the label colour comes from TernColour1.
         FontDialog1.ShowColor = False
@@ -260,7 +260,7 @@ err_fontl:
 
     End Sub
 
-    Private Sub DiagramColorToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
+    Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo err_back
         ColorDialog1.ShowDialog()
         If CancelSelect = True Then
@@ -279,13 +279,13 @@ err_back:
         Cursor.Current = Cursors.Default
 
     End Sub
-    Private Sub DrawColorToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles DrawColorToolStripMenuItem.Click
+    Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DrawColorToolStripMenuItem.Click
         Call Color1()
 
     End Sub
 
 
-    Private Sub SetTitleToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles SetTitleToolStripMenuItem.Click
+    Private Sub SetTitleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetTitleToolStripMenuItem.Click
         On Error GoTo err_title
         ' The title is edited in the staging copy Title11 and copied back to title1 only after the
         ' dialogs, so cancelling SetTitle leaves title1 unchanged.
@@ -342,11 +342,11 @@ err_title:
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub UnusedMenuItem1_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub UnusedMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
 
-    Private Sub TickMarksToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
+    Private Sub TickMarksToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TickMarksToolStripMenuItem.Click
         ' The check mark and TickmarksOn are kept in step; each click flips both.
         If TickMarksToolStripMenuItem.Checked = True Then
             TickMarksToolStripMenuItem.Checked = False
@@ -362,11 +362,11 @@ err_title:
 
     End Sub
 
-    Private Sub BorderSizeToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles BorderSizeToolStripMenuItem.Click
+    Private Sub BorderSizeToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BorderSizeToolStripMenuItem.Click
 
     End Sub
 
-    Private Sub FieldLabelsToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles FieldLabelsToolStripMenuItem.Click
+    Private Sub FieldLabelsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FieldLabelsToolStripMenuItem.Click
         ' This toggle changes only the labels and leaves the field lines as they are.
         If FieldLabelsToolStripMenuItem.Checked = True Then
             FieldLabelsToolStripMenuItem.Checked = False
@@ -381,7 +381,7 @@ err_title:
         Call GetPlotType()
 
     End Sub
-    Private Sub FieldsToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles FieldsToolStripMenuItem.Click
+    Private Sub FieldsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FieldsToolStripMenuItem.Click
         ' Turning field lines off also clears the field labels and removes the lines already in
         ' DrawLine2. Turning them on switches both on together.
         If FieldsToolStripMenuItem.Checked = True Then
@@ -404,7 +404,7 @@ err_title:
 
     End Sub
 
-    Private Sub ShowGridToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
+    Private Sub ShowGridToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowGridToolStripMenuItem.Click
         If ShowGridToolStripMenuItem.Checked = True Then
             ShowGridToolStripMenuItem.Checked = False
             ShowGrid = False
@@ -418,7 +418,7 @@ err_title:
 
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem8.Click
+    Private Sub ToolStripMenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem8.Click
         ' The border-size items act as a radio group: exactly one is checked, and BordSize1 takes
         ' that item's value (2, 4 or 5 in these handlers).
         ToolStripMenuItem5.Checked = False
@@ -431,7 +431,7 @@ err_title:
 
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem9.Click
+    Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem9.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = False
         ToolStripMenuItem7.Checked = False
@@ -443,7 +443,7 @@ err_title:
     End Sub
 
 
-    Private Sub ToolStripMenuItem1_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         With PageSetupDialog1
             .Document = PrintDocument1
             .PageSettings = PrintDocument1.DefaultPageSettings
@@ -455,7 +455,7 @@ err_title:
 
     End Sub
 
-    Private Sub ToolStripMenuItem6_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub ToolStripMenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem6.Click
         ToolStripMenuItem5.Checked = False
         ToolStripMenuItem6.Checked = True
         ToolStripMenuItem7.Checked = False
@@ -466,7 +466,7 @@ err_title:
 
     End Sub
 
-    Private Sub SymbolDescriprtionsToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click
+    Private Sub SymbolDescriprtionsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SymbolDescriprtionsToolStripMenuItem.Click
         SymbolDesc.ShowDialog()
         ' The solid-symbol setting and the symbol size chosen in SymbolDesc are copied before the
         ' diagram is redrawn.
@@ -476,7 +476,7 @@ err_title:
         Call GetGraphType()
     End Sub
 
-    Private Sub SampleToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles SampleToolStripMenuItem.Click
+    Private Sub SampleToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SampleToolStripMenuItem.Click
         ' Sample, Rockname and Standard act as a radio group. Only Sample and Rockname rebuild the
         ' legend; Standard opens the symbol dialog instead.
         SampleToolStripMenuItem.Checked = True
@@ -486,7 +486,7 @@ err_title:
         Call DisplaySymbols()
     End Sub
 
-    Private Sub StandardToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles StandardToolStripMenuItem.Click
+    Private Sub StandardToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StandardToolStripMenuItem.Click
         SampleToolStripMenuItem.Checked = False
         RocknameToolStripMenuItem.Checked = False
         StandardToolStripMenuItem.Checked = True
@@ -497,7 +497,7 @@ err_title:
         Call GetGraphType()
     End Sub
 
-    Private Sub RocknameToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles RocknameToolStripMenuItem.Click
+    Private Sub RocknameToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RocknameToolStripMenuItem.Click
         SampleToolStripMenuItem.Checked = False
         RocknameToolStripMenuItem.Checked = True
         StandardToolStripMenuItem.Checked = False
@@ -555,7 +555,7 @@ err_symbx:
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub UnusedMenuItem2_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub UnusedMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
 
@@ -608,14 +608,14 @@ err_symbx:
 err_legend:
         Cursor.Current = Cursors.Default
     End Sub
-    Private Sub UnusedMenuItem3_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub UnusedMenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
     End Sub
-    Private Sub ToolStripMenuItem2_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub ToolStripMenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
 
     End Sub
 
-    Private Sub CopyDiagramToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles CopyDiagramToolStripMenuItem.Click
+    Private Sub CopyDiagramToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyDiagramToolStripMenuItem.Click
         ' The legend scroll bar tool is off while the image goes to the clipboard and is switched
         ' back on afterwards.
         LegendScrollBar1.Active = False
@@ -624,12 +624,12 @@ err_legend:
         LegendScrollBar1.Active = True
     End Sub
 
-    Private Sub DeleteAllToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
+    Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeleteAllToolStripMenuItem.Click
         Call DeleteADraw()
 
     End Sub
 
-    Private Sub ContentsToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ContentsToolStripMenuItem.Click
+    Private Sub ContentsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContentsToolStripMenuItem.Click
         On Error GoTo err_help
         'help
         Dim p As New System.Diagnostics.Process
@@ -645,53 +645,53 @@ err_help:
 
     End Sub
 
-    Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
+    Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         ' The wizard runs as a separate process from the application folder, and this handler does
         ' not wait for it.
         Shell(AppPath & "/wrwizard.exe", AppWinStyle.NormalFocus)
 
     End Sub
 
-    Private Sub AboutZaldeToToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles AboutZaldeToToolStripMenuItem.Click
+    Private Sub AboutZaldeToToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutZaldeToToolStripMenuItem.Click
         AboutBox1.Show()
 
     End Sub
 
-    Private Sub BoxDraToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles BoxDraToolStripMenuItem.Click
+    Private Sub BoxDraToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BoxDraToolStripMenuItem.Click
         Call BoxDraw1()
     End Sub
-    Private Sub LineDrawToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles LineDrawToolStripMenuItem.Click
+    Private Sub LineDrawToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LineDrawToolStripMenuItem.Click
         Call LineDraw1()
     End Sub
-    Private Sub SymbolToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles SymbolToolStripMenuItem.Click
+    Private Sub SymbolToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SymbolToolStripMenuItem.Click
         Call SymbolText()
     End Sub
-    Private Sub SymbolPenToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles SymbolPenToolStripMenuItem.Click
+    Private Sub SymbolPenToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SymbolPenToolStripMenuItem.Click
         Call PenDraw1()
     End Sub
-    Private Sub InsertTextToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles InsertTextToolStripMenuItem.Click
+    Private Sub InsertTextToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles InsertTextToolStripMenuItem.Click
         Call InsertText1()
     End Sub
-    Private Sub FontsToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles FontsToolStripMenuItem.Click
+    Private Sub FontsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FontsToolStripMenuItem.Click
         Call ChangeFonts()
     End Sub
-    Private Sub ToolStripButton11_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripButton11.Click
+    Private Sub ToolStripButton11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton11.Click
         Call Ellipse1()
 
     End Sub
-    Private Sub EllipseMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs)
+    Private Sub EllipseMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Call Ellipse1()
     End Sub
 
-    Private Sub ToolStripButton10_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripButton10.Click
+    Private Sub ToolStripButton10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton10.Click
         Call Color1()
     End Sub
 
-    Private Sub ToolStripMenuItem3_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles ToolStripMenuItem3.Click
+    Private Sub ToolStripMenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         Call Ellipse1()
     End Sub
 
-    Private Sub PrintDiagramToolStripMenuItem_Click(ByVal I1 As Object, ByVal I2 As System.EventArgs) Handles PrintDiagramToolStripMenuItem.Click
+    Private Sub PrintDiagramToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintDiagramToolStripMenuItem.Click
         On Error GoTo errhandler
         ' The legend scroll bar tool is off during the print preview, the same as for clipboard
         ' copies.
@@ -706,13 +706,13 @@ errhandler:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
 
-    Private Sub PrintDocument1_BeginPrint(ByVal I1 As Object, ByVal I2 As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
+    Private Sub PrintDocument1_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint
 
     End Sub
-    Private Sub PrintDocument1_PrintPage(ByVal I1 As Object, ByVal I2 As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
     End Sub
-    Private Sub PrintDocument2_PrintPage(ByVal I1 As Object, ByVal I2 As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
+    Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
 
     End Sub
 
