@@ -16,9 +16,9 @@ Partial Public Class MDIForm1
                 ' When no child is open, ActiveMdiChild is Nothing. When the focused control is
                 ' not a grid, CType throws. Both cases end in the message box below, while the
                 ' Nothing test that follows only covers a child with no focused control.
-                Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-                If Not Form Is Nothing Then
-                    Form.ShowPageSetupDialog()
+                Dim grid As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+                If Not grid Is Nothing Then
+                    grid.ShowPageSetupDialog()
                 End If
             End If
 
@@ -37,12 +37,12 @@ Partial Public Class MDIForm1
            ByVal e As System.EventArgs) Handles butPrint.Click
         Try
             If Not Main Is Nothing Then
-                Dim Form As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-                If Not Form Is Nothing Then
+                Dim grid As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+                If Not grid Is Nothing Then
                     ' Cancel or closing the dialog skips printing entirely, so Print runs only
                     ' after the user confirms the page settings.
-                    If Form.ShowPageSetupDialog() = DialogResult.OK Then
-                        Form.Print()
+                    If grid.ShowPageSetupDialog() = DialogResult.OK Then
+                        grid.Print()
                     End If
                 End If
             End If
@@ -66,15 +66,15 @@ Partial Public Class MDIForm1
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
             ' Only a focused grid gets headings. The Nothing test covers a child with no focused
             ' control or a focused control of another type.
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 ' Row 1 holds the headings. Clearing 100 columns covers the widest layout, Whole
                 ' Rock, which ends at column 93. A layout wider than 100 columns would leave old
                 ' headings past column 100.
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -87,13 +87,13 @@ Partial Public Class MDIForm1
 
                 ' Columns 1 to 4 are the same in every layout, and each diagram's components start
                 ' at column 5.
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Q"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Q"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
 
 
             End If
@@ -110,12 +110,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -124,13 +124,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Mel"
-                Form.Cell(1, 6).Text = "Ol"
-                Form.Cell(1, 7).Text = "CPx"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Mel"
+                grid.Cell(1, 6).Text = "Ol"
+                grid.Cell(1, 7).Text = "CPx"
 
             End If
         End If
@@ -145,12 +145,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -158,13 +158,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Mel"
-                Form.Cell(1, 6).Text = "Ol"
-                Form.Cell(1, 7).Text = "CPx"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Mel"
+                grid.Cell(1, 6).Text = "Ol"
+                grid.Cell(1, 7).Text = "CPx"
 
             End If
         End If
@@ -178,12 +178,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -191,16 +191,16 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Q"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Q"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
                 ' F takes column 8, so this layout spans 8 columns, against 7 for the
                 ' three-component diagrams.
-                Form.Cell(1, 8).Text = "F"
+                grid.Cell(1, 8).Text = "F"
 
             End If
         End If
@@ -215,13 +215,13 @@ Partial Public Class MDIForm1
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
 
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
-            If Not Form Is Nothing Then
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100  'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -230,13 +230,13 @@ Partial Public Class MDIForm1
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType  'update status bar with current graph type
 
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "F"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "F"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
 
             End If
         End If
@@ -250,13 +250,13 @@ Partial Public Class MDIForm1
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
 
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
-            If Not Form Is Nothing Then
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -264,13 +264,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType              'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Plag"
-                Form.Cell(1, 6).Text = "Px"
-                Form.Cell(1, 7).Text = "Ol"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Plag"
+                grid.Cell(1, 6).Text = "Px"
+                grid.Cell(1, 7).Text = "Ol"
 
             End If
 
@@ -286,12 +286,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -299,13 +299,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType       'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Plag"
-                Form.Cell(1, 6).Text = "Px"
-                Form.Cell(1, 7).Text = "Hbl"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Plag"
+                grid.Cell(1, 6).Text = "Px"
+                grid.Cell(1, 7).Text = "Hbl"
 
             End If
         End If
@@ -318,12 +318,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -331,13 +331,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Plag"
-                Form.Cell(1, 6).Text = "OPx"
-                Form.Cell(1, 7).Text = "CPx"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Plag"
+                grid.Cell(1, 6).Text = "OPx"
+                grid.Cell(1, 7).Text = "CPx"
 
             End If
         End If
@@ -351,12 +351,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -364,13 +364,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Ol"
-                Form.Cell(1, 6).Text = "OPx"
-                Form.Cell(1, 7).Text = "CPx"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Ol"
+                grid.Cell(1, 6).Text = "OPx"
+                grid.Cell(1, 7).Text = "CPx"
 
             End If
         End If
@@ -385,12 +385,12 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
 
                 For Counter = 1 To 100 'eliminate existing columns
 
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
 
                 Next Counter
 
@@ -398,13 +398,13 @@ Partial Public Class MDIForm1
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType               'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Ol"
-                Form.Cell(1, 6).Text = "Px"
-                Form.Cell(1, 7).Text = "Hbl"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Ol"
+                grid.Cell(1, 6).Text = "Px"
+                grid.Cell(1, 7).Text = "Hbl"
 
             End If
         End If
@@ -419,21 +419,21 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "QAPF-Volcanic"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Q"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
-                Form.Cell(1, 8).Text = "F"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Q"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
+                grid.Cell(1, 8).Text = "F"
             End If
         End If
     End Sub
@@ -446,20 +446,20 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "QAP-Volcanic"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Q"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Q"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
             End If
         End If
 
@@ -474,21 +474,21 @@ Partial Public Class MDIForm1
 
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "FAP-Volcanic"
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "F"
-                Form.Cell(1, 6).Text = "A"
-                Form.Cell(1, 7).Text = "P"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "F"
+                grid.Cell(1, 6).Text = "A"
+                grid.Cell(1, 7).Text = "P"
             End If
         End If
 
@@ -500,21 +500,21 @@ Partial Public Class MDIForm1
     Private Sub SandstonesQtzClayFeldsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SandstonesQtzClayFeldsToolStripMenuItem.Click
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "QtzClayFelds-Sandstones"
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
 
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Quartz"
-                Form.Cell(1, 6).Text = "Clay"
-                Form.Cell(1, 7).Text = "Feldspar"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Quartz"
+                grid.Cell(1, 6).Text = "Clay"
+                grid.Cell(1, 7).Text = "Feldspar"
             End If
         End If
     End Sub
@@ -526,10 +526,10 @@ Partial Public Class MDIForm1
     Private Sub SandstonesToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SandstonesToolStripMenuItem1.Click
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
 
 
@@ -537,13 +537,13 @@ Partial Public Class MDIForm1
 
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Quartz"
-                Form.Cell(1, 6).Text = "Feldspar"
-                Form.Cell(1, 7).Text = "Lithic Fragments"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Quartz"
+                grid.Cell(1, 6).Text = "Feldspar"
+                grid.Cell(1, 7).Text = "Lithic Fragments"
             End If
         End If
     End Sub
@@ -554,10 +554,10 @@ Partial Public Class MDIForm1
     Private Sub ArenitesQtzFEldsRFToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ArenitesQtzFEldsRFToolStripMenuItem.Click
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
 
 
@@ -565,13 +565,13 @@ Partial Public Class MDIForm1
 
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Quartz"
-                Form.Cell(1, 6).Text = "Feldspar"
-                Form.Cell(1, 7).Text = "RF"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Quartz"
+                grid.Cell(1, 6).Text = "Feldspar"
+                grid.Cell(1, 7).Text = "RF"
             End If
 
 
@@ -585,23 +585,23 @@ Partial Public Class MDIForm1
     Private Sub WackesToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles WackesToolStripMenuItem.Click
         Dim Counter As Short
         If Not Main Is Nothing AndAlso Not Me.ActiveMdiChild Is Nothing Then
-            Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
-            If Not Form Is Nothing Then
+            Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            If Not grid Is Nothing Then
                 For Counter = 1 To 100 'eliminate existing columns
-                    Form.Cell(1, Counter).Text = ""
+                    grid.Cell(1, Counter).Text = ""
                 Next Counter
 
                 ' This string is the only difference from QtzFeldsRF-Arenites.
                 FState(Val(ActiveMdiChild.Tag)).GraphType = "Wackes"
 
                 ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType           'update status bar with current graph type
-                Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-                Form.Cell(1, 2).Text = "Rockname"
-                Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-                Form.Cell(1, 4).Text = "Color"
-                Form.Cell(1, 5).Text = "Quartz"
-                Form.Cell(1, 6).Text = "Feldspar"
-                Form.Cell(1, 7).Text = "RF"
+                grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+                grid.Cell(1, 2).Text = "Rockname"
+                grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+                grid.Cell(1, 4).Text = "Color"
+                grid.Cell(1, 5).Text = "Quartz"
+                grid.Cell(1, 6).Text = "Feldspar"
+                grid.Cell(1, 7).Text = "RF"
             End If
 
 
@@ -618,14 +618,14 @@ Partial Public Class MDIForm1
         If Main Is Nothing OrElse Me.ActiveMdiChild Is Nothing Then Exit Sub
 
         Dim counter As Short
-        Dim Form As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        Dim grid As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
 
-        If Form Is Nothing Then Exit Sub
+        If grid Is Nothing Then Exit Sub
 
         ' This clear must stay at least as wide as column 93, the last heading below.
         For counter = 1 To 100 'eliminate existing columns
 
-            Form.Cell(1, counter).Text = ""
+            grid.Cell(1, counter).Text = ""
 
         Next counter
 
@@ -633,114 +633,114 @@ Partial Public Class MDIForm1
 
         ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType       'update status bar with current graph type
 
-        Form.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
-        Form.Cell(1, 2).Text = "Rockname"
-        Form.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
-        Form.Cell(1, 4).Text = "Color"
+        grid.Cell(1, 1).Text = "Sample #"       'allow 1st column for sample number
+        grid.Cell(1, 2).Text = "Rockname"
+        grid.Cell(1, 3).Text = "Symbol"         'allows 3rd column for graph symbol
+        grid.Cell(1, 4).Text = "Color"
         ' Major oxides fill columns 5 to 30, and Total follows in column 31.
-        Form.Cell(1, 5).Text = "SiO2"
-        Form.Cell(1, 6).Text = "TiO2"
-        Form.Cell(1, 7).Text = "Al2O3"
-        Form.Cell(1, 8).Text = "Fe2O3"
-        Form.Cell(1, 9).Text = "FeO"
-        Form.Cell(1, 10).Text = "MnO"
-        Form.Cell(1, 11).Text = "MgO"
-        Form.Cell(1, 12).Text = "CaO"
-        Form.Cell(1, 13).Text = "Na2O"
-        Form.Cell(1, 14).Text = "K2O"
+        grid.Cell(1, 5).Text = "SiO2"
+        grid.Cell(1, 6).Text = "TiO2"
+        grid.Cell(1, 7).Text = "Al2O3"
+        grid.Cell(1, 8).Text = "Fe2O3"
+        grid.Cell(1, 9).Text = "FeO"
+        grid.Cell(1, 10).Text = "MnO"
+        grid.Cell(1, 11).Text = "MgO"
+        grid.Cell(1, 12).Text = "CaO"
+        grid.Cell(1, 13).Text = "Na2O"
+        grid.Cell(1, 14).Text = "K2O"
         ' Columns are set out of numeric order here: 16 and 17 come before 15, and later 29 comes
         ' before 28. Each statement targets its own cell, so statement order has no effect. P2O5
         ' lands in column 15, between K2O in 14 and H2O+ in 16.
-        Form.Cell(1, 16).Text = "H2O+"
-        Form.Cell(1, 17).Text = "H2O-"
-        Form.Cell(1, 15).Text = "P2O5"
-        Form.Cell(1, 18).Text = "CO2"
-        Form.Cell(1, 19).Text = "Other"
-        Form.Cell(1, 20).Text = "ZrO2"
-        Form.Cell(1, 21).Text = "Cr2O3"
-        Form.Cell(1, 22).Text = "V2O3"
-        Form.Cell(1, 23).Text = "NiO"
-        Form.Cell(1, 24).Text = "CoO"
-        Form.Cell(1, 25).Text = "BaO"
-        Form.Cell(1, 26).Text = "SrO"
-        Form.Cell(1, 27).Text = "Rb2O"
-        Form.Cell(1, 29).Text = "Cl"
-        Form.Cell(1, 28).Text = "F"
-        Form.Cell(1, 30).Text = "S"
-        Form.Cell(1, 31).Text = "Total"
+        grid.Cell(1, 16).Text = "H2O+"
+        grid.Cell(1, 17).Text = "H2O-"
+        grid.Cell(1, 15).Text = "P2O5"
+        grid.Cell(1, 18).Text = "CO2"
+        grid.Cell(1, 19).Text = "Other"
+        grid.Cell(1, 20).Text = "ZrO2"
+        grid.Cell(1, 21).Text = "Cr2O3"
+        grid.Cell(1, 22).Text = "V2O3"
+        grid.Cell(1, 23).Text = "NiO"
+        grid.Cell(1, 24).Text = "CoO"
+        grid.Cell(1, 25).Text = "BaO"
+        grid.Cell(1, 26).Text = "SrO"
+        grid.Cell(1, 27).Text = "Rb2O"
+        grid.Cell(1, 29).Text = "Cl"
+        grid.Cell(1, 28).Text = "F"
+        grid.Cell(1, 30).Text = "S"
+        grid.Cell(1, 31).Text = "Total"
 
         ' Derived values fill columns 32 to 37, directly after Total.
-        Form.Cell(1, 32).Text = "K2O+Na2O"
-        Form.Cell(1, 33).Text = "FeOt"
-        Form.Cell(1, 34).Text = "MgRatio"
-        Form.Cell(1, 35).Text = "Felsic Index"
-        Form.Cell(1, 36).Text = "Mafic Index"
-        Form.Cell(1, 37).Text = "SIndex"
+        grid.Cell(1, 32).Text = "K2O+Na2O"
+        grid.Cell(1, 33).Text = "FeOt"
+        grid.Cell(1, 34).Text = "MgRatio"
+        grid.Cell(1, 35).Text = "Felsic Index"
+        grid.Cell(1, 36).Text = "Mafic Index"
+        grid.Cell(1, 37).Text = "SIndex"
 
         ' Trace elements start at column 38 and run to Bi in column 70.
-        Form.Cell(1, 38).Text = "Rb"
-        Form.Cell(1, 39).Text = "Cs"
-        Form.Cell(1, 40).Text = "Sr"
-        Form.Cell(1, 41).Text = "Ba"
-        Form.Cell(1, 42).Text = "Y"
-        Form.Cell(1, 43).Text = "Zr"
-        Form.Cell(1, 44).Text = "Hf"
-        Form.Cell(1, 45).Text = "V"
-        Form.Cell(1, 46).Text = "Nb"
-        Form.Cell(1, 47).Text = "Ta"
-        Form.Cell(1, 48).Text = "Cr"
-        Form.Cell(1, 49).Text = "Co"
-        Form.Cell(1, 50).Text = "Ni"
-        Form.Cell(1, 51).Text = "Cu"
-        Form.Cell(1, 52).Text = "Zn"
-        Form.Cell(1, 53).Text = "Ga"
-        Form.Cell(1, 54).Text = "As"
-        Form.Cell(1, 55).Text = "Mo"
-        Form.Cell(1, 56).Text = "W"
-        Form.Cell(1, 57).Text = "Ru"
-        Form.Cell(1, 58).Text = "Rh"
-        Form.Cell(1, 59).Text = "Pd"
-        Form.Cell(1, 60).Text = "Re"
-        Form.Cell(1, 61).Text = "Os"
-        Form.Cell(1, 62).Text = "Ir"
-        Form.Cell(1, 63).Text = "Pt"
-        Form.Cell(1, 64).Text = "Ag"
-        Form.Cell(1, 65).Text = "Sn"
-        Form.Cell(1, 66).Text = "Sb"
-        Form.Cell(1, 67).Text = "Au"
-        Form.Cell(1, 68).Text = "Hg"
-        Form.Cell(1, 69).Text = "Pb"
-        Form.Cell(1, 70).Text = "Bi"
+        grid.Cell(1, 38).Text = "Rb"
+        grid.Cell(1, 39).Text = "Cs"
+        grid.Cell(1, 40).Text = "Sr"
+        grid.Cell(1, 41).Text = "Ba"
+        grid.Cell(1, 42).Text = "Y"
+        grid.Cell(1, 43).Text = "Zr"
+        grid.Cell(1, 44).Text = "Hf"
+        grid.Cell(1, 45).Text = "V"
+        grid.Cell(1, 46).Text = "Nb"
+        grid.Cell(1, 47).Text = "Ta"
+        grid.Cell(1, 48).Text = "Cr"
+        grid.Cell(1, 49).Text = "Co"
+        grid.Cell(1, 50).Text = "Ni"
+        grid.Cell(1, 51).Text = "Cu"
+        grid.Cell(1, 52).Text = "Zn"
+        grid.Cell(1, 53).Text = "Ga"
+        grid.Cell(1, 54).Text = "As"
+        grid.Cell(1, 55).Text = "Mo"
+        grid.Cell(1, 56).Text = "W"
+        grid.Cell(1, 57).Text = "Ru"
+        grid.Cell(1, 58).Text = "Rh"
+        grid.Cell(1, 59).Text = "Pd"
+        grid.Cell(1, 60).Text = "Re"
+        grid.Cell(1, 61).Text = "Os"
+        grid.Cell(1, 62).Text = "Ir"
+        grid.Cell(1, 63).Text = "Pt"
+        grid.Cell(1, 64).Text = "Ag"
+        grid.Cell(1, 65).Text = "Sn"
+        grid.Cell(1, 66).Text = "Sb"
+        grid.Cell(1, 67).Text = "Au"
+        grid.Cell(1, 68).Text = "Hg"
+        grid.Cell(1, 69).Text = "Pb"
+        grid.Cell(1, 70).Text = "Bi"
         ' La begins a run in columns 71 to 88 that mixes rare earth headings with Th, Pa and U in
         ' columns 74 to 76.
-        Form.Cell(1, 71).Text = "La"
+        grid.Cell(1, 71).Text = "La"
 
-        Form.Cell(1, 72).Text = "Ce"
-        Form.Cell(1, 73).Text = "Pr"
-        Form.Cell(1, 74).Text = "Th"
-        Form.Cell(1, 75).Text = "Pa"
-        Form.Cell(1, 76).Text = "U"
-        Form.Cell(1, 77).Text = "Nd"
-        Form.Cell(1, 78).Text = "Pm"
-        Form.Cell(1, 79).Text = "Sm"
-        Form.Cell(1, 80).Text = "Eu"
-        Form.Cell(1, 81).Text = "Gd"
-        Form.Cell(1, 82).Text = "Tb"
-        Form.Cell(1, 83).Text = "Dy"
-        Form.Cell(1, 84).Text = "Ho"
-        Form.Cell(1, 85).Text = "Er"
-        Form.Cell(1, 86).Text = "Tm"
-        Form.Cell(1, 87).Text = "Yb"
-        Form.Cell(1, 88).Text = "Lu"
+        grid.Cell(1, 72).Text = "Ce"
+        grid.Cell(1, 73).Text = "Pr"
+        grid.Cell(1, 74).Text = "Th"
+        grid.Cell(1, 75).Text = "Pa"
+        grid.Cell(1, 76).Text = "U"
+        grid.Cell(1, 77).Text = "Nd"
+        grid.Cell(1, 78).Text = "Pm"
+        grid.Cell(1, 79).Text = "Sm"
+        grid.Cell(1, 80).Text = "Eu"
+        grid.Cell(1, 81).Text = "Gd"
+        grid.Cell(1, 82).Text = "Tb"
+        grid.Cell(1, 83).Text = "Dy"
+        grid.Cell(1, 84).Text = "Ho"
+        grid.Cell(1, 85).Text = "Er"
+        grid.Cell(1, 86).Text = "Tm"
+        grid.Cell(1, 87).Text = "Yb"
+        grid.Cell(1, 88).Text = "Lu"
 
         ' The spare columns Trace1 to Trace5 occupy 89 to 93, the last headings written. This is
         ' within the 100 columns cleared above.
-        Form.Cell(1, 89).Text = "Trace1"
-        Form.Cell(1, 90).Text = "Trace2"
-        Form.Cell(1, 91).Text = "Trace3"
-        Form.Cell(1, 92).Text = "Trace4"
-        Form.Cell(1, 93).Text = "Trace5"
-        Form.Cell(1, 31).Text = "Total"
+        grid.Cell(1, 89).Text = "Trace1"
+        grid.Cell(1, 90).Text = "Trace2"
+        grid.Cell(1, 91).Text = "Trace3"
+        grid.Cell(1, 92).Text = "Trace4"
+        grid.Cell(1, 93).Text = "Trace5"
+        grid.Cell(1, 31).Text = "Total"
 
     End Sub
 
