@@ -384,7 +384,7 @@ Label1:
             Case 3
         End Select
         CurrentCount = 0
-        ftOpen = New FileStream(drawFileName, FileMode.Open)
+        ftOpen = New FileStream(drawFileName, FileMode.Open, FileAccess.Read)
         tbOpen = New StreamReader(ftOpen)
         ' Each line needs at least four fields in the order first X, last X, first Y, last Y. For
         ' example, "10,20,5,5" gives a marker from (10,5) to (20,5). A line with fewer fields

@@ -355,7 +355,7 @@ ErrHandler:
         ' Shell execution opens the PDF with the viewer registered for it; the file is taken
         ' from the application folder, and a failure is reported.
         proc.StartInfo.UseShellExecute = True
-        proc.StartInfo.FileName = AppPath & "\zaldetoman.pdf"
+        proc.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         proc.Start()
 
         Exit Sub

@@ -393,13 +393,14 @@ Errhand:
         On Error GoTo Errhand
         Dim p As New Process
         p.StartInfo.UseShellExecute = True
-        ' The relative file name is resolved by the shell against the current working directory.
-        ' If the open fails, the error goes to Errhand and nothing is shown.
-        p.StartInfo.FileName = "zaldetoman.pdf"
+        ' The file is taken from the application folder. If the open fails, the error goes to
+        ' Errhand and is shown.
+        p.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         p.Start()
         Exit Sub
 Errhand:
         System.Windows.Forms.Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
     End Sub
     Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         ' The wizard is expected in the application folder given by AppPath.

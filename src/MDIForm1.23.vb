@@ -315,7 +315,7 @@ onfullioputclick:
             ' Shell execute is needed to open a document or web page with its associated program.
             ' The file is looked up in the program folder.
             .StartInfo.UseShellExecute = True
-            .StartInfo.FileName = My.Application.Info.DirectoryPath & "\IMA_Master_List.pdf"
+            .StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "IMA_Master_List.pdf")
             .Start()
         End With
         Exit Sub

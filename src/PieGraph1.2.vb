@@ -401,7 +401,7 @@ ChartError:
         ' With shell execute, the PDF opens in whatever viewer is registered. The file is taken
         ' from the application folder, and a failure lands in ChartError, which reports it.
         useViewer.StartInfo.UseShellExecute = True
-        useViewer.StartInfo.FileName = AppPath & "\zaldetoman.pdf"
+        useViewer.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldetoman.pdf")
         useViewer.Start()
         Exit Sub
 

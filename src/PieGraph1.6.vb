@@ -304,7 +304,7 @@ err_:
         End Select
 
         Dim Count4 As Integer = 0
-        Dim aFileStream As New System.IO.FileStream(TheFilename, System.IO.FileMode.Open)
+        Dim aFileStream As New System.IO.FileStream(TheFilename, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim aStreamReader As New System.IO.StreamReader(aFileStream)
         ' Untyped, so it holds the String array returned by Split.
         Dim tempstring

@@ -69,7 +69,7 @@ Partial Public Class QAPFGraph1
         Dim thingArray As Object
 
         Dim i As Integer = 0
-        myfile = New IO.FileStream(FileName1, System.IO.FileMode.Open)
+        myfile = New IO.FileStream(FileName1, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         myreader = New System.IO.StreamReader(myfile)
 
         While (myreader.EndOfStream <> True)

@@ -500,13 +500,14 @@ bye:
         On Error GoTo bye
         Dim Pgm As System.Diagnostics.Process = New System.Diagnostics.Process
         ' Shell execution lets the .chm open in the program registered for that file type. The
-        ' bare file name is resolved against the current working directory.
+        ' file is taken from the application folder, and a failure is shown.
         Pgm.StartInfo.UseShellExecute = True
-        Pgm.StartInfo.FileName = "zaldeto.chm"
+        Pgm.StartInfo.FileName = System.IO.Path.Combine(My.Application.Info.DirectoryPath, "zaldeto.chm")
         Pgm.Start()
         Exit Sub
 bye:
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
 
     End Sub
 

@@ -634,7 +634,7 @@ handle:
         Dim thingArray As Object
 
         Dim i As Integer = 0
-        myfile = New IO.FileStream(FileName1, System.IO.FileMode.Open)
+        myfile = New IO.FileStream(FileName1, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         myreader = New System.IO.StreamReader(myfile)
 
         ' The template arrays are read by PlotTemplate from index 1 to ArrayCount3.
