@@ -497,7 +497,7 @@ L1:
     'set colors
     Sub Color1()
         On Error GoTo a
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -651,7 +651,7 @@ a:
 
     Private Sub DiagramColorToolStripMenuItem_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo a
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

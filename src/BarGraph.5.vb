@@ -53,25 +53,26 @@ Partial Public Class BarGraph
         End If
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        ' TitleFontColor1 holds the OLE integer form of the colour; SetTitleFontColor1 keeps the
-        ' Color for the chart.
-        TitleFontColor1 = System.Drawing.ColorTranslator.ToOle(FontDialog1.Color)
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            ' TitleFontColor1 holds the OLE integer form of the colour; SetTitleFontColor1 keeps the
+            ' Color for the chart.
+            TitleFontColor1 = System.Drawing.ColorTranslator.ToOle(FontDialog1.Color)
 
-        ' These copies are what PlotTitle reapplies when the chart is rebuilt.
-        SetTitleFont1 = FontDialog1.Font.Name
-        SetTitleFontSize1 = FontDialog1.Font.Size
-        SetTitleFontBold1 = FontDialog1.Font.Bold
-        SetTitleFontItalic1 = FontDialog1.Font.Italic
-        SetTitleFontUnderline1 = FontDialog1.Font.Underline
-        SetTitleFontStrikeout1 = FontDialog1.Font.Strikeout
-        SetTitleFontColor1 = FontDialog1.Color
+            ' These copies are what PlotTitle reapplies when the chart is rebuilt.
+            SetTitleFont1 = FontDialog1.Font.Name
+            SetTitleFontSize1 = FontDialog1.Font.Size
+            SetTitleFontBold1 = FontDialog1.Font.Bold
+            SetTitleFontItalic1 = FontDialog1.Font.Italic
+            SetTitleFontUnderline1 = FontDialog1.Font.Underline
+            SetTitleFontStrikeout1 = FontDialog1.Font.Strikeout
+            SetTitleFontColor1 = FontDialog1.Color
+        End If
 
         SetTitle1 = Title11
         TChart1.Chart.Header.Visible = True

@@ -177,7 +177,7 @@ MinerError:
 		ColTitle(5) = "Qtz"
 		ColTitle(6) = "Felds"
 		ColTitle(7) = "RF"
-		If CalcFromFile1 = True Then Call Writetofile()
+		If CalcFromFile1 = True Then Call Writetofile() Else Call PlaceConvertText()
         Exit Sub
 
 MinerError: 

@@ -79,6 +79,7 @@ ErrHandler:
         ConvertXYZ2()
         Dim Sample As Long
         For Sample = 1 To Num
+            If Min1(Sample) > 90 Then DataB(NameCol, Sample) = "Anorthosite"
             If Min1(Sample) <= 10 Then DataB(NameCol, Sample) = "Plagioclase-Bearing Pyroxenite"
             If Min1(Sample) > 10 And Min1(Sample) <= 90 And Min3(Sample) <= 5 And Min2(Sample) >= 95 Then DataB(NameCol, Sample) = "Norite"
             If Min1(Sample) > 10 And Min1(Sample) <= 90 And Min3(Sample) > 5 And Min3(Sample) <= 50 Then DataB(NameCol, Sample) = "Clinopyroxene Norite"

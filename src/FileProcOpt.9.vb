@@ -84,18 +84,18 @@ Partial Public Class FileProcOpt
                     ' The dialog uses Sample2 to know which sample to edit.
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    ' colx2 is at least 65 here, so the divisor is never zero. For example, VolAn
-                    ' 40 over colx2 80 gives 50, which gives Monzodiorite.
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Monzodiorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Monzogabbro"
+                    ' VolAn is the anorthite percentage of the plagioclase: at most 50 gives
+                    ' Monzodiorite, above 50 Monzogabbro.
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Monzogabbro"
                 End If
 
                 'Quartz Monzodiorite/Quartz Monzogabbro
                 If Min1(i) <= 20 And Min1(i) >= 5 And colx2(i) <= 90 And colx2(i) >= 65 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Quartz Monzodiorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Quartz Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Quartz Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Quartz Monzogabbro"
                 End If
 
                 'Granodiorite
@@ -105,8 +105,8 @@ Partial Public Class FileProcOpt
                 If Min4(i) = 0 And Min1(i) <= 5 And colx2(i) <= 100 And colx2(i) >= 90 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Diorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Anorthosite"
                     If VolMafics(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) >= 90 And VolOl(i) >= 40 And VolOl(i) <= 90 Then DataB(NameCol, i) = "Peridotite"
@@ -118,8 +118,8 @@ Partial Public Class FileProcOpt
                 If Min1(i) <= 20 And Min1(i) >= 5 And colx2(i) >= 90 And colx2(i) <= 100 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Quartz Diorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Quartz Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Quartz Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Quartz Gabbro"
                     ' Quartz Anorthosite
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Quartz Anorthosite"
                 End If
@@ -154,16 +154,16 @@ Partial Public Class FileProcOpt
                 If Min1(i) = 0 And Min4(i) <= 10 And colx2(i) <= 90 And colx2(i) >= 65 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Monzodiorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Monzogabbro"
                 End If
 
                 'Foid Monzodiorite/Foid Monzogabbro
                 If Min1(i) = 0 And Min4(i) <= 60 And Min4(i) >= 10 And colx2(i) <= 90 And colx2(i) > 50 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Foid Monzodiorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Foid Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid Monzogabbro"
                 End If
 
 
@@ -171,8 +171,8 @@ Partial Public Class FileProcOpt
                 If Min1(i) = 0 And Min4(i) <= 10 And colx2(i) <= 100 And colx2(i) >= 90 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Diorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Gabbro"
                     ' This comes after the diorite and gabbro split, so 10% or less mafics gives
                     ' Anorthosite whatever VolAn says.
                     If VolMafics(i) <= 10 Then DataB(NameCol, i) = "Foid-Bearing Anorthosite"
@@ -182,8 +182,8 @@ Partial Public Class FileProcOpt
                 If Min1(i) = 0 And Min4(i) <= 60 And Min4(i) >= 10 And colx2(i) <= 100 And colx2(i) > 90 Then
                     Sample2 = i
                     If IgnoreMafics = False Then Mafics.ShowDialog()
-                    If VolAn(i) / colx2(i) <= 50 Then DataB(NameCol, i) = "Foid Diorite"
-                    If VolAn(i) / colx2(i) > 50 Then DataB(NameCol, i) = "Foid Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid Gabbro"
                 End If
             End If
         Next i

@@ -1027,7 +1027,7 @@ Err_Renamed:
 
             NormTotal = 0
             NormTotal = nQ + nC + nZ + nOr + nAb + nAn + nNe + nLc + nKp + nHl
-            NormTotal = NormTotal + nNc + nAc + nNs + nKs + nDi + nHy + nWo + nOl
+            NormTotal = NormTotal + nNc + nAc + nNs + nKs + nDi + nHy + nWo + nOl + nCs + nCm
             NormTotal = NormTotal + nHm + nMt + nIl + nTn + nPf + nRu + nAp
             NormTotal = NormTotal + nHap + nFr + nPr + nCc + nMag + nSid + nH2OPlus + nH2OMinus
             NormTotal = NormTotal + nFsd + exP2O5 + exCO2 + exCr2O3 + exF + exCl + exS
@@ -1079,7 +1079,7 @@ Err_Renamed:
             exS /= NormTotal
             NormTotal = 0
             NormTotal = nQ + nC + nZ + nOr + nAb + nAn + nNe + nLc + nKp + nHl
-            NormTotal = NormTotal + nNc + nAc + nNs + nKs + nDi + nHy + nWo + nOl
+            NormTotal = NormTotal + nNc + nAc + nNs + nKs + nDi + nHy + nWo + nOl + nCs + nCm
             NormTotal = NormTotal + nHm + nMt + nIl + nTn + nPf + nRu + nAp
             NormTotal = NormTotal + nHap + nFr + nPr + nCc + nMag + nSid + nH2OPlus + nH2OMinus
             NormTotal = NormTotal + nFsd + exP2O5 + exCO2 + exCr2O3 + exF + exCl + exS
@@ -1229,8 +1229,9 @@ Err_Renamed:
             ' The offset of 100 keeps Q positive for undersaturated samples, where the subtracted
             ' terms exceed nQ.
             QAxis = 100 + QAxis
-            LAxis = LAxis / (LAxis + MAxis + 0.0001) * 100
-            MAxis = MAxis / (LAxis + MAxis + 0.0001) * 100
+            AxisSum = LAxis + MAxis + 0.0001
+            LAxis = LAxis / AxisSum * 100
+            MAxis = MAxis / AxisSum * 100
             AxisSum = QAxis + MAxis + LAxis
             QAxis = QAxis * 100 / AxisSum
             MAxis = MAxis * 100 / AxisSum

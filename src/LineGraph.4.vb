@@ -315,7 +315,7 @@ line1:
         On Error GoTo line1
 
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         ' A CancelSelect of -1 counts as a cancelled choice and keeps the stored font. It is set
         ' back to 0 so the next call is not skipped.
         If CancelSelect = -1 Then

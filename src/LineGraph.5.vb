@@ -364,9 +364,8 @@ errorhandler:
 
     Sub Color1()
         On Error GoTo errorhandler
-        ' Cancel is detected through CancelSelect, not through the ShowDialog result. It is
-        ' cleared so the next dialog starts fresh.
-        ColorDialog1.ShowDialog()
+        ' Cancel in the dialog sets CancelSelect, which is cleared so the next dialog starts fresh.
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
         Else
@@ -396,7 +395,7 @@ errorhandler:
         On Error GoTo errorhandler
         ' The color picker is shown so the dialog's Color can become the annotation text color.
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
         Else
@@ -446,7 +445,7 @@ errorhandler:
         On Error GoTo errorhandler
         ' No color is offered here, because the axes text color comes from BoxColor below.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub

@@ -25,7 +25,7 @@ Partial Public Class LineGraph
     Private Sub AxesLabelFontToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo Errhand
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         ' A CancelSelect of -1 ends the handler before any setting changes. It is reset to 0 first
         ' so the next dialog does not see a stale cancel.
         If CancelSelect = -1 Then
@@ -77,7 +77,7 @@ Errhand:
 
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo Errhand
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -106,21 +106,22 @@ Errhand:
             Exit Sub
         End If
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        TitleFontName = FontDialog1.Font.Name
-        TitleFontSize = FontDialog1.Font.Size
-        TitleFontBold = FontDialog1.Font.Bold
-        TitleFontItalic = FontDialog1.Font.Italic
-        TitleFontUnderline = FontDialog1.Font.Underline
-        TitleFontStrikeOut = FontDialog1.Font.Strikeout
-        TitleFontColor = FontDialog1.Color
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            TitleFontName = FontDialog1.Font.Name
+            TitleFontSize = FontDialog1.Font.Size
+            TitleFontBold = FontDialog1.Font.Bold
+            TitleFontItalic = FontDialog1.Font.Italic
+            TitleFontUnderline = FontDialog1.Font.Underline
+            TitleFontStrikeOut = FontDialog1.Font.Strikeout
+            TitleFontColor = FontDialog1.Color
+        End If
         TextTitle = Title11
         ' These diagram types write the title straight to TChart1.Chart.Header and return without
         ' calling PlotTitle. The strings must match DiagramType exactly, or the title falls

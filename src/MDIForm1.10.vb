@@ -94,8 +94,8 @@ Partial Public Class MDIForm1
 					If Val(DataB(14, I)) + Val(DataB(13, I)) < 1 Then
 						If Val(DataB(11, I)) > 18 And Val(DataB(6, I)) < 1 Then DataB(NameCol, I) = "Komatiite"
 						If Val(DataB(11, I)) > 18 And Val(DataB(6, I)) > 1 Then DataB(NameCol, I) = "Meimechite"
-						If Val(DataB(14, I)) + Val(DataB(13, I)) < 2 And Val(DataB(14, I)) + Val(DataB(13, I)) > 1 AndAlso Val(DataB(11, I)) > 18 Then DataB(NameCol, I) = "Picrite"
 					End If
+					If Val(DataB(14, I)) + Val(DataB(13, I)) < 2 And Val(DataB(14, I)) + Val(DataB(13, I)) > 1 AndAlso Val(DataB(11, I)) > 18 Then DataB(NameCol, I) = "Picrite"
 				Else
 					If Val(DataB(11, I)) > 8 And Val(DataB(6, I)) < 0.5 Then DataB(NameCol, I) = "Boninite"
 				End If

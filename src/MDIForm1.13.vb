@@ -133,9 +133,9 @@ Partial Public Class MDIForm1
                         Mafics.ShowDialog()
                     Else
                     End If
-                    ' ff is at least 65 in this block, so dividing by it is defined.
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Monzodiorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Monzogabbro"
+                    ' VolAn is the anorthite percentage of the plagioclase, split at 50.
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Monzogabbro"
                 End If
 
                 If Min1(i) <= 20 And Min1(i) >= 5 And ff(i) <= 90 And ff(i) >= 65 Then
@@ -144,8 +144,8 @@ Partial Public Class MDIForm1
                         Mafics.ShowDialog()
                     Else
                     End If
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Quartz Monzodiorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Quartz Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Quartz Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Quartz Monzogabbro"
                 End If
 
                 If Min1(i) <= 60 And Min1(i) >= 20 And ff(i) <= 90 And ff(i) >= 65 Then
@@ -162,8 +162,8 @@ Partial Public Class MDIForm1
                     ' Each later line here overrides the earlier ones, so the VolMafics >= 90
                     ' names take precedence. At VolOl = 40 both 158 and 159 match and the result
                     ' is Pyroxenite or Hornblendite. At VolOl = 90 the result is Dunite.
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Diorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Gabbro"
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Anorthosite"
                     If VolMafics(i) >= 90 Then DataB(NameCol, i) = "Gabbro"
 
@@ -180,8 +180,8 @@ Partial Public Class MDIForm1
                     Else
                     End If
 
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Quartz Diorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Quartz Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Quartz Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Quartz Gabbro"
 
                     If VolMafics(i) < 10 Then DataB(NameCol, i) = "Quartz Anorthosite"
                 End If
@@ -235,8 +235,8 @@ Partial Public Class MDIForm1
                     Else
                     End If
 
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Monzodiorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Monzogabbro"
                 End If
 
                 If Min1(i) = 0 And Min4(i) <= 60 And Min4(i) >= 10 And ff(i) <= 90 And ff(i) > 50 Then
@@ -246,8 +246,8 @@ Partial Public Class MDIForm1
                     Else
                     End If
 
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Foid Monzodiorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Foid Monzogabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid Monzodiorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid Monzogabbro"
                 End If
 
                 If Min1(i) = 0 And Min4(i) <= 10 And ff(i) <= 100 And ff(i) >= 90 Then
@@ -256,8 +256,8 @@ Partial Public Class MDIForm1
                         Mafics.ShowDialog()
                     Else
                     End If
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Diorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid-Bearing Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid-Bearing Gabbro"
 
                     If VolMafics(i) <= 10 Then DataB(NameCol, i) = "Foid-Bearing Anorthosite"
                 End If
@@ -268,8 +268,8 @@ Partial Public Class MDIForm1
                         Mafics.ShowDialog()
                     Else
                     End If
-                    If VolAn(i) / ff(i) <= 50 Then DataB(NameCol, i) = "Foid Diorite"
-                    If VolAn(i) / ff(i) > 50 Then DataB(NameCol, i) = "Foid Gabbro"
+                    If VolAn(i) <= 50 Then DataB(NameCol, i) = "Foid Diorite"
+                    If VolAn(i) > 50 Then DataB(NameCol, i) = "Foid Gabbro"
 
 
                 End If

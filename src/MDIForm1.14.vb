@@ -105,8 +105,8 @@ Partial Public Class MDIForm1
         Call ConvertXYZ()
         Dim I As Long
         For I = 1 To Num
-            ' No rule covers Min1 above 90, so those samples keep their earlier value. Neither
-            ' does Min3 at most 5 with Min2 below 95.
+            ' Min1 above 90 gives Anorthosite. No rule covers Min3 at most 5 with Min2 below 95.
+            If Min1(I) > 90 Then DataB(NameCol, I) = "Anorthosite"
             If Min1(I) <= 10 Then DataB(NameCol, I) = "Plagioclase-Bearing Pyroxenite"
             If Min1(I) > 10 And Min1(I) <= 90 And Min3(I) <= 5 And Min2(I) >= 95 Then DataB(NameCol, I) = "Norite"
             If Min1(I) > 10 And Min1(I) <= 90 And Min3(I) > 5 And Min3(I) <= 50 Then DataB(NameCol, I) = "Clinopyroxene Norite"
@@ -348,9 +348,11 @@ Partial Public Class MDIForm1
             If Min1(I) <= 95 And Min1(I) > 75 And Min3(I) < 25 And Min3(I) > 5 Then DataB(NameCol, I) = "SubArkose"
         Next I
 
-        ' Results always go to the grid here, even when Calcfromfile1 is True; Writetofile is not
-        ' called.
-        Call PlaceConvertText()
+        If Calcfromfile1 = True Then
+            Call Writetofile()
+        Else
+            Call PlaceConvertText()
+        End If
         Exit Sub
 98:
 

@@ -248,10 +248,6 @@ Errhand:
             For j As Short = 1 To 25
 
                 m(as1) = i(j, as1) + m(as1)
-                If j = 11 Then
-                    'add in water
-                    m(as1) = m(as1) + i(22, as1)
-                End If
             Next j
             m(as1) = m(as1)
             DataB(31, as1) = Format(m(as1), "##0.00")

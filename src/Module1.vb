@@ -664,6 +664,7 @@ Err1:
         Dim Num2 As Long
         Cursor.Current = Cursors.WaitCursor
         Cursor.Current = Cursors.WaitCursor
+        DataB = Nothing
         Try
             Filter1 = 2 'Comma delimited
             Select Case Filter1
@@ -1914,7 +1915,7 @@ Err1:
     End Sub
     Public Sub AddHeadings2()
         Dim Num2 As Short
-        If ClassPlutonic Or ClassVolc Or ClassUMafic Then
+        If ClassPlutonic Or ClassVolc Or ClassUMafic Or NormCalc1 Then
             ColTitle(0) = "Sample #"
             Num2 = 0
             Do
@@ -1926,7 +1927,7 @@ Err1:
                 DataB(Num2, 0) = ColTitle(Num2)
                 Num2 = Num2 + 1
             Loop Until Num2 > 100
-        ElseIf ClassTAS Or ShowNorms1 Or NormCalc1 Then
+        ElseIf ClassTAS Or ShowNorms1 Then
             Num2 = 0
             Do
                 DataB(0, 0) = ""
@@ -1937,99 +1938,99 @@ Err1:
     End Sub
     Sub AddHeadings()
         On Error GoTo Err1
-        DataB(SampleCol, 1) = "Sample #"
-        DataB(NameCol, 1) = "Rockname"
-        DataB(SymbolCol, 1) = "Symbol"
-        DataB(ColorCol, 1) = "Color"
-        DataB(5, 1) = "SiO2"
-        DataB(6, 1) = "TiO2"
-        DataB(7, 1) = "Al2O3"
-        DataB(8, 1) = "Fe2O3"
-        DataB(9, 1) = "FeO"
-        DataB(10, 1) = "MnO"
-        DataB(11, 1) = "MgO"
-        DataB(12, 1) = "CaO"
-        DataB(13, 1) = "Na2O"
-        DataB(14, 1) = "K2O"
-        DataB(16, 1) = "H2O+"
-        DataB(17, 1) = "H2O-"
-        DataB(15, 1) = "P2O5"
-        DataB(18, 1) = "CO2"
-        DataB(19, 1) = "Other"
-        DataB(29, 1) = "Cl"
-        DataB(28, 1) = "F"
-        DataB(30, 1) = "S"
-        DataB(21, 1) = "Cr2O3"
-        DataB(20, 1) = "ZrO2"
-        DataB(22, 1) = "V2O3"
-        DataB(23, 1) = "NiO"
-        DataB(24, 1) = "CoO"
-        DataB(25, 1) = "BaO"
-        DataB(26, 1) = "SrO"
-        DataB(27, 1) = "Rb2O"
-        DataB(31, 1) = "Total"
-        DataB(32, 1) = "K2O+Na2O"
-        DataB(33, 1) = "FeOt"
-        DataB(34, 1) = "MgRatio"
-        DataB(35, 1) = "Felsic Index"
-        DataB(36, 1) = "Mafic Index"
-        DataB(37, 1) = "SIndex"
-        DataB(38, 1) = "Rb"
-        DataB(39, 1) = "Cs"
-        DataB(40, 1) = "Sr"
-        DataB(41, 1) = "Ba"
-        DataB(42, 1) = "Y"
-        DataB(43, 1) = "Zr"
-        DataB(44, 1) = "Hf"
-        DataB(45, 1) = "V"
-        DataB(46, 1) = "Nb"
-        DataB(47, 1) = "Ta"
-        DataB(48, 1) = "Cr"
-        DataB(49, 1) = "Co"
-        DataB(50, 1) = "Ni"
-        DataB(51, 1) = "Cu"
-        DataB(52, 1) = "Zn"
-        DataB(53, 1) = "Ga"
-        DataB(54, 1) = "As"
-        DataB(55, 1) = "Mo"
-        DataB(56, 1) = "W"
-        DataB(57, 1) = "Ru"
-        DataB(58, 1) = "Rh"
-        DataB(59, 1) = "Pd"
-        DataB(60, 1) = "Re"
-        DataB(61, 1) = "Os"
-        DataB(62, 1) = "Ir"
-        DataB(63, 1) = "Pt"
-        DataB(64, 1) = "Ag"
-        DataB(65, 1) = "Sn"
-        DataB(66, 1) = "Sb"
-        DataB(67, 1) = "Au"
-        DataB(68, 1) = "Hg"
-        DataB(69, 1) = "Pb"
-        DataB(70, 1) = "Bi"
-        DataB(71, 1) = "La"
-        DataB(72, 1) = "Ce"
-        DataB(73, 1) = "Pr"
-        DataB(74, 1) = "Th"
-        DataB(75, 1) = "Pa"
-        DataB(76, 1) = "U"
-        DataB(77, 1) = "Nd"
-        DataB(78, 1) = "Pm"
-        DataB(79, 1) = "Sm"
-        DataB(80, 1) = "Eu"
-        DataB(81, 1) = "Gd"
-        DataB(82, 1) = "Tb"
-        DataB(83, 1) = "Dy"
-        DataB(84, 1) = "Ho"
-        DataB(85, 1) = "Er"
-        DataB(86, 1) = "Tm"
-        DataB(87, 1) = "Yb"
-        DataB(88, 1) = "Lu"
-        DataB(89, 1) = "Trace1"
-        DataB(90, 1) = "Trace2"
-        DataB(91, 1) = "Trace3"
-        DataB(92, 1) = "Trace4"
-        DataB(93, 1) = "Trace5"
+        DataB(SampleCol, 0) = "Sample #"
+        DataB(NameCol, 0) = "Rockname"
+        DataB(SymbolCol, 0) = "Symbol"
+        DataB(ColorCol, 0) = "Color"
+        DataB(5, 0) = "SiO2"
+        DataB(6, 0) = "TiO2"
+        DataB(7, 0) = "Al2O3"
+        DataB(8, 0) = "Fe2O3"
+        DataB(9, 0) = "FeO"
+        DataB(10, 0) = "MnO"
+        DataB(11, 0) = "MgO"
+        DataB(12, 0) = "CaO"
+        DataB(13, 0) = "Na2O"
+        DataB(14, 0) = "K2O"
+        DataB(16, 0) = "H2O+"
+        DataB(17, 0) = "H2O-"
+        DataB(15, 0) = "P2O5"
+        DataB(18, 0) = "CO2"
+        DataB(19, 0) = "Other"
+        DataB(29, 0) = "Cl"
+        DataB(28, 0) = "F"
+        DataB(30, 0) = "S"
+        DataB(21, 0) = "Cr2O3"
+        DataB(20, 0) = "ZrO2"
+        DataB(22, 0) = "V2O3"
+        DataB(23, 0) = "NiO"
+        DataB(24, 0) = "CoO"
+        DataB(25, 0) = "BaO"
+        DataB(26, 0) = "SrO"
+        DataB(27, 0) = "Rb2O"
+        DataB(31, 0) = "Total"
+        DataB(32, 0) = "K2O+Na2O"
+        DataB(33, 0) = "FeOt"
+        DataB(34, 0) = "MgRatio"
+        DataB(35, 0) = "Felsic Index"
+        DataB(36, 0) = "Mafic Index"
+        DataB(37, 0) = "SIndex"
+        DataB(38, 0) = "Rb"
+        DataB(39, 0) = "Cs"
+        DataB(40, 0) = "Sr"
+        DataB(41, 0) = "Ba"
+        DataB(42, 0) = "Y"
+        DataB(43, 0) = "Zr"
+        DataB(44, 0) = "Hf"
+        DataB(45, 0) = "V"
+        DataB(46, 0) = "Nb"
+        DataB(47, 0) = "Ta"
+        DataB(48, 0) = "Cr"
+        DataB(49, 0) = "Co"
+        DataB(50, 0) = "Ni"
+        DataB(51, 0) = "Cu"
+        DataB(52, 0) = "Zn"
+        DataB(53, 0) = "Ga"
+        DataB(54, 0) = "As"
+        DataB(55, 0) = "Mo"
+        DataB(56, 0) = "W"
+        DataB(57, 0) = "Ru"
+        DataB(58, 0) = "Rh"
+        DataB(59, 0) = "Pd"
+        DataB(60, 0) = "Re"
+        DataB(61, 0) = "Os"
+        DataB(62, 0) = "Ir"
+        DataB(63, 0) = "Pt"
+        DataB(64, 0) = "Ag"
+        DataB(65, 0) = "Sn"
+        DataB(66, 0) = "Sb"
+        DataB(67, 0) = "Au"
+        DataB(68, 0) = "Hg"
+        DataB(69, 0) = "Pb"
+        DataB(70, 0) = "Bi"
+        DataB(71, 0) = "La"
+        DataB(72, 0) = "Ce"
+        DataB(73, 0) = "Pr"
+        DataB(74, 0) = "Th"
+        DataB(75, 0) = "Pa"
+        DataB(76, 0) = "U"
+        DataB(77, 0) = "Nd"
+        DataB(78, 0) = "Pm"
+        DataB(79, 0) = "Sm"
+        DataB(80, 0) = "Eu"
+        DataB(81, 0) = "Gd"
+        DataB(82, 0) = "Tb"
+        DataB(83, 0) = "Dy"
+        DataB(84, 0) = "Ho"
+        DataB(85, 0) = "Er"
+        DataB(86, 0) = "Tm"
+        DataB(87, 0) = "Yb"
+        DataB(88, 0) = "Lu"
+        DataB(89, 0) = "Trace1"
+        DataB(90, 0) = "Trace2"
+        DataB(91, 0) = "Trace3"
+        DataB(92, 0) = "Trace4"
+        DataB(93, 0) = "Trace5"
         Exit Sub
 Err1:
         Cursor.Current = Cursors.Default
@@ -2354,7 +2355,7 @@ Err1:
     End Sub
     Sub Writefilebatch()
         Filter1 = 3
-        Dim ius = System.IO.Directory.GetFiles("Calcfolder1", "*.CSV", IO.SearchOption.TopDirectoryOnly)
+        Dim ius = System.IO.Directory.GetFiles(CalcFolder1, "*.CSV", IO.SearchOption.TopDirectoryOnly)
         Cursor.Current = Cursors.WaitCursor
         Try
             For Each CsvFile As String In ius
@@ -2371,9 +2372,9 @@ Err1:
                             Temp1 = ""
                             For num2 = 0 To 99
                                 If num2 = 0 Then
-                                    Temp1 = DataB(num1, num2 + 1)
+                                    Temp1 = DataB(num2 + 1, num1)
                                 Else
-                                    Temp1 = Temp1 + "," + DataB(num1, num2 + 1)
+                                    Temp1 = Temp1 + "," + DataB(num2 + 1, num1)
                                 End If
                             Next
                             objWriter.WriteLine(Temp1)
@@ -2389,7 +2390,7 @@ Err1:
     End Sub
     Sub Readfilebatch()
         Filter1 = 3
-        Dim ius = System.IO.Directory.GetFiles("Calcfolder1", "*.CSV", IO.SearchOption.TopDirectoryOnly)
+        Dim ius = System.IO.Directory.GetFiles(CalcFolder1, "*.CSV", IO.SearchOption.TopDirectoryOnly)
         Cursor.Current = Cursors.WaitCursor
         Dim FileNumber As Integer
         Dim MyData As String
@@ -2401,7 +2402,7 @@ Err1:
                 Select Case Filter1
                     Case 1
                     Case 2, 3 'Comma Separated, Tab delimited or spaced
-                        Dim fs As New System.IO.FileStream(CalcFilename1, FileMode.Open)
+                        Dim fs As New System.IO.FileStream(CsvFile, FileMode.Open)
                         Dim objReader As New System.IO.StreamReader(fs)
                         Dim StringArray
                         Do While objReader.EndOfStream = False

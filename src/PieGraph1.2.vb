@@ -108,7 +108,7 @@ ChartErr:
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo ChartErr
         'Set color of diagram
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -142,25 +142,26 @@ ChartErr:
         End If
         '****************** Set title fonts ***************** 
         FontDialog1.ShowColor = True    'Allow color selection
-        FontDialog1.ShowDialog()        'Show FontDialog
-        ' The ...1 copies keep the title style, with the colour as an OLE integer. The fields
-        ' below are the ones PlotTitle reads.
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)  'Convert from icon to OLE color
+        If FontDialog1.ShowDialog() <> DialogResult.Cancel Then        'Show FontDialog
+            ' The ...1 copies keep the title style, with the colour as an OLE integer. The fields
+            ' below are the ones PlotTitle reads.
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)  'Convert from icon to OLE color
 
-        '****************** Set title fonts ***************** 
-        TitleFont = FontDialog1.Font.Name
-        TitleFontSize = FontDialog1.Font.Size
-        TitleFontBold = FontDialog1.Font.Bold
-        TitleFontItalic = FontDialog1.Font.Italic
-        TitleFontUnderline = FontDialog1.Font.Underline
-        TitleFontStrikeOut = FontDialog1.Font.Strikeout
-        TitleFontColor = FontDialog1.Color
+            '****************** Set title fonts ***************** 
+            TitleFont = FontDialog1.Font.Name
+            TitleFontSize = FontDialog1.Font.Size
+            TitleFontBold = FontDialog1.Font.Bold
+            TitleFontItalic = FontDialog1.Font.Italic
+            TitleFontUnderline = FontDialog1.Font.Underline
+            TitleFontStrikeOut = FontDialog1.Font.Strikeout
+            TitleFontColor = FontDialog1.Color
+        End If
 
         ' TitleStr must be set before PlotTitle, which reads it for the header text.
         TitleStr = Title11

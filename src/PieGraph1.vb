@@ -741,7 +741,7 @@ ErrorHandler:
 
         On Error GoTo ErrorHandler
 
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

@@ -464,12 +464,12 @@ Partial Public Class QAPFGraph1
         DataGridView2.CurrentCell = DataGridView2.Rows(14).Cells(0)
         DataGridView2.CurrentCell.Value = "D2."
         DataGridView2.CurrentCell = DataGridView2.Rows(14).Cells(1)
-        DataGridView2.CurrentCell.Value = "Basalt (M = 35-90% or SiO2 > 52%)"
+        DataGridView2.CurrentCell.Value = "Basalt (M = 35-90% or SiO2 < 52%)"
         ' D2, G2 and H2 each take two rows, one per rock name in the field.
         DataGridView2.CurrentCell = DataGridView2.Rows(15).Cells(0)
         DataGridView2.CurrentCell.Value = "D2."
         DataGridView2.CurrentCell = DataGridView2.Rows(15).Cells(1)
-        DataGridView2.CurrentCell.Value = "Andesite (M = 0-35% or SiO2 < 52%)"
+        DataGridView2.CurrentCell.Value = "Andesite (M = 0-35% or SiO2 > 52%)"
         DataGridView2.CurrentCell = DataGridView2.Rows(16).Cells(0)
         DataGridView2.CurrentCell.Value = "E2."
         DataGridView2.CurrentCell = DataGridView2.Rows(16).Cells(1)

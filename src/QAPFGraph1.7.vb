@@ -117,9 +117,9 @@ ParseError:
 
     Public Sub Color1()
         On Error GoTo DispError
-        ColorDialog1.ShowDialog()
-        ' Cancellation is read from the shared CancelSelect flag, not from the dialog result; -1
-        ' is used up and reset to 0 so the next dialog starts clear.
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets CancelSelect to -1, which is used up and reset to 0 so the
+        ' next dialog starts clear.
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -293,7 +293,7 @@ ParseError:
 
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo ParseError
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
         Else
@@ -335,23 +335,24 @@ DispError:
             CancelSelect = 0
         Else
             FontDialog1.ShowColor = True
-            ' The font dialog's result is not checked, so cancelling it still applies the font and
-            ' colour the dialog last held.
-            FontDialog1.ShowDialog()
-            TitleFont1 = FontDialog1.Font.Name
-            TitleFontSize1 = FontDialog1.Font.Size
-            TitleFontBold1 = FontDialog1.Font.Bold
-            TitleFontItalic1 = FontDialog1.Font.Italic
-            TitleFontUnderline1 = FontDialog1.Font.Underline
-            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-            GraphTitleFont = FontDialog1.Font.Name
-            GraphTitleFontSize = FontDialog1.Font.Size
-            GraphTitleBold = FontDialog1.Font.Bold
-            GraphTitleItalic = FontDialog1.Font.Italic
-            GraphTitleUnderline = FontDialog1.Font.Underline
-            GraphTitleStrikeOut = FontDialog1.Font.Strikeout
-            GraphTitleColor = FontDialog1.Color
+            ' Cancel in the font dialog keeps the title font and colour; the new title is still
+            ' applied.
+            If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+                TitleFont1 = FontDialog1.Font.Name
+                TitleFontSize1 = FontDialog1.Font.Size
+                TitleFontBold1 = FontDialog1.Font.Bold
+                TitleFontItalic1 = FontDialog1.Font.Italic
+                TitleFontUnderline1 = FontDialog1.Font.Underline
+                TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+                TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+                GraphTitleFont = FontDialog1.Font.Name
+                GraphTitleFontSize = FontDialog1.Font.Size
+                GraphTitleBold = FontDialog1.Font.Bold
+                GraphTitleItalic = FontDialog1.Font.Italic
+                GraphTitleUnderline = FontDialog1.Font.Underline
+                GraphTitleStrikeOut = FontDialog1.Font.Strikeout
+                GraphTitleColor = FontDialog1.Color
+            End If
             GraphTitle = Title11
             ' AutoSize and the font are set before Bounds is read below, so the width and height
             ' used for centring match the new text.

@@ -223,9 +223,9 @@ cancelundo1:
     Sub ChangeFonts()
         On Error GoTo cancelfont
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        ' The result of ShowDialog is not checked. A cancel is seen only through CancelSelect
-        ' being -1, and the flag is reset to 0 so the next dialog starts clear.
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets CancelSelect to -1, and the flag is reset to 0 so the next
+        ' dialog starts clear.
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -430,7 +430,7 @@ cancelgraph:
     End Sub
     Sub Color1()
         On Error GoTo cancelcolor
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -464,7 +464,7 @@ cancelcolor:
     Sub InsertText1()
         On Error GoTo cancelfont
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub

@@ -6,7 +6,7 @@ Partial Public Class Spider
     Private Sub SetAxesFontToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesFontToolStripMenuItem.Click
         On Error GoTo bye
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         ' A CancelSelect of -1 aborts the change. It is reset to 0 here so the next dialog does
         ' not also read as cancelled.
         If CancelSelect = -1 Then
@@ -36,7 +36,7 @@ bye:
     Private Sub SetAxesLabelFontToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         On Error GoTo bye
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -90,7 +90,7 @@ bye:
 
     Private Sub SetDiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo bye
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
@@ -125,23 +125,24 @@ bye:
         ' Unlike the axes dialogs, this one shows the colour choice, and the title colour is taken
         ' from FontDialog1.Color.
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
-        ' The title font is stored twice. The suffix-1 set feeds the header directly in the branch
-        ' below, and the plain set is read by PlotTitle.
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        Module1.TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        TitleFont = FontDialog1.Font.Name
-        TitleFontSize = FontDialog1.Font.Size
-        TitleFontBold = FontDialog1.Font.Bold
-        TitleFontItalic = FontDialog1.Font.Italic
-        TitleFontUnderline = FontDialog1.Font.Underline
-        TitleFontStrikeOut = FontDialog1.Font.Strikeout
-        TitleFontColor = FontDialog1.Color
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+            ' The title font is stored twice. The suffix-1 set feeds the header directly in the branch
+            ' below, and the plain set is read by PlotTitle.
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            Module1.TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            TitleFont = FontDialog1.Font.Name
+            TitleFontSize = FontDialog1.Font.Size
+            TitleFontBold = FontDialog1.Font.Bold
+            TitleFontItalic = FontDialog1.Font.Italic
+            TitleFontUnderline = FontDialog1.Font.Underline
+            TitleFontStrikeOut = FontDialog1.Font.Strikeout
+            TitleFontColor = FontDialog1.Color
+        End If
         Title = Title11
 
         ' These diagram names set the header through TChart1.Chart.Header and force it visible.
@@ -221,6 +222,7 @@ bye:
         TChart1.Header.Font.Name = TitleFont
 
         TChart1.Header.Font.Size = TitleFontSize
+        TChart1.Header.Font.Bold = TitleFontBold
         TChart1.Header.Font.Italic = TitleFontItalic
 
         TChart1.Header.Font.Underline = TitleFontUnderline

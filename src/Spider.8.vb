@@ -11,7 +11,7 @@ Partial Public Class Spider
         Dim I1 As Integer
         DrawLine1.EnableDraw = False
         For I1 = 1 To 20
-            RectTool(i).Active = False
+            RectTool(I1).Active = False
         Next I1
         ' Lines drawn by these tools for a previous diagram would otherwise stay on top of the new
         ' plot.

@@ -30,9 +30,9 @@ Partial Class TernGraph1
         ' Any run-time error jumps to err_color, which only restores the cursor, so the colour is
         ' left unchanged.
         On Error GoTo err_color
-        ColorDialog1.ShowDialog()
-        ' Cancellation is signalled through the shared CancelSelect flag, not the dialog result.
-        ' The flag is cleared before leaving so the next dialog starts from False.
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets the shared CancelSelect flag. The flag is cleared before
+        ' leaving so the next dialog starts from False.
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -262,7 +262,7 @@ err_fontl:
 
     Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
         On Error GoTo err_back
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         If CancelSelect = True Then
             CancelSelect = False
             Exit Sub
@@ -297,23 +297,23 @@ err_back:
         End If
 
         FontDialog1.ShowColor = True
-        ' This dialog is not checked against CancelSelect; the title font fields take whatever the
-        ' dialog holds when it closes.
-        FontDialog1.ShowDialog()
-        TitleFont1 = FontDialog1.Font.Name
-        TitleFontSize1 = FontDialog1.Font.Size
-        TitleFontBold1 = FontDialog1.Font.Bold
-        TitleFontItalic1 = FontDialog1.Font.Italic
-        TitleFontUnderline1 = FontDialog1.Font.Underline
-        TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-        TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
-        TitleFont = FontDialog1.Font.Name
-        TitleFontSize = FontDialog1.Font.Size
-        tbold1 = FontDialog1.Font.Bold
-        titalic1 = FontDialog1.Font.Italic
-        tunderline1 = FontDialog1.Font.Underline
-        tstrikeout1 = FontDialog1.Font.Strikeout
-        TitleColor = FontDialog1.Color
+        ' Cancel in this dialog keeps the title font fields; the new title is still applied.
+        If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
+            TitleFont1 = FontDialog1.Font.Name
+            TitleFontSize1 = FontDialog1.Font.Size
+            TitleFontBold1 = FontDialog1.Font.Bold
+            TitleFontItalic1 = FontDialog1.Font.Italic
+            TitleFontUnderline1 = FontDialog1.Font.Underline
+            TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+            TitleFontColor1 = ColorTranslator.ToOle(FontDialog1.Color)
+            TitleFont = FontDialog1.Font.Name
+            TitleFontSize = FontDialog1.Font.Size
+            tbold1 = FontDialog1.Font.Bold
+            titalic1 = FontDialog1.Font.Italic
+            tunderline1 = FontDialog1.Font.Underline
+            tstrikeout1 = FontDialog1.Font.Strikeout
+            TitleColor = FontDialog1.Color
+        End If
         title1 = Title11
         Call PlotTitle()
 

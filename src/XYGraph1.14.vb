@@ -372,9 +372,9 @@ L28:
 
     Sub Color1()
         On Error GoTo NextColor
-        ColorDialog1.ShowDialog()
-        ' A cancel is detected through CancelSelect, not the dialog result. It is reset so the
-        ' next dialog is not also treated as cancelled.
+        If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
+        ' Cancel in the dialog sets CancelSelect. It is reset so the next dialog is not also
+        ' treated as cancelled.
         If CancelSelect = True Then
             CancelSelect = 0
             Exit Sub
@@ -491,7 +491,7 @@ NextText2:
         ' The colour picker is hidden, so the axis colour comes from FcCurrentColor instead of the
         ' dialog.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
         ' Same cancel rule as Color1: the flag is reset before leaving.
         If CancelSelect = True Then
             CancelSelect = 0

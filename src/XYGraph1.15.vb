@@ -26,7 +26,7 @@ Partial Public Class XYGraph1
 		' The colour picker is hidden, so the font dialog supplies no label colour.
 		FontDialog1.ShowColor = False
 		
-		FontDialog1.ShowDialog()
+		If FontDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
 		
 		' A CancelSelect of -1 ends the handler without applying anything. It is reset to 0 so the
 		' next handler that checks it does not also exit.
@@ -81,7 +81,7 @@ EndHere:
 	Private Sub DiagramColorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagramColorToolStripMenuItem.Click
 		On Error GoTo EndHere
 		
-		ColorDialog1.ShowDialog()
+		If ColorDialog1.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then CancelSelect = -1
 		
 		If (CancelSelect = - 1) Then
 			CancelSelect = 0
@@ -115,24 +115,25 @@ EndHere:
 		
 		FontDialog1.ShowColor = True
 		
-		FontDialog1.ShowDialog()
+		If FontDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
 		
-		' The "1" fields feed the annotation title in PlotTitlec. The plain fields feed the chart
-		' header in PlotTitle, and both sets get the same values.
-		TitleFont1 = FontDialog1.Font.Name
-		TitleFontSize1 = FontDialog1.Font.Size
-		TitleFontBold1 = FontDialog1.Font.Bold
-		TitleFontItalic1 = FontDialog1.Font.Italic
-		TitleFontUnderline1 = FontDialog1.Font.Underline
-		TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
-		TitleFontColor1 = System.Drawing.ColorTranslator.ToOle(FontDialog1.Color)
-		TitleFontName = FontDialog1.Font.Name
-		TitleFontSize = FontDialog1.Font.Size
-		TitleFontBold = FontDialog1.Font.Bold
-		TitleFontItalic = FontDialog1.Font.Italic
-		TitleFontUnderline = FontDialog1.Font.Underline
-		TitleFontStrikeOut = FontDialog1.Font.Strikeout
-		TitleFontColor = FontDialog1.Color
+			' The "1" fields feed the annotation title in PlotTitlec. The plain fields feed the chart
+			' header in PlotTitle, and both sets get the same values.
+			TitleFont1 = FontDialog1.Font.Name
+			TitleFontSize1 = FontDialog1.Font.Size
+			TitleFontBold1 = FontDialog1.Font.Bold
+			TitleFontItalic1 = FontDialog1.Font.Italic
+			TitleFontUnderline1 = FontDialog1.Font.Underline
+			TitleFontStrikeOut1 = FontDialog1.Font.Strikeout
+			TitleFontColor1 = System.Drawing.ColorTranslator.ToOle(FontDialog1.Color)
+			TitleFontName = FontDialog1.Font.Name
+			TitleFontSize = FontDialog1.Font.Size
+			TitleFontBold = FontDialog1.Font.Bold
+			TitleFontItalic = FontDialog1.Font.Italic
+			TitleFontUnderline = FontDialog1.Font.Underline
+			TitleFontStrikeOut = FontDialog1.Font.Strikeout
+			TitleFontColor = FontDialog1.Color
+		End If
 		GraphTitle = Title11
 		
 		PlotTitle()

@@ -98,6 +98,11 @@ Public Class BarPieLinePlotTests
         Assert.Equal({10.0, 20.0, 30.0, 40.0}, Values(w.Pie1))
         Assert.Equal("4", w.PointsToolStripLabel3.Text)
         Assert.Equal("Pie Chart(" & Arraycount6 & ")-" & Mid(SheetTitle(), InStr(SheetTitle(), "-") + 1), w.Text)
+        ' Set Title, then Cancel in the font dialog: the title is set and its font stays.
+        Dim font As String = w.TChart1.Header.Font.Name
+        Answering("OK|Cancel", Sub() w.SetTitleToolStripMenuItem.PerformClick(), Sub(d) CType(d, SetTitle).TextBox1.Text = "Pie title")
+        Assert.Equal("Pie title", w.TChart1.Header.Text)
+        Assert.Equal(font, w.TChart1.Header.Font.Name)
         w.Dispose()
     End Sub
 

@@ -60,6 +60,10 @@ Public Class GeochemTests
         Assert.Equal("55.56", grid.Cell(2, 36).Text)         ' 10/(10+8)
         Assert.Equal("37.38", grid.Cell(2, 37).Text)         ' 8/(8+10+3.4)
         Assert.Equal("Total w/H2O", MainWindow.ToolStripStatusLabel1.Text)
+        ' Total Incl. LOI (LOI Whole Rock) counts CoO (column 24) once.
+        grid = Analyses(Basalt & "	0	0	0	0	0	0.02")
+        MainWindow.TotalIncH2OToolStripMenuItem.PerformClick()
+        Assert.Equal("100.03", ActiveGrid().Cell(2, 31).Text)
     End Sub
 
     <Fact>
@@ -193,7 +197,7 @@ Public Class GeochemTests
     Public Sub FileNormSplitsTheIronByTheRatioOfTheOptions()
         ' File Processing > CIPW Norm on a folder of .CSV files, "Keep the iron oxides as analysed"
         ' unchecked: the ratio box splits the iron as Adjust Fe Ratio does above (magnetite 2.374 at
-        ' 0.15). The second sample's line is read, in the column the norm titled "magnetite".
+        ' 0.15). The samples' lines follow the norm's headings, in the column titled "magnetite".
         Dim folder As String = Path.Combine(Path.GetTempPath(), "filenorm-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         File.WriteAllLines(Path.Combine(folder, "b.CSV"), {"Sample,Rockname,Symbol,Color", Basalt.Replace(vbTab, ","), Basalt.Replace(vbTab, ",")})
@@ -208,7 +212,10 @@ Public Class GeochemTests
             dialog.RadioButton1.Checked = True
             Answering("OK", Sub() dialog.Button5.PerformClick())
             Dim lines() As String = File.ReadAllLines(Path.Combine(folder, "norm", "b-norm.csv"))
-            Near(2.374, lines(2).Split(","c)(Array.IndexOf(ColTitle, "magnetite") - 1))
+            Dim col As Integer = Array.IndexOf(lines(0).Split(","c), "magnetite")
+            Assert.StartsWith("TR-1,Basalt,", lines(1))
+            Near(2.374, lines(1).Split(","c)(col))
+            Near(2.374, lines(2).Split(","c)(col))
         Finally
             dialog.Button1.PerformClick()
             Usebatchfiles = False
@@ -278,6 +285,26 @@ Public Class GeochemTests
         Assert.Equal("0.000", Under("Fsd"))
         Assert.Equal("0.000", Under("cc"))
         Assert.Equal("0.000", Under("nc"))
+    End Sub
+
+    <Fact>
+    Public Sub IugsNormClosesWithTheChromiteAndSplitsLAndMByOneSum()
+        ' Cr2O3 0.5 makes cm 0.736; the minerals with it close to the analysis, so ab stays 24.527.
+        ' Q-M-L: M (di + hy + 4 ol/3 + 2 (mt + il)) and L (or + ab + an) keep their ratio 24.35 : 25.98.
+        Analyses(Basalt).Cell(2, 21).Text = "0.5"
+        UseFeR = False : CalcFr = 0 : ConvtoVolume = False
+        ReadGrid()
+        CalcCIPWIUGS1(IUGSNorm.ECO2Usage.kCO2AsOthers)
+        PlaceNormIUGS()
+        Near(0.736, Under("cm"))
+        Near(24.527, Under("ab"))
+        Near(100.41, Under("Total"), 0.005)
+        Analyses(Basalt)
+        ReadGrid()
+        CalcCIPWIUGS1(IUGSNorm.ECO2Usage.kCO2AsOthers)
+        PlaceNormIUGS()
+        Near(24.35, ActiveGrid().Cell(2, 55).Text)
+        Near(25.98, Under("L"))
     End Sub
 
     <Fact>

@@ -44,13 +44,15 @@ Public Class ModalClassificationTests
     <Fact>
     Public Sub QAPAndFAPPlutonicNameTheSamplesOnANewSheet()
         ' Q 30 A 35 P 35: P/(A+P) = 50 → monzogranite; Q 25 A 15 P 60: 80 → granodiorite.
-        ' Q 2 A 3 P 95 with no mafic minerals → anorthosite.
-        VolMafics = New Single(0) {} : VolAn = New Single(0) {}
+        ' Q 2 A 3 P 95 with no mafic minerals → anorthosite; Q 2 A 20 P 78 with the plagioclase An 60 →
+        ' monzogabbro (An above 50).
+        VolMafics = New Single(0) {} : VolAn = New Single() {0, 0, 0, 0, 60}
         Dim g = Classify(MainWindow.QAPPlutonicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
-                         Row(30, 35, 35), Row(25, 15, 60), Row(2, 3, 95))
+                         Row(30, 35, 35), Row(25, 15, 60), Row(2, 3, 95), Row(2, 20, 78))
         Assert.Equal("Monzogranite", g.Cell(2, 2).Text)
         Assert.Equal("Granodiorite", g.Cell(3, 2).Text)
         Assert.Equal("Anorthosite", g.Cell(4, 2).Text)
+        Assert.Equal("Monzogabbro", g.Cell(5, 2).Text)
         Assert.Equal({"Q", "A", "P"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
         Assert.Equal({"30", "35", "35"}, {g.Cell(2, 5).Text, g.Cell(2, 6).Text, g.Cell(2, 7).Text})
         Assert.Equal("QAP Plutonic", MainWindow.ToolStripStatusLabel1.Text)
@@ -81,8 +83,11 @@ Public Class ModalClassificationTests
         Dim g = Classify(MainWindow.PlagPxOlToolStripMenuItem1, "Plag" & vbTab & "Px" & vbTab & "Ol", Row(70, 20, 10))
         Assert.Equal("Olivine Gabbro", g.Cell(2, 2).Text)
         Assert.Equal({"Plag", "Px", "Ol"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
-        g = Classify(MainWindow.PlagOPxCPxToolStripMenuItem1, "Plag" & vbTab & "OPx" & vbTab & "CPx", Row(60, 30, 10))
+        g = Classify(MainWindow.PlagOPxCPxToolStripMenuItem1, "Plag" & vbTab & "OPx" & vbTab & "CPx", Row(60, 30, 10), Row(95, 3, 2))
         Assert.Equal("Clinopyroxene Norite", g.Cell(2, 2).Text)
+        Assert.Equal("Anorthosite", g.Cell(3, 2).Text)           ' plagioclase above 90
+        ZaldeTo.My.MyProject.Forms.FileProcOpt.PlagOpxCpxGabbroic()
+        Assert.Equal("Anorthosite", ActiveGrid().Cell(3, 2).Text)
         g = Classify(MainWindow.PlagPxHblToolStripMenuItem1, "Plag" & vbTab & "Px" & vbTab & "Hbl", Row(70, 20, 10))
         Assert.Equal("Pyroxene Hornblende Gabbro", g.Cell(2, 2).Text)
         Assert.Equal("PlagPxHbl-Gabbroic", MainWindow.ToolStripStatusLabel1.Text)
@@ -117,6 +122,26 @@ Public Class ModalClassificationTests
         ' The RF column keeps the sample's own share, not the ratio that named it (80).
         Assert.Equal(40, Val(g.Cell(3, 7).Text))
         Assert.Equal("Wackes", MainWindow.ToolStripStatusLabel1.Text)
+        ' The batch dialog's wacke scheme (FileProcOpt) on the sheet puts its names on a sheet too.
+        SheetWith(IdHeads & "Qtz" & vbTab & "Felds" & vbTab & "RF", "S1" & vbTab & "-" & vbTab & "1" & vbTab & "1" & vbTab & Row(50, 10, 40))
+        ZaldeTo.My.MyProject.Forms.FileProcOpt.Wackes()
+        Assert.Equal("Lithic Wacke", ActiveGrid().Cell(2, 2).Text)
+        ' From a file (Calcfromfile1), the sandstone names go to <folder>\class\<name>-class.csv.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "sandfile-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        folders.Add(folder)
+        File.WriteAllLines(Path.Combine(folder, "s.CSV"), {"Sample,Rockname,Symbol,Color,Qtz,Clay,Felds", "S1,-,1,1,97,2,1"})
+        Dim cwd As String = Environment.CurrentDirectory
+        Try
+            Calcfromfile1 = True : CalcModalClass = True : Delimiter1 = ","
+            Filename1 = Path.Combine(folder, "s.CSV") : CalcFilename1 = Filename1
+            ReDim Preserve ColTitle(100)
+            Answering("OK", Sub() MainWindow.Sandstones())
+            Assert.Equal({"Quartz Arenite"}, NamesIn(Path.Combine(folder, "class", "s-class.csv")))
+        Finally
+            Environment.CurrentDirectory = cwd
+            Calcfromfile1 = False : CalcModalClass = False
+        End Try
     End Sub
 
     ' The batch over a temporary folder holding the given files (name, lines). Select Files (FileCalcg)

@@ -58,6 +58,11 @@ Public Class SpiderPlotTests
         Assert.Equal("2", w.PointsToolStripLabel3.Text)
         Assert.StartsWith("Spider Plot(" & ArrayCount5 & ")-", w.Text)
         Assert.Equal("Spider test", w.TChart1.Header.Text)
+        ' Set Title with a bold font: the header takes the title and the bold.
+        w.FontDialog1.Font = New Font(FontFamily.GenericSansSerif, 12, FontStyle.Bold)
+        Answering("OK|OK", Sub() w.SetTitleToolStripMenuItem.PerformClick(), Sub(d) CType(d, SetTitle).TextBox1.Text = "Bold title")
+        Assert.Equal("Bold title", w.TChart1.Header.Text)
+        Assert.True(w.TChart1.Header.Font.Bold)
         w.Dispose()
     End Sub
 

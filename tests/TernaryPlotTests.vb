@@ -219,6 +219,10 @@ Public Class TernaryPlotTests
         Assert.Equal("Basalt (M = 35-90% or SiO2 < 52%)", f.DataGridView2.Rows(3).Cells(1).Value)
         Assert.Equal("Andesite (M = 0-35% or SiO2 > 52%)", f.DataGridView2.Rows(4).Cells(1).Value)
         f.Hide()
+        Dim d = Diamond("QAPF-Volcanic, IUGS", Qapf, Row("S1", "0", "35", "35", "30"))
+        Assert.Equal("Basalt (M = 35-90% or SiO2 < 52%)", d.DataGridView2.Rows(14).Cells(1).Value)
+        Assert.Equal("Andesite (M = 0-35% or SiO2 > 52%)", d.DataGridView2.Rows(15).Cells(1).Value)
+        d.Hide()
     End Sub
 
     ' The drawn texts and symbols: active rectangle tools.

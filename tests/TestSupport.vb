@@ -90,16 +90,21 @@ Public Module TestSupport
     End Sub
 
     ' Runs a step that opens a modal dialog, which a timer answers as the user would: fill sets its
-    ' fields (when given), then the button with that text is pressed.
+    ' fields (when given), then the button with that text is pressed. "OK|Cancel" answers the first
+    ' dialog with OK and the one that follows it with Cancel.
     Public Sub Answering(button As String, openingStep As Action, Optional fill As Action(Of Form) = Nothing)
+        Dim answers As New Queue(Of String)(button.Split("|"c))
+        Dim answered As Form = Nothing
         Dim timer As New Timer With {.Interval = 200}
         AddHandler timer.Tick,
             Sub()
-                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso f IsNot answered)
                 If dialog Is Nothing Then Return
-                timer.Stop()
-                If fill IsNot Nothing Then fill(dialog)
-                AllControls(dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                answered = dialog
+                Dim answer As String = answers.Dequeue()
+                If answers.Count = 0 Then timer.Stop()
+                If fill IsNot Nothing Then fill(dialog) : fill = Nothing
+                AllControls(dialog).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = answer).PerformClick()
             End Sub
         timer.Start()
         openingStep()

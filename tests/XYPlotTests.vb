@@ -264,6 +264,9 @@ Public Class XYPlotTests
         Assert.Equal(11 + 12, w.DrawLine4.Lines.Count)
         Assert.Equal(System.Drawing.Color.Blue.ToArgb(), w.TChart1.Axes.Left.AxisPen.Color.ToArgb())
         Assert.Equal(System.Drawing.Color.Blue.ToArgb(), w.DrawLine2.Pen.Color.ToArgb())
+        ' Edit > Diagram Color..., then Cancel: the colour stays.
+        Answering("Cancel", Sub() w.DiagramColorToolStripMenuItem.PerformClick())
+        Assert.Equal(RGB(0, 0, 255), DefaultColor)
         DefaultColor = 0
         w.TickMarksToolStripMenuItem.PerformClick()
         Assert.False(w.TChart1.Axes.Left.Labels.Visible)
