@@ -25,10 +25,6 @@ Partial Public Class FileProcOpt
 
         ConvertXYZ2()
 
-        ' Because this is set just before the loop, the Mafics dialog is skipped below. The VolAn,
-        ' VolMafics and VolOl values already held decide the splits, and new slots hold zero.
-        IgnoreMafics = True
-
         ' Preserve keeps mafic values from an earlier run. Slots grow to Num, and index 0 is never
         ' read because the loop starts at 1.
         ReDim Preserve colx2(Num), VolMafics(Num), VolAn(Num), VolOl(Num)
@@ -239,7 +235,6 @@ err_:
 
         ConvertXYZ2()
 
-        IgnoreMafics = True
         ReDim Preserve colx2(Num), VolMafics(Num), VolAn(Num), VolOl(Num)
 
         Dim i As Long

@@ -33,9 +33,8 @@ Partial Public Class MDIForm1
         ' after the read and before the loop.
         ConvertXYZ2()
 
-        ' From here on the mafic figures come from VolMafics, VolAn and VolOl as they stand.
-        ' Mafics.ShowDialog runs only while IgnoreMafics is False.
-        IgnoreMafics = True
+        ' Mafics.ShowDialog runs only while IgnoreMafics is False; else VolMafics, VolAn and VolOl
+        ' decide as they stand.
         'Need to dimension variables that may not have been
         ReDim Preserve ff(Num)
         Dim i As Long
@@ -382,8 +381,6 @@ Err_Renamed:
         ' Uses ConvertXYZ rather than the ConvertXYZ2 used by the plutonic routine, so the Min
         ' values can differ between the two diagrams for the same input.
         ConvertXYZ()
-
-        IgnoreMafics = True
 
         ReDim Preserve ff(Num)
 

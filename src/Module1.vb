@@ -716,6 +716,7 @@ Err1:
                         End If
                         StringArray = Split(objReader.ReadLine(), Delimiter1)
                         Num1 = Num1 + 1
+                        ReDim Preserve DataB(100, Num1)
                         ReDim Preserve Min1(Num1)
                         ReDim Preserve Min2(Num1)
                         ReDim Preserve Min3(Num1)
@@ -980,6 +981,7 @@ Err1:
                 If grid1.Cell(StartRow, StartCol).Text = Search1 Then
                     grid1.Cell(StartRow, StartCol).Text = Replace1
                 End If
+                Cursor.Current = Cursors.Default
                 Exit Sub
             End If
         End If

@@ -217,6 +217,7 @@ Public Class DataSheetTests
         Assert.Equal(3, grid.ActiveCell.Row)
         Assert.Equal(2, grid.ActiveCell.Col)
         Forms.SearchFor.Button1.PerformClick()                        ' Replace: the found cell only
+        Assert.Equal(Cursors.Default, Cursor.Current)
         Assert.Equal("Basalt", grid.Cell(3, 2).Text)
         Assert.Equal("basalt", grid.Cell(4, 2).Text)
         Assert.Equal("Sample #", grid.Cell(1, 1).Text)

@@ -207,8 +207,13 @@ Public Class HeadingsTests
         For r As Integer = 2 To 8
             Assert.Equal(100.0, Val(grid.Cell(r, 5).Text) + Val(grid.Cell(r, 6).Text) + Val(grid.Cell(r, 7).Text) + Val(grid.Cell(r, 8).Text))
         Next
-        ' Modal > Calc Modal Classification > QAP Plutonic names each sample as the file does.
-        MainWindow.QAPPlutonicToolStripMenuItem.PerformClick()
+        ' Modal > Calc Modal Classification > QAP Plutonic names each sample as the file does; for
+        ' CM-4 the Mafics dialog is given 20% mafic minerals and the plagioclase An 40.
+        Answering("OK", Sub() MainWindow.QAPPlutonicToolStripMenuItem.PerformClick(),
+                  Sub(d)
+                      CType(d, Mafics).TextBox1.Text = "20"
+                      CType(d, Mafics).TextBox2.Text = "40"
+                  End Sub)
         Dim named = ActiveGrid()
         Assert.NotSame(grid, named)
         For r As Integer = 2 To 8

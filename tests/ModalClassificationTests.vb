@@ -44,18 +44,21 @@ Public Class ModalClassificationTests
     <Fact>
     Public Sub QAPAndFAPPlutonicNameTheSamplesOnANewSheet()
         ' Q 30 A 35 P 35: P/(A+P) = 50 → monzogranite; Q 25 A 15 P 60: 80 → granodiorite.
-        ' Q 2 A 3 P 95 with no mafic minerals → anorthosite; Q 2 A 20 P 78 with the plagioclase An 60 →
-        ' monzogabbro (An above 50).
-        VolMafics = New Single(0) {} : VolAn = New Single() {0, 0, 0, 0, 60}
-        Dim g = Classify(MainWindow.QAPPlutonicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
-                         Row(30, 35, 35), Row(25, 15, 60), Row(2, 3, 95), Row(2, 20, 78))
+        ' The Mafics dialog asks for Q 2 A 20 P 78: with the plagioclase An 60 it is a monzogabbro (An
+        ' above 50), and Q 2 A 3 P 95 with 5% mafic minerals an anorthosite.
+        Dim g As FlexCell.Grid = Nothing
+        Answering("OK", Sub() g = Classify(MainWindow.QAPPlutonicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
+                                            Row(30, 35, 35), Row(25, 15, 60), Row(2, 20, 78)),
+                  Sub(d) CType(d, Mafics).TextBox2.Text = "60")
         Assert.Equal("Monzogranite", g.Cell(2, 2).Text)
         Assert.Equal("Granodiorite", g.Cell(3, 2).Text)
-        Assert.Equal("Anorthosite", g.Cell(4, 2).Text)
-        Assert.Equal("Monzogabbro", g.Cell(5, 2).Text)
+        Assert.Equal("Monzogabbro", g.Cell(4, 2).Text)
         Assert.Equal({"Q", "A", "P"}, {g.Cell(1, 5).Text, g.Cell(1, 6).Text, g.Cell(1, 7).Text})
         Assert.Equal({"30", "35", "35"}, {g.Cell(2, 5).Text, g.Cell(2, 6).Text, g.Cell(2, 7).Text})
         Assert.Equal("QAP Plutonic", MainWindow.ToolStripStatusLabel1.Text)
+        Answering("OK", Sub() g = Classify(MainWindow.QAPPlutonicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P", Row(2, 3, 95)),
+                  Sub(d) CType(d, Mafics).TextBox1.Text = "5")
+        Assert.Equal("Anorthosite", g.Cell(2, 2).Text)
         ' F 30 A 65 P 5 on the FAP headings: F 10-60, P/(A+P) 7 → foid syenite.
         g = Classify(MainWindow.FAPPLutonicToolStripMenuItem, "F" & vbTab & "A" & vbTab & "P", Row(30, 65, 5))
         Assert.Equal("Foid Syenite", g.Cell(2, 2).Text)
@@ -65,12 +68,16 @@ Public Class ModalClassificationTests
 
     <Fact>
     Public Sub QAPAndFAPVolcanicNameTheSamplesOnANewSheet()
-        ' Q 30 A 68 P 2: P/(A+P) below 10 → alkali feldspar rhyolite.
-        Dim g = Classify(MainWindow.QAPVolcanicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
-                         Row(30, 35, 35), Row(25, 15, 60), Row(30, 68, 2))
+        ' Q 30 A 68 P 2: P/(A+P) below 10 → alkali feldspar rhyolite. Q 2 A 10 P 88 with 50% mafic
+        ' minerals, given in the Mafics dialog → basalt.
+        Dim g As FlexCell.Grid = Nothing
+        Answering("OK", Sub() g = Classify(MainWindow.QAPVolcanicToolStripMenuItem, "Q" & vbTab & "A" & vbTab & "P" & vbTab & "F",
+                                            Row(30, 35, 35), Row(25, 15, 60), Row(30, 68, 2), Row(2, 10, 88)),
+                  Sub(d) CType(d, Mafics).TextBox1.Text = "50")
         Assert.Equal("Rhyolite", g.Cell(2, 2).Text)
         Assert.Equal("Dacite", g.Cell(3, 2).Text)
         Assert.Equal("Alkali Feldspar Rhyolite", g.Cell(4, 2).Text)
+        Assert.Equal("Basalt", g.Cell(5, 2).Text)
         Assert.Equal("QAP Volcanic", MainWindow.ToolStripStatusLabel1.Text)
         g = Classify(MainWindow.FAPVolcanicToolStripMenuItem, "F" & vbTab & "A" & vbTab & "P", Row(30, 65, 5))
         Assert.Equal("Phonolite", g.Cell(2, 2).Text)
@@ -183,6 +190,7 @@ Public Class ModalClassificationTests
                 Filename1 = found
                 CalcFilename1 = Filename1
                 If FileType1 = "ROK" Then Delimiter1 = vbTab
+                IgnoreMafics = False
                 ZaldeTo.My.MyProject.Forms.FileProcOpt.QAPFPlutonic()
             Next
             Assert.Equal(files.Length, CInt(NumProcFiles))
@@ -200,14 +208,17 @@ Public Class ModalClassificationTests
 
     <Fact>
     Public Sub BatchClassifiesEveryCsvFileOfAFolder()
-        Dim classDir As String = Batch("CSV", ",",
-            {"a.CSV", H, "A1" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(30, 35, 35), "A2" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(25, 15, 60)},
-            {"b.CSV", H, "B1" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(0, 65, 5, 30), "B2" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(30, 5, 65)})
+        ' A3 is in a mafic-dependent field: the Mafics dialog is given the plagioclase An 60.
+        Dim classDir As String = Nothing
+        Answering("OK", Sub() classDir = Batch("CSV", ",",
+            {"a.CSV", H, "A1" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(30, 35, 35), "A2" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(25, 15, 60), "A3" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(2, 20, 78)},
+            {"b.CSV", H, "B1" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(0, 65, 5, 30), "B2" & vbTab & vbTab & "1" & vbTab & "1" & vbTab & Row(30, 5, 65)}),
+            Sub(d) CType(d, Mafics).TextBox2.Text = "60")
         Dim a As String = Path.Combine(classDir, "a-class.csv")
         Dim b As String = Path.Combine(classDir, "b-class.csv")
         Assert.Equal({"a-class.csv", "b-class.csv"}, Directory.GetFiles(classDir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f).ToArray())
         Assert.StartsWith("Sample#,Rockname,Symbol,Color,Q,A,P,F", File.ReadAllLines(a)(0))
-        Assert.Equal({"Monzogranite", "Granodiorite"}, NamesIn(a))
+        Assert.Equal({"Monzogranite", "Granodiorite", "Monzogabbro"}, NamesIn(a))
         ' B1: Q 0 with F 30 and P/(A+P) = 7 is a foid syenite; B2: P/(A+P) = 93 → tonalite.
         Assert.Equal({"Foid Syenite", "Tonalite"}, NamesIn(b))
     End Sub
